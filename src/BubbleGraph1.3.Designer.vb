@@ -1,0 +1,53 @@
+Partial Class BubbleGraph1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SymbolPenToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BordersToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BorderSizeToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents DisplayTablesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator19 As ToolStripSeparator
+    Friend WithEvents ShowGridToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SymbolDescriprtionsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As ToolStripSeparator
+    Friend WithEvents TickMarksToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ContentsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As ToolStripSeparator
+    Friend WithEvents AboutWinRockToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As ToolStripMenuItem
+    Friend WithEvents FontDialog1 As FontDialog
+    Friend WithEvents ColorDialog1 As ColorDialog
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents SampleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RocknameToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents StandardToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripButton10 As ToolStripButton
+    Friend WithEvents ToolStripButton11 As ToolStripButton
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents PrintDialog1 As PrintDialog
+    Friend WithEvents PrintDocument1 As Printing.PrintDocument
+    Friend WithEvents PrintDocument2 As Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As PrintPreviewDialog
+    Friend WithEvents PageSetupDialog1 As PageSetupDialog
+    Friend WithEvents ToolStripButton9 As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ChartEditorToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As ToolStripMenuItem
+    Friend WithEvents Grid1 As FlexCell.Grid
+    Friend WithEvents DChartToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TChart1 As Steema.TeeChart.TChart
+    Friend WithEvents DrawLine1 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine2 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine3 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents Annotation1 As Steema.TeeChart.Tools.Annotation
+    Friend WithEvents RectangleTool1 As Steema.TeeChart.Tools.RectangleTool
+    Friend WithEvents Rotate1 As Steema.TeeChart.Tools.Rotate
+    Friend WithEvents DrawLine4 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine5 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine6 As Steema.TeeChart.Tools.DrawLine
+End Class
