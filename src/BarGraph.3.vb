@@ -209,24 +209,24 @@ Err100:
         ' loop does not run and XCol is not changed.
         For i As Long = 1 To PointsIn
             ReDim Preserve XCol(0 To i)
-            ' Out-of-range codes are written back into Color as 5, e.g. Color(i) = 0 becomes 5 and
+            ' Out-of-range codes are written back into Color as 5, e.g. ColorCode(i) = 0 becomes 5 and
             ' takes ColSet1(5).
-            If Color(i) < 1 Or Color(i) > 14 Then Color(i) = 5
-            If Color(i) = 1 Then XCol(i) = ColSet1(1)
-            If Color(i) = 2 Then XCol(i) = ColSet1(2)
-            If Color(i) = 3 Then XCol(i) = ColSet1(3)
-            If Color(i) = 4 Then XCol(i) = ColSet1(4)
-            If Color(i) = 5 Then XCol(i) = ColSet1(5)
-            If Color(i) = 6 Then XCol(i) = ColSet1(6)
-            If Color(i) = 7 Then XCol(i) = ColSet1(7)
-            If Color(i) = 8 Then XCol(i) = ColSet1(8)
-            If Color(i) = 9 Then XCol(i) = ColSet1(9)
-            If Color(i) = 10 Then XCol(i) = ColSet1(10)
-            If Color(i) = 11 Then XCol(i) = ColSet1(11)
-            If Color(i) = 12 Then XCol(i) = ColSet1(12)
-            If Color(i) = 13 Then XCol(i) = ColSet1(13)
-            If Color(i) = 14 Then XCol(i) = ColSet1(14)
-            If Color(i) = 15 Then XCol(i) = ColSet1(15)
+            If ColorCode(i) < 1 Or ColorCode(i) > 14 Then ColorCode(i) = 5
+            If ColorCode(i) = 1 Then XCol(i) = ColSet1(1)
+            If ColorCode(i) = 2 Then XCol(i) = ColSet1(2)
+            If ColorCode(i) = 3 Then XCol(i) = ColSet1(3)
+            If ColorCode(i) = 4 Then XCol(i) = ColSet1(4)
+            If ColorCode(i) = 5 Then XCol(i) = ColSet1(5)
+            If ColorCode(i) = 6 Then XCol(i) = ColSet1(6)
+            If ColorCode(i) = 7 Then XCol(i) = ColSet1(7)
+            If ColorCode(i) = 8 Then XCol(i) = ColSet1(8)
+            If ColorCode(i) = 9 Then XCol(i) = ColSet1(9)
+            If ColorCode(i) = 10 Then XCol(i) = ColSet1(10)
+            If ColorCode(i) = 11 Then XCol(i) = ColSet1(11)
+            If ColorCode(i) = 12 Then XCol(i) = ColSet1(12)
+            If ColorCode(i) = 13 Then XCol(i) = ColSet1(13)
+            If ColorCode(i) = 14 Then XCol(i) = ColSet1(14)
+            If ColorCode(i) = 15 Then XCol(i) = ColSet1(15)
         Next i
 
         Exit Sub

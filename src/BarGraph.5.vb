@@ -106,22 +106,22 @@ Partial Public Class BarGraph
         On Error GoTo ErrorCancel
         ReDim Preserve ColorX(I)
         ' A colour number outside 1..14 falls back to entry 5 of ColSet1.
-        If Color(I) < 1 Or Color(I) > 14 Then Color(I) = 5
-        If Color(I) = 1 Then ColorX(I) = ColSet1(1)
-        If Color(I) = 2 Then ColorX(I) = ColSet1(2)
-        If Color(I) = 3 Then ColorX(I) = ColSet1(3)
-        If Color(I) = 4 Then ColorX(I) = ColSet1(4)
-        If Color(I) = 5 Then ColorX(I) = ColSet1(5)
-        If Color(I) = 6 Then ColorX(I) = ColSet1(6)
-        If Color(I) = 7 Then ColorX(I) = ColSet1(7)
-        If Color(I) = 8 Then ColorX(I) = ColSet1(8)
-        If Color(I) = 9 Then ColorX(I) = ColSet1(9)
-        If Color(I) = 10 Then ColorX(I) = ColSet1(10)
-        If Color(I) = 11 Then ColorX(I) = ColSet1(11)
-        If Color(I) = 12 Then ColorX(I) = ColSet1(12)
-        If Color(I) = 13 Then ColorX(I) = ColSet1(13)
-        If Color(I) = 14 Then ColorX(I) = ColSet1(14)
-        If Color(I) = 15 Then ColorX(I) = ColSet1(15)
+        If ColorCode(I) < 1 Or ColorCode(I) > 14 Then ColorCode(I) = 5
+        If ColorCode(I) = 1 Then ColorX(I) = ColSet1(1)
+        If ColorCode(I) = 2 Then ColorX(I) = ColSet1(2)
+        If ColorCode(I) = 3 Then ColorX(I) = ColSet1(3)
+        If ColorCode(I) = 4 Then ColorX(I) = ColSet1(4)
+        If ColorCode(I) = 5 Then ColorX(I) = ColSet1(5)
+        If ColorCode(I) = 6 Then ColorX(I) = ColSet1(6)
+        If ColorCode(I) = 7 Then ColorX(I) = ColSet1(7)
+        If ColorCode(I) = 8 Then ColorX(I) = ColSet1(8)
+        If ColorCode(I) = 9 Then ColorX(I) = ColSet1(9)
+        If ColorCode(I) = 10 Then ColorX(I) = ColSet1(10)
+        If ColorCode(I) = 11 Then ColorX(I) = ColSet1(11)
+        If ColorCode(I) = 12 Then ColorX(I) = ColSet1(12)
+        If ColorCode(I) = 13 Then ColorX(I) = ColSet1(13)
+        If ColorCode(I) = 14 Then ColorX(I) = ColSet1(14)
+        If ColorCode(I) = 15 Then ColorX(I) = ColSet1(15)
         Exit Sub
 ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

@@ -257,22 +257,22 @@ cancelb1:
 
             ' Codes outside 1 to 14 are overwritten with 5 in Color itself, so the change persists
             ' beyond this call.
-            If Color(k1) < 1 Or Color(k1) > 14 Then Color(k1) = 5
-            If Color(k1) = 1 Then Colors(k1) = ColSet1(1)
-            If Color(k1) = 2 Then Colors(k1) = ColSet1(2)
-            If Color(k1) = 3 Then Colors(k1) = ColSet1(3)
-            If Color(k1) = 4 Then Colors(k1) = ColSet1(4)
-            If Color(k1) = 5 Then Colors(k1) = ColSet1(5)
-            If Color(k1) = 6 Then Colors(k1) = ColSet1(6)
-            If Color(k1) = 7 Then Colors(k1) = ColSet1(7)
-            If Color(k1) = 8 Then Colors(k1) = ColSet1(8)
-            If Color(k1) = 9 Then Colors(k1) = ColSet1(9)
-            If Color(k1) = 10 Then Colors(k1) = ColSet1(10)
-            If Color(k1) = 11 Then Colors(k1) = ColSet1(11)
-            If Color(k1) = 12 Then Colors(k1) = ColSet1(12)
-            If Color(k1) = 13 Then Colors(k1) = ColSet1(13)
-            If Color(k1) = 14 Then Colors(k1) = ColSet1(14)
-            If Color(k1) = 15 Then Colors(k1) = ColSet1(15)
+            If ColorCode(k1) < 1 Or ColorCode(k1) > 14 Then ColorCode(k1) = 5
+            If ColorCode(k1) = 1 Then Colors(k1) = ColSet1(1)
+            If ColorCode(k1) = 2 Then Colors(k1) = ColSet1(2)
+            If ColorCode(k1) = 3 Then Colors(k1) = ColSet1(3)
+            If ColorCode(k1) = 4 Then Colors(k1) = ColSet1(4)
+            If ColorCode(k1) = 5 Then Colors(k1) = ColSet1(5)
+            If ColorCode(k1) = 6 Then Colors(k1) = ColSet1(6)
+            If ColorCode(k1) = 7 Then Colors(k1) = ColSet1(7)
+            If ColorCode(k1) = 8 Then Colors(k1) = ColSet1(8)
+            If ColorCode(k1) = 9 Then Colors(k1) = ColSet1(9)
+            If ColorCode(k1) = 10 Then Colors(k1) = ColSet1(10)
+            If ColorCode(k1) = 11 Then Colors(k1) = ColSet1(11)
+            If ColorCode(k1) = 12 Then Colors(k1) = ColSet1(12)
+            If ColorCode(k1) = 13 Then Colors(k1) = ColSet1(13)
+            If ColorCode(k1) = 14 Then Colors(k1) = ColSet1(14)
+            If ColorCode(k1) = 15 Then Colors(k1) = ColSet1(15)
         Next k1
 ' A normal finish also falls through to here, so the cursor is reset whether or not an error
 ' occurred.

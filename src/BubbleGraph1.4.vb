@@ -200,22 +200,22 @@ localError:
         ReDim Preserve ColValue(I)
         ' Codes outside 1 to 14 are set to 5 in place. Each code then selects the ColSet1 entry
         ' with the same number.
-        If CBool(Color(I) < 1 Or Color(I) > 14) Then Color(I) = 5
-        If CBool(Color(I) = 1) Then ColValue(I) = ColSet1(1)
-        If CBool(Color(I) = 2) Then ColValue(I) = ColSet1(2)
-        If CBool(Color(I) = 3) Then ColValue(I) = ColSet1(3)
-        If CBool(Color(I) = 4) Then ColValue(I) = ColSet1(4)
-        If CBool(Color(I) = 5) Then ColValue(I) = ColSet1(5)
-        If CBool(Color(I) = 6) Then ColValue(I) = ColSet1(6)
-        If CBool(Color(I) = 7) Then ColValue(I) = ColSet1(7)
-        If CBool(Color(I) = 8) Then ColValue(I) = ColSet1(8)
-        If CBool(Color(I) = 9) Then ColValue(I) = ColSet1(9)
-        If CBool(Color(I) = 10) Then ColValue(I) = ColSet1(10)
-        If CBool(Color(I) = 11) Then ColValue(I) = ColSet1(11)
-        If CBool(Color(I) = 12) Then ColValue(I) = ColSet1(12)
-        If CBool(Color(I) = 13) Then ColValue(I) = ColSet1(13)
-        If CBool(Color(I) = 14) Then ColValue(I) = ColSet1(14)
-        If CBool(Color(I) = 15) Then ColValue(I) = ColSet1(15)
+        If CBool(ColorCode(I) < 1 Or ColorCode(I) > 14) Then ColorCode(I) = 5
+        If CBool(ColorCode(I) = 1) Then ColValue(I) = ColSet1(1)
+        If CBool(ColorCode(I) = 2) Then ColValue(I) = ColSet1(2)
+        If CBool(ColorCode(I) = 3) Then ColValue(I) = ColSet1(3)
+        If CBool(ColorCode(I) = 4) Then ColValue(I) = ColSet1(4)
+        If CBool(ColorCode(I) = 5) Then ColValue(I) = ColSet1(5)
+        If CBool(ColorCode(I) = 6) Then ColValue(I) = ColSet1(6)
+        If CBool(ColorCode(I) = 7) Then ColValue(I) = ColSet1(7)
+        If CBool(ColorCode(I) = 8) Then ColValue(I) = ColSet1(8)
+        If CBool(ColorCode(I) = 9) Then ColValue(I) = ColSet1(9)
+        If CBool(ColorCode(I) = 10) Then ColValue(I) = ColSet1(10)
+        If CBool(ColorCode(I) = 11) Then ColValue(I) = ColSet1(11)
+        If CBool(ColorCode(I) = 12) Then ColValue(I) = ColSet1(12)
+        If CBool(ColorCode(I) = 13) Then ColValue(I) = ColSet1(13)
+        If CBool(ColorCode(I) = 14) Then ColValue(I) = ColSet1(14)
+        If CBool(ColorCode(I) = 15) Then ColValue(I) = ColSet1(15)
         Exit Sub
 LocalError:
         Cursor.Current = Cursors.Default

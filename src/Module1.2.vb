@@ -27,7 +27,7 @@ Module Module1
     Public AppPath$, TestX%, TestY%, RowHeight%, PixelWidth%, W1, X, GraphType$, GraphType3$
     Public XCol%, YCol%, ZCol%, Z2Col%, SampleCol%, SymbolCol%, ColorCol%, NameCol%
     Public XSeries1Col As Short, YSeries1Col As Short, ZSeries1Col As Short, XSeries2Col As Short, YSeries2Col As Short, ZSeries2Col As Short, XSeries3Col As Short, YSeries3Col As Short, ZSeries3Col As Short
-    Public DataA!(), DataB$(,), DataC$(), Min1!(), Min2!(), Min3!(), Min4!(), Color!(), Symbol!(), Num!, ColTitle$(), Main1Height%, Search1$, Search2$, Replace1$, Replace2%, ReplaceAll%, Filename1$, Cancel1%
+    Public DataA!(), DataB$(,), DataC$(), Min1!(), Min2!(), Min3!(), Min4!(), ColorCode!(), Symbol!(), Num!, ColTitle$(), Main1Height%, Search1$, Search2$, Replace1$, Replace2%, ReplaceAll%, Filename1$, Cancel1%
 
     Public View As Boolean ' boolean var used to determine if on view or edit mode
 
@@ -172,7 +172,7 @@ Module Module1
             ReDim Preserve Min3(Count1)
             ReDim Preserve Min4(Count1)
             ReDim Preserve Symbol(Count1)
-            ReDim Preserve Color(Count1)
+            ReDim Preserve ColorCode(Count1)
             Count3 = 0
             For Count2 = 1 To NumCols
                 DataB$(Count2, Count1 - 1) = gc.Cell(Count1, Count2).Text
@@ -222,20 +222,20 @@ Module Module1
                         Count4 = 0
                     End If
                     Count4 = 1
-                    Color(Count1 - 1) = Count4
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count4
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 Else
-                    Color(Count1 - 1) = Count4
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count4
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
             If AutoColor = False Then
 
                 If ColorCol > 0 Then
-                    Color(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
+                    ColorCode(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
                 Else
-                    Color(Count1 - 1) = 0
+                    ColorCode(Count1 - 1) = 0
                 End If
             End If
 
@@ -309,7 +309,7 @@ Errhand:
             ReDim Preserve Min3(Count1)
             ReDim Preserve Min4(Count1)
             ReDim Preserve Symbol(Count1)
-            ReDim Preserve Color(Count1)
+            ReDim Preserve ColorCode(Count1)
             Count3 = 0
             For Count2 = 1 To NumCols
                 DataB$(Count2, Count1 - 1) = gc.Cell(Count1, Count2).Text
@@ -357,20 +357,20 @@ Errhand:
                         Count4 = 0
                     End If
                     Count4 = 1
-                    Color(Count1 - 1) = Count4
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count4
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 Else
-                    Color(Count1 - 1) = Count4
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count4
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
             If AutoColor = False Then
 
                 If ColorCol > 0 Then
-                    Color(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
+                    ColorCode(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
                 Else
-                    Color(Count1 - 1) = 0
+                    ColorCode(Count1 - 1) = 0
                 End If
             End If
 
@@ -445,7 +445,7 @@ Errhand:
             ReDim Preserve Min3(Count1)
             ReDim Preserve Min4(Count1)
             ReDim Preserve Symbol(Count1)
-            ReDim Preserve Color(Count1)
+            ReDim Preserve ColorCode(Count1)
             Count3 = 0
             For Count2 = 1 To NumCols
                 DataB$(Count2, Count1 - 1) = gc.Cell(Count1, Count2).Text
@@ -495,14 +495,14 @@ Errhand:
                         Count5 = 0
                     End If
                     Count4 = 1
-                    Count5 = Count5 + 1 : Color(Count1 - 1) = Count5 : Symbol(Count1 - 1) = Count4
+                    Count5 = Count5 + 1 : ColorCode(Count1 - 1) = Count5 : Symbol(Count1 - 1) = Count4
                     DataB(SymbolCol, Count1 - 1) = Trim$(Symbol(Count1 - 1))   'symbol
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))  'color
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))  'color
                 Else
                     Symbol(Count1 - 1) = Count4   'add Symbol(Count1 - 1) to array
-                    Color(Count1 - 1) = Count5
+                    ColorCode(Count1 - 1) = Count5
                     DataB(SymbolCol, Count1 - 1) = Trim$(Symbol(Count1 - 1))
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
@@ -514,11 +514,11 @@ Errhand:
                     End If
                     Count6 = 1
                     Count4 = Count4 + 1
-                    Color(Count1 - 1) = Count6
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count6
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 Else
-                    Color(Count1 - 1) = Count6
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count6
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
@@ -536,9 +536,9 @@ Errhand:
             If AutoColor = False Then
 
                 If ColorCol > 0 Then
-                    Color(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
+                    ColorCode(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
                 Else
-                    Color(Count1 - 1) = 0
+                    ColorCode(Count1 - 1) = 0
                 End If
             End If
 
@@ -613,7 +613,7 @@ Errhand:
             ReDim Preserve Min3(Count1)
             ReDim Preserve Min4(Count1)
             ReDim Preserve Symbol(Count1)
-            ReDim Preserve Color(Count1)
+            ReDim Preserve ColorCode(Count1)
             Count3 = 0
             For Count2 = 1 To NumCols
                 DataB$(Count2, Count1 - 1) = gc.Cell(Count1, Count2).Text
@@ -660,14 +660,14 @@ Errhand:
                         Count5 = 0
                     End If
                     Count4 = 1
-                    Count5 = Count5 + 1 : Color(Count1 - 1) = Count5 : Symbol(Count1 - 1) = Count4
+                    Count5 = Count5 + 1 : ColorCode(Count1 - 1) = Count5 : Symbol(Count1 - 1) = Count4
                     DataB(SymbolCol, Count1 - 1) = Trim$(Symbol(Count1 - 1))   'symbol
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))  'color
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))  'color
                 Else
                     Symbol(Count1 - 1) = Count4   'add Symbol(Count1 - 1) to array
-                    Color(Count1 - 1) = Count5
+                    ColorCode(Count1 - 1) = Count5
                     DataB(SymbolCol, Count1 - 1) = Trim$(Symbol(Count1 - 1))
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
@@ -679,11 +679,11 @@ Errhand:
                     End If
                     Count6 = 1
                     Count4 = Count4 + 1
-                    Color(Count1 - 1) = Count6
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count6
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 Else
-                    Color(Count1 - 1) = Count6
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count6
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
@@ -698,9 +698,9 @@ Errhand:
             End If
             If AutoColor = False Then
                 If ColorCol > 0 Then
-                    Color(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
+                    ColorCode(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
                 Else
-                    Color(Count1 - 1) = 0
+                    ColorCode(Count1 - 1) = 0
                 End If
             End If
 
@@ -1311,7 +1311,7 @@ Errhand:
             ReDim Preserve Min3(Count1)
             ReDim Preserve Min4(Count1)
             ReDim Preserve Symbol(Count1)
-            ReDim Preserve Color(Count1)
+            ReDim Preserve ColorCode(Count1)
             Count3 = 0
             For Count2 = 1 To NumCols
                 DataB$(Count2, Count1 - 1) = gc.Cell(Count1, Count2).Text
@@ -1365,16 +1365,16 @@ Errhand:
                         Count5 = 0
                     End If
                     Count4 = 1
-                    Count5 = Count5 + 1 : Color(Count1 - 1) = Count5 : Symbol(Count1 - 1) = Count4
+                    Count5 = Count5 + 1 : ColorCode(Count1 - 1) = Count5 : Symbol(Count1 - 1) = Count4
                     ' With SymbolCol or ColorCol at 0, the value goes into column 0 of DataB,
                     ' which PlaceText never writes back to the grid.
                     DataB(SymbolCol, Count1 - 1) = Trim$(Symbol(Count1 - 1))   'symbol
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))  'color
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))  'color
                 Else
                     Symbol(Count1 - 1) = Count4   'add Symbol(Count1 - 1) to array
-                    Color(Count1 - 1) = Count5
+                    ColorCode(Count1 - 1) = Count5
                     DataB(SymbolCol, Count1 - 1) = Trim$(Symbol(Count1 - 1))
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
@@ -1388,11 +1388,11 @@ Errhand:
                         Count6 = 0
                     End If
                     Count6 = 1
-                    Color(Count1 - 1) = Count6
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count6
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 Else
-                    Color(Count1 - 1) = Count6
-                    DataB(ColorCol, Count1 - 1) = Trim$(Color(Count1 - 1))
+                    ColorCode(Count1 - 1) = Count6
+                    DataB(ColorCol, Count1 - 1) = Trim$(ColorCode(Count1 - 1))
                 End If
             End If
 
@@ -1412,9 +1412,9 @@ Errhand:
             If AutoColor = False Then
 
                 If ColorCol > 0 Then
-                    Color(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
+                    ColorCode(Count1 - 1) = Val(DataB(ColorCol, Count1 - 1))
                 Else
-                    Color(Count1 - 1) = 0
+                    ColorCode(Count1 - 1) = 0
                 End If
             End If
 
@@ -1487,7 +1487,7 @@ Errhand:
             ReDim Preserve Min3(Count1)
             ReDim Preserve Min4(Count1)
             ReDim Preserve Symbol(Count1)
-            ReDim Preserve Color(Count1)
+            ReDim Preserve ColorCode(Count1)
             Count3 = 0
             For Count2 = 1 To NumCols
 
@@ -1567,7 +1567,7 @@ Errhand:
 
         Cursor.Current = System.Windows.Forms.Cursors.Default
         ' The arrays are erased after placing, so a second PlaceText needs a fresh read first.
-        Erase DataB, Min1, Min2, Min3, Symbol, Color
+        Erase DataB, Min1, Min2, Min3, Symbol, ColorCode
         ' Undo is switched off after the whole grid has been rewritten.
         MDIForm1.UndoToolStripMenuItem.Enabled = 0
         Exit Sub
@@ -1659,7 +1659,7 @@ Errhand:
 
         Cursor.Current = System.Windows.Forms.Cursors.Default
         MDIForm1.UndoToolStripMenuItem.Enabled = 0
-        Erase DataB, Min1, Min2, Min3, Symbol, Color
+        Erase DataB, Min1, Min2, Min3, Symbol, ColorCode
         Exit Sub
 Errhand:
         Cursor.Current = System.Windows.Forms.Cursors.Default

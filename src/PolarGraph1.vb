@@ -260,27 +260,27 @@ stoperror1:
             ' Color1 is grown by one on each pass, so after the loop its upper bound equals
             ' Loopmax.
             ReDim Preserve Color1(i)
-            Select Case Color(i)
+            Select Case ColorCode(i)
                 ' Any colour code outside 1 to 14 is replaced with 5 before the palette lookup.
                 Case Is < 1, Is > 14
-                    Color(i) = 5
+                    ColorCode(i) = 5
             End Select
             'If redraw symbols with another set of colors then clear area
-            If Color(i) = 1 Then Color1(i) = ColSet1(1)
-            If Color(i) = 2 Then Color1(i) = ColSet1(2)
-            If Color(i) = 3 Then Color1(i) = ColSet1(3)
-            If Color(i) = 4 Then Color1(i) = ColSet1(4)
-            If Color(i) = 5 Then Color1(i) = ColSet1(5)
-            If Color(i) = 6 Then Color1(i) = ColSet1(6)
-            If Color(i) = 7 Then Color1(i) = ColSet1(7)
-            If Color(i) = 8 Then Color1(i) = ColSet1(8)
-            If Color(i) = 9 Then Color1(i) = ColSet1(9)
-            If Color(i) = 10 Then Color1(i) = ColSet1(10)
-            If Color(i) = 11 Then Color1(i) = ColSet1(11)
-            If Color(i) = 12 Then Color1(i) = ColSet1(12)
-            If Color(i) = 13 Then Color1(i) = ColSet1(13)
-            If Color(i) = 14 Then Color1(i) = ColSet1(14)
-            If Color(i) = 15 Then Color1(i) = ColSet1(15)
+            If ColorCode(i) = 1 Then Color1(i) = ColSet1(1)
+            If ColorCode(i) = 2 Then Color1(i) = ColSet1(2)
+            If ColorCode(i) = 3 Then Color1(i) = ColSet1(3)
+            If ColorCode(i) = 4 Then Color1(i) = ColSet1(4)
+            If ColorCode(i) = 5 Then Color1(i) = ColSet1(5)
+            If ColorCode(i) = 6 Then Color1(i) = ColSet1(6)
+            If ColorCode(i) = 7 Then Color1(i) = ColSet1(7)
+            If ColorCode(i) = 8 Then Color1(i) = ColSet1(8)
+            If ColorCode(i) = 9 Then Color1(i) = ColSet1(9)
+            If ColorCode(i) = 10 Then Color1(i) = ColSet1(10)
+            If ColorCode(i) = 11 Then Color1(i) = ColSet1(11)
+            If ColorCode(i) = 12 Then Color1(i) = ColSet1(12)
+            If ColorCode(i) = 13 Then Color1(i) = ColSet1(13)
+            If ColorCode(i) = 14 Then Color1(i) = ColSet1(14)
+            If ColorCode(i) = 15 Then Color1(i) = ColSet1(15)
         Next i
         Exit Sub
 stoperror1:
@@ -445,26 +445,26 @@ stoperror1:
         '      'Color1 array has to be redimensioned to hold the reclassed colours
         '      '=====================================================================
         ReDim Preserve Color1(I)
-        Select Case Color(I)
+        Select Case ColorCode(I)
             Case Is < 1, Is > 14
-                Color(I) = 5
+                ColorCode(I) = 5
         End Select
         'If redraw symbols with another set of colors then clear area
-        If Color(I) = 1 Then Color1(I) = ColSet1(1)
-        If Color(I) = 2 Then Color1(I) = ColSet1(2)
-        If Color(I) = 3 Then Color1(I) = ColSet1(3)
-        If Color(I) = 4 Then Color1(I) = ColSet1(4)
-        If Color(I) = 5 Then Color1(I) = ColSet1(5)
-        If Color(I) = 6 Then Color1(I) = ColSet1(6)
-        If Color(I) = 7 Then Color1(I) = ColSet1(7)
-        If Color(I) = 8 Then Color1(I) = ColSet1(8)
-        If Color(I) = 9 Then Color1(I) = ColSet1(9)
-        If Color(I) = 10 Then Color1(I) = ColSet1(10)
-        If Color(I) = 11 Then Color1(I) = ColSet1(11)
-        If Color(I) = 12 Then Color1(I) = ColSet1(12)
-        If Color(I) = 13 Then Color1(I) = ColSet1(13)
-        If Color(I) = 14 Then Color1(I) = ColSet1(14)
-        If Color(I) = 15 Then Color1(I) = ColSet1(15)
+        If ColorCode(I) = 1 Then Color1(I) = ColSet1(1)
+        If ColorCode(I) = 2 Then Color1(I) = ColSet1(2)
+        If ColorCode(I) = 3 Then Color1(I) = ColSet1(3)
+        If ColorCode(I) = 4 Then Color1(I) = ColSet1(4)
+        If ColorCode(I) = 5 Then Color1(I) = ColSet1(5)
+        If ColorCode(I) = 6 Then Color1(I) = ColSet1(6)
+        If ColorCode(I) = 7 Then Color1(I) = ColSet1(7)
+        If ColorCode(I) = 8 Then Color1(I) = ColSet1(8)
+        If ColorCode(I) = 9 Then Color1(I) = ColSet1(9)
+        If ColorCode(I) = 10 Then Color1(I) = ColSet1(10)
+        If ColorCode(I) = 11 Then Color1(I) = ColSet1(11)
+        If ColorCode(I) = 12 Then Color1(I) = ColSet1(12)
+        If ColorCode(I) = 13 Then Color1(I) = ColSet1(13)
+        If ColorCode(I) = 14 Then Color1(I) = ColSet1(14)
+        If ColorCode(I) = 15 Then Color1(I) = ColSet1(15)
         Exit Sub
 stoperror1:
         Windows.Forms.Cursor.Current = Cursors.Default

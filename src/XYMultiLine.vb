@@ -228,7 +228,7 @@ Labelerr:
 
     ''' <summary>
     ''' Builds colors(1..Numvar) from the palette ColSet1, with index 0 unused. A code outside 1 to
-    ''' 14 is replaced by 5 and written back into Color(K). For example, Color(3) = 0 becomes 5 and
+    ''' 14 is replaced by 5 and written back into ColorCode(K). For example, ColorCode(3) = 0 becomes 5 and
     ''' colors(3) = ColSet1(5). With Numvar at zero the loop does not run and colors is left
     ''' unchanged.
     ''' </summary>
@@ -238,22 +238,22 @@ Labelerr:
 
         For K = 1 To Numvar
             ReDim Preserve colors(K)
-            If Color(K) < 1 Or Color(K) > 14 Then Color(K) = 5
-            If Color(K) = 1 Then colors(K) = ColSet1(1)
-            If Color(K) = 2 Then colors(K) = ColSet1(2)
-            If Color(K) = 3 Then colors(K) = ColSet1(3)
-            If Color(K) = 4 Then colors(K) = ColSet1(4)
-            If Color(K) = 5 Then colors(K) = ColSet1(5)
-            If Color(K) = 6 Then colors(K) = ColSet1(6)
-            If Color(K) = 7 Then colors(K) = ColSet1(7)
-            If Color(K) = 8 Then colors(K) = ColSet1(8)
-            If Color(K) = 9 Then colors(K) = ColSet1(9)
-            If Color(K) = 10 Then colors(K) = ColSet1(10)
-            If Color(K) = 11 Then colors(K) = ColSet1(11)
-            If Color(K) = 12 Then colors(K) = ColSet1(12)
-            If Color(K) = 13 Then colors(K) = ColSet1(13)
-            If Color(K) = 14 Then colors(K) = ColSet1(14)
-            If Color(K) = 15 Then colors(K) = ColSet1(15)
+            If ColorCode(K) < 1 Or ColorCode(K) > 14 Then ColorCode(K) = 5
+            If ColorCode(K) = 1 Then colors(K) = ColSet1(1)
+            If ColorCode(K) = 2 Then colors(K) = ColSet1(2)
+            If ColorCode(K) = 3 Then colors(K) = ColSet1(3)
+            If ColorCode(K) = 4 Then colors(K) = ColSet1(4)
+            If ColorCode(K) = 5 Then colors(K) = ColSet1(5)
+            If ColorCode(K) = 6 Then colors(K) = ColSet1(6)
+            If ColorCode(K) = 7 Then colors(K) = ColSet1(7)
+            If ColorCode(K) = 8 Then colors(K) = ColSet1(8)
+            If ColorCode(K) = 9 Then colors(K) = ColSet1(9)
+            If ColorCode(K) = 10 Then colors(K) = ColSet1(10)
+            If ColorCode(K) = 11 Then colors(K) = ColSet1(11)
+            If ColorCode(K) = 12 Then colors(K) = ColSet1(12)
+            If ColorCode(K) = 13 Then colors(K) = ColSet1(13)
+            If ColorCode(K) = 14 Then colors(K) = ColSet1(14)
+            If ColorCode(K) = 15 Then colors(K) = ColSet1(15)
         Next K
 
         Exit Sub
