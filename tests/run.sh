@@ -1,0 +1,22 @@
+#!/bin/bash
+# Builds the program, the stand-ins and the tests, then runs the tests under Mono (with Xvfb when there
+# is no display) and ends with a line "N passed, N failed".
+set -o pipefail
+cd "$(dirname "$0")/.."
+dotnet build tests/XplotterTests.vbproj -nologo -v:q || exit 1
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+export MONO_IOMAP=all
+log=$(mktemp)
+if [ -z "$DISPLAY" ]; then
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/XplotterTests.dll -parallel none -noshadow "$@" 2>&1 | tee "$log"
+else
+  mono "$runner" tests/bin/Debug/net48/XplotterTests.dll -parallel none -noshadow "$@" 2>&1 | tee "$log"
+fi
+status=$?
+summary=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$log" | tail -1)
+rm -f "$log"
+if [ -z "$summary" ]; then echo "0 passed, 1 failed"; exit 1; fi
+total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$summary"); errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$summary")
+failed=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$summary"); skipped=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$summary")
+echo "$((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
+[ "$status" -eq 0 ] && [ "$failed" -eq 0 ] && [ "$errors" -eq 0 ]
