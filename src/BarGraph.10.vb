@@ -134,7 +134,7 @@ Partial Class BarGraph
 		Bar1.Chart.Axes.Right.MinorTicks.Color = ᣢ
 		Bar1.Chart.Axes.Top.MinorTicks.Color = ᣢ
 		' Even when tick marks are on, the top axis labels stay hidden. Only the left and right
-		' axes get minor ticks, and ᙰᙂ switches them.
+		' axes get minor ticks, and Edit > Minor Ticks (MinorTicks1) switches them.
 		Select Case TickMarksToolStripMenuItem.Checked
 			Case True
 				Bar1.Chart.Axes.Right.Labels.Visible = True
@@ -148,8 +148,8 @@ Partial Class BarGraph
 				Bar1.Chart.Axes.Top.Ticks.Visible = True
 
 				Bar1.Chart.Axes.Bottom.MinorTicks.Visible = False
-				Bar1.Chart.Axes.Left.MinorTicks.Visible = ᙰᙂ
-				Bar1.Chart.Axes.Right.MinorTicks.Visible = ᙰᙂ
+				Bar1.Chart.Axes.Left.MinorTicks.Visible = MinorTicks1
+				Bar1.Chart.Axes.Right.MinorTicks.Visible = MinorTicks1
 
 				Bar1.Chart.Axes.Top.MinorTicks.Visible = False
 

@@ -12,13 +12,13 @@ Partial Public Class BarGraph
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Shared by axis labels, titles, axis lines and both kinds of ticks. It must be assigned
-    ''' before InitBar3 runs.
+    ''' Shared by axis labels, titles, axis lines and both kinds of ticks. InitBar3 takes it from
+    ''' the diagram colour (DefaultColor).
     ''' </summary>
     Private CurColor As System.Drawing.Color
     ''' <summary>
-    ''' False hides the grid on all four axes in InitBar3. True leaves the grids as they already
-    ''' are.
+    ''' False hides the grid on all four axes in InitBar3; True shows it on the bottom and left
+    ''' axes. InitBar3 takes it from the Show Grid item (ShowGrid).
     ''' </summary>
     Private GridLines As Boolean
     ''' <summary>
@@ -30,6 +30,11 @@ Partial Public Class BarGraph
     '
     ' Initialize the Bar Chart graph
     Sub InitBar3()
+
+        ' The axes take the diagram colour, the axis choice and the Show Grid choice of the window.
+        CurColor = System.Drawing.ColorTranslator.FromOle(CInt(DefaultColor))
+        Axes = ᝄᙂ
+        GridLines = ShowGrid
 
         '=========================================
         ' TeeChart V8.x stuff
@@ -257,8 +262,6 @@ Partial Public Class BarGraph
         'Are there any gridlines
         '=========================================
         Select Case GridLines
-            ' Only the False case changes anything. When GridLines is True, the grid visibility
-            ' already on each axis is kept as it is.
             Case False  ' No gridlines
                 Bar3.Chart.Axes.Bottom.Grid.Visible = False
                 Bar3.Chart.Axes.Left.Grid.Visible = False
@@ -266,6 +269,8 @@ Partial Public Class BarGraph
                 Bar3.Chart.Axes.Top.Grid.Visible = False
 
             Case True ' Gridlines
+                Bar3.Chart.Axes.Bottom.Grid.Visible = True
+                Bar3.Chart.Axes.Left.Grid.Visible = True
 
         End Select
 

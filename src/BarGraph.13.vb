@@ -8,7 +8,6 @@ Partial Public Class BarGraph
     Inherits System.Windows.Forms.Form
 
     Dim PointColor() As Color
-    Dim GraphType As String
     Dim NumberData As Long
     Dim ClassLabels() As String
     Dim RecNumber As Integer
@@ -388,6 +387,30 @@ ErrHandler:
         Exit Sub
     End Sub
 
+
+    ''' <summary>
+    ''' Shows the callout box for bar ValueIndex with its arrow at the pixel (XPos, YPos): the row
+    ''' number, the sample and its name, and the bar's value. The box shows only while Options >
+    ''' Data Information Display is on (DefaultA).
+    ''' </summary>
+    Sub CalloutLabel(ByVal ValueIndex As Integer, ByVal XPos As Integer, ByVal YPos As Integer)
+        On Error GoTo ErrHandler
+        If Not DefaultA Then Exit Sub
+        With CalloutExist
+            .Text = "Row: " & CStr(ValueIndex + 1) & vbCrLf & "Sample #: " & LvData(ValueIndex) & vbCrLf & _
+                "Name: " & LvLabel(ValueIndex) & vbCrLf & "Value: " & CStr(Bar1.YValues(ValueIndex))
+            .Left = XPos + 10
+            .Top = YPos - 40
+            .Callout.XPosition = XPos
+            .Callout.YPosition = YPos
+            .Callout.Visible = True
+            .Active = True
+        End With
+        TChart1.Refresh()
+        Exit Sub
+ErrHandler:
+        Cursor.Current = Cursors.Default
+    End Sub
 
     Sub CheckObject1(ByVal XPix, ByVal YPix)
 

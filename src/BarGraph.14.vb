@@ -9,6 +9,44 @@ Imports Steema.TeeChart.Tools
 Partial Public Class BarGraph
     Inherits System.Windows.Forms.Form
 
+    ' The drawings placed with the mouse: text and symbol boxes, lines and shapes, and the undo
+    ' list that records each one in the order it was made.
+    Dim MouseDownX As Integer
+    Dim MouseDownY As Integer
+    Dim SelectLoc As Boolean
+    Dim DrawingBox As Boolean
+    Dim DrawingFilledEllipse As Boolean
+    Dim UndoCount As Integer
+    Dim UndoList() As String
+    Dim TextCount As Integer
+    Dim SymbolCount As Integer
+    Dim TextTools() As RectangleTool
+    Dim TextColors() As Color
+    Dim TextFontNames() As String
+    Dim TextFontSizes() As Single
+    Dim TextBold() As Boolean
+    Dim TextItalic() As Boolean
+    Dim TextUnderline() As Boolean
+    Dim TextStrings() As String
+    Dim TextLeft() As Integer
+    Dim TextTop() As Integer
+    Dim TextXValues() As Double
+    Dim TextYValues() As Double
+    Dim TextVisible() As Boolean
+    Dim LineCount As Integer
+    Dim LineColor As Color = Color.Black
+    Dim LineWidth As Integer = 1
+    Dim LineDashStyle As System.Drawing.Drawing2D.DashStyle = System.Drawing.Drawing2D.DashStyle.Solid
+    Dim CurrentHatchStyle As System.Drawing.Drawing2D.HatchStyle
+    Dim LineTypes() As String
+    Dim LineHatchStyles() As System.Drawing.Drawing2D.HatchStyle
+    Dim LineColors() As Color
+    Dim LineDashStyles() As System.Drawing.Drawing2D.DashStyle
+    Dim LineStartX() As Integer
+    Dim LineStartY() As Integer
+    Dim LineStartXValues() As Double
+    Dim LineStartYValues() As Double
+
 #Region " Speed button procedures "
 
 #Region " Draw"
@@ -28,7 +66,7 @@ On Error GoTo err_
         ' Each mode appends one item. Its count is raised before the ReDim, so index 0 of every
         ' array stays unused and the newest item sits at the count. UndoList gets one entry per
         ' item, so undo can work back from UndoCount.
-        If DrawText Then
+        If MDText Then
             UndoCount += 1
             ' ReDim Preserve keeps the earlier entries and grows the upper bound to UndoCount.
             ReDim Preserve UndoList(UndoCount)
@@ -42,12 +80,12 @@ On Error GoTo err_
             TextTools(TextCount).AllowDrag = True
             TextTools(TextCount).AutoSize = True
             TextTools(TextCount).Shape.Transparent = True
-            TextTools(TextCount).Shape.Font.Color = CurrentFontColor
-            TextTools(TextCount).Shape.Font.Name = CurrentFontName
-            TextTools(TextCount).Shape.Font.Size = CurrentFontSize
-            TextTools(TextCount).Shape.Font.Bold = CurrentFontBold
-            TextTools(TextCount).Shape.Font.Italic = CurrentFontItalic
-            TextTools(TextCount).Shape.Font.Underline = CurrentFontUnderline
+            TextTools(TextCount).Shape.Font.Color = GlobFontColor
+            TextTools(TextCount).Shape.Font.Name = GlobFont
+            TextTools(TextCount).Shape.Font.Size = GlobFontSize
+            TextTools(TextCount).Shape.Font.Bold = GlobFontBold
+            TextTools(TextCount).Shape.Font.Italic = GlobFontItalic
+            TextTools(TextCount).Shape.Font.Underline = GlobFontUnderline
             ' CustomPosition lets the Left and Top set below place the label in pixels.
             TextTools(TextCount).Shape.CustomPosition = True
             TextTools(TextCount).Text = "Enter Text"
@@ -73,12 +111,12 @@ On Error GoTo err_
             ReDim Preserve TextVisible(TextCount)
             TextVisible(TextCount) = True
             TextStrings(TextCount) = "Enter Text"
-            TextColors(TextCount) = CurrentFontColor
-            TextFontNames(TextCount) = CurrentFontName
-            TextFontSizes(TextCount) = CurrentFontSize
-            TextBold(TextCount) = CurrentFontBold
-            TextItalic(TextCount) = CurrentFontItalic
-            TextUnderline(TextCount) = CurrentFontUnderline
+            TextColors(TextCount) = GlobFontColor
+            TextFontNames(TextCount) = GlobFont
+            TextFontSizes(TextCount) = GlobFontSize
+            TextBold(TextCount) = GlobFontBold
+            TextItalic(TextCount) = GlobFontItalic
+            TextUnderline(TextCount) = GlobFontUnderline
             TextLeft(TextCount) = TextTools(TextCount).Left
             TextTop(TextCount) = TextTools(TextCount).Top
             ' X is taken from the label's left edge, but Y from the click row, which is the
@@ -90,7 +128,7 @@ On Error GoTo err_
             UndoDrawToolStripMenuItem.Enabled = True
             UndoDrawToolStripMenuItem.Enabled = True
         End If
-        If SymbolMode Then
+        If FirstFontText Then
             UndoCount += 1
             ReDim Preserve UndoList(UndoCount)
             ' Symbols are logged as "UndoText" and share the text arrays. SymbolCount is counted
@@ -108,28 +146,28 @@ On Error GoTo err_
             TextTools(TextCount).AutoSize = False
             TextTools(TextCount).Shape.TextAlign = StringAlignment.Far
             TextTools(TextCount).Shape.Transparent = True
-            TextTools(TextCount).Shape.Font.Color = CurrentFontColor
-            TextTools(TextCount).Shape.Font.Name = CurrentFontName
-            TextTools(TextCount).Shape.Font.Size = CurrentFontSize
-            TextTools(TextCount).Shape.Font.Bold = CurrentFontBold
-            TextTools(TextCount).Shape.Font.Italic = CurrentFontItalic
-            TextTools(TextCount).Shape.Font.Underline = CurrentFontUnderline
+            TextTools(TextCount).Shape.Font.Color = GlobFontColor
+            TextTools(TextCount).Shape.Font.Name = GlobFont
+            TextTools(TextCount).Shape.Font.Size = GlobFontSize
+            TextTools(TextCount).Shape.Font.Bold = GlobFontBold
+            TextTools(TextCount).Shape.Font.Italic = GlobFontItalic
+            TextTools(TextCount).Shape.Font.Underline = GlobFontUnderline
             TextTools(TextCount).Shape.CustomPosition = True
             TextTools(TextCount).Shape.TextFormat = Steema.TeeChart.Drawing.TextFormat.Normal
-            TextTools(TextCount).Text = SymbolType
+            TextTools(TextCount).Text = Module1.SymbolType
             TextTools(TextCount).EndEdit()
             ' The chart's drawing font is switched to the current font in pixels, so TextWidth
             ' measures the symbol as it will be drawn. SetChartFonts is called at the end because
             ' this font was changed here.
-            Bar1.Chart.Graphics3D.Font.Name = CurrentFontName
-            Bar1.Chart.Graphics3D.Font.Size = CurrentFontSize
-            Bar1.Chart.Graphics3D.Font.Italic = CurrentFontItalic
-            Bar1.Chart.Graphics3D.Font.Bold = CurrentFontBold
-            Bar1.Chart.Graphics3D.Font.Underline = CurrentFontUnderline
-            Bar1.Chart.Graphics3D.Font.Color = CurrentFontColor
+            Bar1.Chart.Graphics3D.Font.Name = GlobFont
+            Bar1.Chart.Graphics3D.Font.Size = GlobFontSize
+            Bar1.Chart.Graphics3D.Font.Italic = GlobFontItalic
+            Bar1.Chart.Graphics3D.Font.Bold = GlobFontBold
+            Bar1.Chart.Graphics3D.Font.Underline = GlobFontUnderline
+            Bar1.Chart.Graphics3D.Font.Color = GlobFontColor
             Bar1.Chart.Graphics3D.Font.Unit = GraphicsUnit.Pixel
             TextTools(TextCount).Height = TextTools(TextCount).Shape.Font.DrawingFont.Height
-            TextTools(TextCount).Width = Bar1.Chart.Graphics3D.TextWidth(SymbolType)
+            TextTools(TextCount).Width = Bar1.Chart.Graphics3D.TextWidth(Module1.SymbolType)
             ' The symbol is centred on the click. A 30-pixel-wide symbol clicked at x = 200 gets
             ' Left = 185.
             TextTools(TextCount).Left = e.X - TextTools(TextCount).Width / 2
@@ -150,12 +188,12 @@ On Error GoTo err_
             ReDim Preserve TextYValues(TextCount)
             ReDim Preserve TextVisible(TextCount)
             TextVisible(TextCount) = True
-            TextColors(TextCount) = CurrentFontColor
-            TextFontNames(TextCount) = CurrentFontName
-            TextFontSizes(TextCount) = CurrentFontSize
-            TextBold(TextCount) = CurrentFontBold
-            TextItalic(TextCount) = CurrentFontItalic
-            TextUnderline(TextCount) = CurrentFontUnderline
+            TextColors(TextCount) = GlobFontColor
+            TextFontNames(TextCount) = GlobFont
+            TextFontSizes(TextCount) = GlobFontSize
+            TextBold(TextCount) = GlobFontBold
+            TextItalic(TextCount) = GlobFontItalic
+            TextUnderline(TextCount) = GlobFontUnderline
             TextLeft(TextCount) = TextTools(TextCount).Left
             TextTop(TextCount) = TextTools(TextCount).Top
             TextXValues(TextCount) = Bar1.XScreenToValue(TextLeft(TextCount))
@@ -167,11 +205,11 @@ On Error GoTo err_
         End If
         ' Text and symbol modes end after one click. The line and shape flags stay set, so every
         ' click in those modes starts a new item.
-        SymbolMode = False
-        DrawText = False
+        FirstFontText = False
+        MDText = False
         ' Only the start point is stored here, in pixels and in axis values. If more than one
         ' shape flag is set, one click records one item per flag.
-        If DrawLines = True Then
+        If MDLine = True Then
             UndoCount += 1
             ReDim Preserve UndoList(UndoCount)
             UndoList(UndoCount) = "UndoLine"
@@ -234,7 +272,7 @@ On Error GoTo err_
             ReDim Preserve LineStartYValues(LineCount)
             LineStartYValues(LineCount) = Bar1.YScreenToValue(e.Y)
         End If
-        If DrawBox Then
+        If MDBox Then
             DrawLine1.Pen.Width = LineWidth
             DrawLine1.Pen.Style = LineDashStyle
             DrawLine1.Pen.Color = LineColor
@@ -262,7 +300,7 @@ On Error GoTo err_
             ReDim Preserve LineStartYValues(LineCount)
             LineStartYValues(LineCount) = Bar1.YScreenToValue(e.Y)
         End If
-        If DrawingEllipse Then
+        If MDEllipse Then
             DrawLine1.Pen.Width = LineWidth
             DrawLine1.Pen.Style = LineDashStyle
             DrawLine1.Pen.Color = LineColor

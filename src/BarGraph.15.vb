@@ -70,6 +70,13 @@ LabelError:
 
     End Sub
 
+    ''' <summary>
+    ''' Points the callout box at bar Valuex of the series clicked.
+    ''' </summary>
+    Sub AnnotPointer(ByVal Valuex As Integer, ByVal Seriesindex As Integer, ByVal i As Integer)
+        CalloutLabel(Valuex, TChart1.Series(Seriesindex).CalcXPos(Valuex), TChart1.Series(Seriesindex).CalcYPos(Valuex))
+    End Sub
+
     Private Sub DrawLine2_Select(ByVal sender As Steema.TeeChart.Tools.DrawLine) Handles DrawLine2.Select
 
     End Sub
@@ -446,18 +453,19 @@ LabelError:
         ' This turns pixels back into centimetres at 2.54 cm per inch: 960 pixels at 96 dpi is 10
         ' inches, or 25.4 cm. GetPapsize5 must run first so Dpix and Dpiy hold the screen
         ' resolution.
-        Xplotsize = Xpagesize / Dpix * 2.54
-        Yplotsize = Ypagesize / Dpiy * 2.54
+        Xplotsize = TChart1.Width / Dpix * 2.54
+        Yplotsize = TChart1.Height / Dpiy * 2.54
 
         ResizePlot1.ShowDialog()
 
         If Cancel1 = -1 Then  'Cancel button was hit
             Cancel1 = 0   ' reset variable
         Else
-            Autosizemap = Autosizemap1
+            bAutoSize = Autosizemap1
             ' Called again to turn the centimetre sizes chosen in the dialog back into pixels
             ' before resizing.
             GetPapsize5()
+            TWidth = Xpagesize : THeight = Ypagesize
             ResizePlots1()
 
             ' This repeats the scrollbar layout of TChart1_SizeChanged, so keep the two in step.

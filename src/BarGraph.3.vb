@@ -16,7 +16,7 @@ Partial Public Class BarGraph
     Private Y2Line As Boolean
     Private PointsOn As Boolean
     Private LinesOn As Boolean
-    Private LineVisible As Boolean
+    Private LineVisible() As Boolean
     Private Zoom1 As Boolean
     Private Zoom2 As Boolean
     Private Label10 As String
@@ -190,7 +190,6 @@ Err100:
         Virtual1 = False
         CtrlKey = False
         ExtraTools = False
-        LineVisible = False
         CtrlKey = False
         Zoom1 = False
         Zoom2 = False
@@ -199,6 +198,7 @@ Err100:
         Y1Line = False
         Poly14 = False
         LineOn = False
+        MDText = False : FirstFontText = False : MDLine = False : MDBox = False : MDEllipse = False
         DrawLine1.EnableDraw = False
     End Sub
 

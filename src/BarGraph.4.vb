@@ -3,6 +3,20 @@ Imports Steema.TeeChart.Styles
 Partial Public Class BarGraph
     Inherits Form
 
+    ' The rows PlotMultiBar draws, handed on by GetGraphCoords: one value per bar column and one
+    ' label per row, and the fixed value range used when automatic scaling is off.
+    Dim NumPoints As Long
+    Dim BarValues1() As Double
+    Dim BarValues2() As Double
+    Dim BarValues3() As Double
+    Dim BarLabels() As String
+    Dim YAxisMin As Single
+    Dim YAxisMax As Single
+    Dim XMaxValue As Single
+    Dim XMinValue As Single
+    Dim YMaxValue As Single
+    Dim YMinValue As Single
+
     Public Sub PlotMultiBar()
         Dim gr As Boolean
         Dim i As Long
@@ -71,7 +85,7 @@ Partial Public Class BarGraph
 
         ' YAxisMin and YAxisMax apply to both vertical axes of every series. On a log axis a
         ' minimum of zero or below cannot be placed on the scale.
-        If Not AutoScale Then
+        If Not hh Then
             Bar1.Chart.Axes.Right.AutomaticMaximum = False
             Bar1.Chart.Axes.Bottom.AutomaticMaximum = False
             Bar1.Chart.Axes.Left.AutomaticMaximum = False
@@ -129,7 +143,7 @@ Partial Public Class BarGraph
             Bar3.Chart.Axes.Right.Minimum = YAxisMin
             Bar3.GetVertAxis.SetMinMax(YAxisMin, YAxisMax)
             '************************
-        ElseIf AutoScale Then
+        ElseIf hh Then
             Bar1.Chart.Axes.Bottom.AutomaticMaximum = True
             Bar1.Chart.Axes.Right.AutomaticMaximum = True
             Bar1.Chart.Axes.Left.AutomaticMaximum = True
@@ -335,7 +349,7 @@ Partial Public Class BarGraph
             Bar1.Add(33, 33, "", Color.Transparent)
         End If
 
-        If AutoScale Then
+        If hh Then
             If gr = True Then
                 ''''''''''''''''''''''''''''''''''''''''''''''
                 XMaxValue = Bar1.Chart.Axes.Bottom.MaxXValue()

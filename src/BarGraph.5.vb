@@ -180,36 +180,36 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
     Private Sub UndoDraw()
         On Error GoTo UndoErr
 
-        If UndoOption(Index) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
+        If UndoList(UndoCount) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
 
-            If CurrentLine > DrawLine1.Lines.Count Then CurrentLine = DrawLine1.Lines.Count
+            If LineCount > DrawLine1.Lines.Count Then LineCount = DrawLine1.Lines.Count
 
-            ' The clamp above keeps this index within the list. If CurrentLine is 0 while lines
+            ' The clamp above keeps this index within the list. If LineCount is 0 while lines
             ' exist, the index is -1 and the error handler ends the sub with nothing removed.
-            DrawLine1.Selected = DrawLine1.Lines(CurrentLine - 1)
+            DrawLine1.Selected = DrawLine1.Lines(LineCount - 1)
 
             DrawLine1.DeleteSelected()
 
-            CurrentLine = CurrentLine - 1
+            LineCount = LineCount - 1
 
             LastUndoLine = "UndoLine"
 
-            ' After one removal both undo controls are disabled and Index returns to 0, so each
+            ' After one removal both undo controls are disabled and UndoCount returns to 0, so each
             ' enabling allows one undo step.
             Me.ToolStripButton2.Enabled = False
             Me.UndoDrawToolStripMenuItem.Enabled = False
-            Index = 0
+            UndoCount = 0
             TChart1.Refresh()
-        ElseIf UndoOption(Index) = "UndoText" And CurrentEllipse > 0 Then
+        ElseIf UndoList(UndoCount) = "UndoText" And TextCount > 0 Then
 
             ' EndEdit runs before the tool is deactivated and disposed, in that order.
-            CType(TeeExtras(CurrentEllipse), Steema.TeeChart.Tools.Annotation).EndEdit()
+            CType(TextTools(TextCount), Steema.TeeChart.Tools.Annotation).EndEdit()
 
-            TeeExtras(CurrentEllipse).Active = False
+            TextTools(TextCount).Active = False
 
-            TeeExtras(CurrentEllipse).Dispose()
+            TextTools(TextCount).Dispose()
 
-            CurrentEllipse = CurrentEllipse - 1
+            TextCount = TextCount - 1
 
             LastUndoLine = "UndoText"
 
@@ -217,11 +217,11 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
 
             Me.UndoDrawToolStripMenuItem.Enabled = False
 
-            Index = 0
+            UndoCount = 0
 
             TChart1.Refresh()
 
-        ElseIf CurrentEllipse = 0 And CurrentLine = 0 Then
+        ElseIf TextCount = 0 And LineCount = 0 Then
             Me.ToolStripButton2.Enabled = False
             Me.UndoDrawToolStripMenuItem.Enabled = False
 
@@ -230,6 +230,13 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
 
 ' Every error lands here and leaves silently, with no message and no further state change.
 UndoErr:
+    End Sub
+
+    ''' <summary>
+    ''' Edit > Delete All does the same as the Delete All button.
+    ''' </summary>
+    Private Sub DeleteAll()
+        EraseAllDraw()
     End Sub
 
     Private Sub EraseAllDraw()
@@ -252,16 +259,16 @@ UndoErr:
         End If
 
         Dim i1 As Integer
-        ' TeeExtras is used from index 1 to CurrentEllipse; index 0 is not touched.
-        For i1 = 1 To CurrentEllipse
+        ' TextTools is used from index 1 to TextCount; index 0 is not touched.
+        For i1 = 1 To TextCount
 
-            CType(TeeExtras(i1), Steema.TeeChart.Tools.Annotation).EndEdit()
+            CType(TextTools(i1), Steema.TeeChart.Tools.Annotation).EndEdit()
 
-            TeeExtras(i1).Active = False
+            TextTools(i1).Active = False
 
-            TeeExtras(i1).Dispose()
+            TextTools(i1).Dispose()
 
-            TeeExtras(i1).Invalidate()
+            TextTools(i1).Invalidate()
 
         Next i1
 
@@ -319,9 +326,9 @@ UndoErr:
         NumberShapes = 0
         IndexLabel = 0
         CurrentShape = 0
-        CurrentEllipse = 0
+        TextCount = 0
         EndYDiff = 0
-        CurrentLine = 0
+        LineCount = 0
         counterZ = 0
         counterY = 0
         counterX = 0
@@ -350,7 +357,7 @@ UndoErr:
     Public Sub ChangeFonts()
         On Error GoTo ErrorCancel
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         ' A value of -1 is read as a cancelled dialog. It is set back to 0 so the next dialog does
         ' not see a stale cancel.
         If CancelSelect = -1 Then
@@ -389,7 +396,7 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
         If SelSymbol = "" Then
             Exit Sub
         End If
-        SymbolType = SelSymbol
+        Module1.SymbolType = SelSymbol
 Error1:
         Exit Sub
 ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -401,6 +408,8 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
 
     Public Sub GetGraphCoords()
         On Error GoTo ErrorCancel
+        ' The rows the reader left: Num rows, at indexes 1 to Num.
+        XValZ = CLng(Num)
         ReDim Preserve XVal(XValZ)
         Dim p1 As Short
         p1 = 0
@@ -561,6 +570,38 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
             End Select
         Next xz
 
+        ' Hands the rows on to the bar series, from index 0: PlotBar draws ᣃ with the labels ᡦ and
+        ' colours ᡀ, PlotMultiBar draws one value per bar column with BarLabels, and the Find box
+        ' and the legend read NumberData, PointColor and ClassLabels (one legend row per bar, or
+        ' per series when there are several bars to a row). PointsIn is the points count the
+        ' window shows.
+        ᡝ = XValZ
+        NumPoints = XValZ
+        NumberData = XValZ
+        PointsIn = XValZ
+        YAxisMin = gv
+        YAxisMax = gw
+        ReDim ᣃ(XValZ), ᡦ(XValZ), ᡀ(XValZ), PointColor(XValZ)
+        ReDim BarValues1(XValZ), BarValues2(XValZ), BarValues3(XValZ), BarLabels(XValZ)
+        For xz = 0 To XValZ - 1
+            ᣃ(xz) = YArray(xz)
+            ᡦ(xz) = LvLabel(xz)
+            ᡀ(xz) = LastColor(xz)
+            PointColor(xz) = LastColor(xz)
+            BarValues1(xz) = YArray(xz)
+            BarValues2(xz) = YArray1(xz)
+            BarValues3(xz) = YArray2(xz)
+            BarLabels(xz) = LvLabel(xz)
+        Next xz
+        If MultiBar1 = True Then
+            StringXLabel = Bar1.Title
+            StringYLabel1 = Bar2.Title
+            StringYLabel2 = Bar3.Title
+            ClassLabels = New String() {Bar1.Title, Bar2.Title, Bar3.Title}
+        Else
+            ClassLabels = ᡦ
+        End If
+
         Exit Sub
 ' Any error leaves the arrays partly filled up to the failing row and resets the cursor.
 ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -569,12 +610,12 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
 
     Public Sub Color1()
         On Error GoTo ErrorCancel
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
         End If
-        GlobFontColorB = ColorDialog1.Color
+        LineColor = ColorDialog1.Color
 
 Error1:
         Exit Sub
@@ -599,7 +640,7 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
     Public Sub InsertText1()
         On Error GoTo ErrorCancel
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
 
@@ -653,7 +694,7 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
         ' The colour picker is hidden here, so the axis title colour is copied from the diagram
         ' colour rather than from the dialog.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -679,7 +720,7 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
     Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         On Error GoTo ErrorCancel
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -726,7 +767,7 @@ ErrorCancel: System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.
 
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo ErrorCancel
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub

@@ -45,7 +45,7 @@ Partial Public Class BarGraph
     ''' </summary>
     Private Sub SetTitleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetTitleToolStripMenuItem.Click
         On Error GoTo L0
-        Module1.Title11 = TitleText
+        Module1.Title11 = ᣂ
         My.Forms.SetTitle.ShowDialog()
         ' The dialog signals cancel with CancelSelect = -1. It is reset to 0 before leaving so the
         ' next dialog that uses the flag does not read a stale cancel.
@@ -72,6 +72,7 @@ Partial Public Class BarGraph
         TitleFontStrikeOut = FontDialog1.Font.Strikeout
         TitleFontColor = FontDialog1.Color
         TitleText = Module1.Title11
+        ᣂ = TitleText
         TChart1.Chart.Header.Visible = True
         TChart1.Chart.Header.Font.Name = Module1.TitleFont1
         ' CInt rounds half to even, so a 10.5 pt font becomes 10 and an 11.5 pt font becomes 12.
@@ -107,9 +108,10 @@ L0:
 
     Private Sub BordersToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BordersToolStripMenuItem.Click
         My.Forms.Borders1.ShowDialog()
-        ' The new style is read from Module1 after the modal dialog closes. InitBar1 then runs
-        ' before GetGraphType, the same order the other settings handlers use.
-        BorderStyle3 = Module1.Borderstyle1
+        ' The new style is read from Module1 after the modal dialog closes: 1 draws the bottom and
+        ' left axes, 2 adds the right and 3 all four. InitBar1 then runs before GetGraphType, the
+        ' same order the other settings handlers use.
+        ᝄᙂ = Module1.Borderstyle1
         InitBar1()
         GetGraphType()
     End Sub
@@ -195,7 +197,7 @@ L0:
         ' The symbol settings are read back from Module1 after the modal dialog closes, and the
         ' chart is then rebuilt with them.
         SymbSolid = Module1.SymbolSolid
-        SymbSize = Module1.SymbSize1
+        hs = Module1.SymbSize1
         InitBar1()
         GetGraphType()
     End Sub

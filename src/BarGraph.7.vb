@@ -36,7 +36,7 @@ Partial Public Class BarGraph
     'chart dimensions variables
     Dim TWidth As Single
     Dim THeight As Single
-    Dim bAutoSize As Boolean
+    Dim bAutoSize As Boolean = True
 
     Dim ObjectHandles() As Steema.TeeChart.Tools.RectangleTool
     Dim ObjectHandlesR() As Steema.TeeChart.Tools.RectangleTool

@@ -24,7 +24,7 @@ Partial Public Class BarGraph
     Dim ᣀ As String
     Dim ᣚ As Single
     Dim ᣙ As Color
-    Dim ᣡ() As String
+    Dim ᣡ(4) As String
     Dim ᣢ As Color
     Dim ᣣ As Color
     Dim ᣤ As Boolean
@@ -70,6 +70,10 @@ Partial Public Class BarGraph
         ᝎᙂ(0) = New Steema.TeeChart.Tools.RectangleTool(Me.TChart1.Chart)
         ᝎᙂ(0).Active = False
         Me.Annotation1.Active = False
+        Hover = New Steema.TeeChart.Tools.Annotation(Me.TChart1.Chart)
+        Hover.Active = False
+        AxesAnnotation = New Steema.TeeChart.Tools.Annotation(Me.TChart1.Chart)
+        AxesAnnotation.Active = False
 
         ' Only index 1 holds a tool. im(0) stays Nothing.
         ReDim im(1)
@@ -135,7 +139,7 @@ Partial Public Class BarGraph
                 Me.Bar2.Marks.Style = Steema.TeeChart.Styles.MarksStyles.Label
                 Me.Bar3.Marks.Style = Steema.TeeChart.Styles.MarksStyles.Label
             Else
-                Me.Bar1.Marks.Series.Title = ColTitle(XCol)
+                Me.Bar1.Marks.Series.Title = ColTitle(Module1.XCol)
                 Me.Bar2.Marks.Series.Title = ColTitle(YCol)
                 Me.Bar3.Marks.Series.Title = ColTitle(ZCol)
                 Me.Bar1.Marks.Style = Steema.TeeChart.Styles.MarksStyles.Legend
@@ -550,6 +554,14 @@ errhand:
 
 errhand:
         Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Re-reads the graph type and draws the chart again with the current settings; every
+    ''' option of the window ends with it.
+    ''' </summary>
+    Public Sub GetGraphType()
+        GetPlotType()
     End Sub
 
     ''' <summary>

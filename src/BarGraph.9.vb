@@ -7,7 +7,6 @@ Partial Public Class BarGraph
     Dim SymbolColors() As Color
     Dim ChartStyle As String
     Dim DataLen As Long
-    Dim XVal() As Double
     Dim YVal() As Double
     Dim FontColor As Color
     Dim LU As Single

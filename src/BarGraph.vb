@@ -250,8 +250,6 @@ Partial Public Class BarGraph
     ''' throws at run time.
     ''' </summary>
     Private font1 As Font
-    Private font2 As Font
-    Private color1 As Color
     Private color2 As Color
     Private text7 As String
     Private flag20 As Boolean
@@ -468,7 +466,7 @@ Partial Public Class BarGraph
     Private rectangleTools1() As Steema.TeeChart.Tools.RectangleTool
     Private rectangleTools2() As Steema.TeeChart.Tools.RectangleTool
     Private rectangleTools3() As Steema.TeeChart.Tools.RectangleTool
-    Private annotationTool As Steema.TeeChart.Tools.Annotation
+    Private annotationTool() As Steema.TeeChart.Tools.Annotation
     Private annotationCallout As Steema.TeeChart.Tools.AnnotationCallout
 
     ''' <summary>

@@ -129,6 +129,8 @@ ErrHandler:
             Y03(Znode) = myContent(3)
         Loop
         nR17 = Znode
+        ' PlotTemplate draws segment k from (X1, Y1) to (X02, Y03) of line k, in the draw colour.
+        NumCorners = nR17 : CornerX = X1 : CornerLogX = X02 : CornerY = Y1 : CornerLogY = Y03 : ColorChanged = FontColor
         MyStreamReader.Close()
         MyFileStream.Close()
         PlotTemplate()
@@ -144,7 +146,7 @@ ERR3:
 
     End Sub
 
-    Private Sub SymbolLegendToolStripMenuItem_Click(sender As Object, e As System.EventArgs)
+    Private Sub SymbolLegendToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles SymbolLegendToolStripMenuItem.Click
 
         On Error GoTo ERR4
         SymbLeg1.Show()
@@ -203,7 +205,7 @@ ERR4:
 
     End Sub
 
-    Private Sub CurveFitToolStripMenuItem_Click(sender As Object, e As System.EventArgs)
+    Private Sub CurveFitToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles CurveFitToolStripMenuItem.Click
         CurveFit.ShowDialog()
         ' Cancel1 = -1 signals that the dialog was cancelled. It is reset to 0 so the next opening
         ' starts clean.
@@ -214,7 +216,20 @@ ERR4:
         End If
 
     End Sub
+    ''' <summary>
+    ''' Fits the plotted points (X, Y) with a polynomial of the degree chosen in CurveFit (MDEG);
+    ''' CurveFit1 computes the fit and draws it as a line.
+    ''' </summary>
     Public Sub CurveFit2()
+        Dim I3 As Integer
+        Lx = NData
+        ReDim Xcurv1(Lx), Ycurv1(Lx), Start1(Lx), Tit(Lx), COLORD(Lx), Dmax1(Lx), ObjNum1(Lx)
+        For I3 = 0 To Lx - 1
+            Xcurv1(I3) = xV1(I3) : Ycurv1(I3) = ZVal1(I3)
+            Start1(I3) = ZVal2(I3) : Tit(I3) = Sample1(I3) : COLORD(I3) = RGBVal1(I3) : ObjNum1(I3) = Name1(I3)
+        Next I3
+        CurveColor1 = FontColor
+        CurveFit1()
     End Sub
     Public Sub CurveFit1()
         Dim Line1 As Steema.TeeChart.Tools.DrawLineItem()
@@ -235,7 +250,8 @@ ERR4:
             SX1(I3) = Xcurv1(I3)
             SY1(I3) = Ycurv1(I3)
         Next I3
-        Call LSQFIT2(Lx, SX1, SY1, MDEG, SDEV, COEF)
+        ' MDEG goes by value: LSQFIT2 uses its argument as a loop counter and would return it raised.
+        Call LSQFIT2(Lx, SX1, SY1, (MDEG), SDEV, COEF)
         ' COEF is 1-based with COEF(1) as the constant term. For example, MDEG = 2 with COEF = 1,
         ' 2, 3 at x = 2 gives 1 + 4 + 12 = 17. Degrees other than 1 to 4 leave SY1 holding the raw
         ' Y values copied above.
@@ -381,7 +397,7 @@ ERR6:
 
     End Sub
 
-    Private Sub ResizePlotToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ResizePlotToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ResizePlotToolStripMenuItem.Click
         On Error GoTo ERR7
         ResizePlot1.ShowDialog()
         ' Same cancel convention as the curve fit dialog: -1 means cancelled, and it is reset to
@@ -389,6 +405,7 @@ ERR6:
         If Cancel1 = -1 Then
             Cancel1 = 0
         Else
+            Automapsize1 = Autosizemap1 : GetPapsize5()
             ResizePlots1()
         End If
         Exit Sub
@@ -405,12 +422,12 @@ ERR7:
         ' PlotTitle.
         If Me.WindowState = FormWindowState.Normal Then
             TChart1.Dock = DockStyle.None
-            If BautoSize Then
+            If Automapsize1 Then
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
-                TChart1.Height = MaxY
-                TChart1.Width = MaxX
+                TChart1.Height = YPapSize5
+                TChart1.Width = XPapSize5
             End If
             Dim location = New Point
             ' Centres the chart across the form. A form 800 wide with a chart 600 wide gives X =
@@ -451,12 +468,12 @@ ERR7:
         If WindowState = FormWindowState.Maximized Then
 
             TChart1.Dock = DockStyle.None
-            If BautoSize Then
+            If Automapsize1 Then
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
-                TChart1.Height = MaxY
-                TChart1.Width = MaxX
+                TChart1.Height = YPapSize5
+                TChart1.Width = XPapSize5
             End If
             Dim location = New Point
             location.X = ((Me.Width / 2) - (TChart1.Width / 2))

@@ -50,4 +50,8 @@ Partial Class BubbleGraph1
     Friend WithEvents DrawLine4 As Steema.TeeChart.Tools.DrawLine
     Friend WithEvents DrawLine5 As Steema.TeeChart.Tools.DrawLine
     Friend WithEvents DrawLine6 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents Label31 As Steema.TeeChart.Tools.Annotation
+    Friend WithEvents CurveFitToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ResizePlotToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SymbolLegendToolStripMenuItem As ToolStripMenuItem
 End Class

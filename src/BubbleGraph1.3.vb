@@ -247,6 +247,7 @@ cancelb1:
         gallflag1 = False
         Openflag = False
         ReCaluflag = False
+        DrawLineEnabled = False : DrawBoxEnabled = False : DrawEllipseEnabled = False : DrawTextEnabled = False : DrawSymbolEnabled = False
         DrawLine1.EnableDraw = False
     End Sub
     Sub GetColors()

@@ -153,7 +153,8 @@ LocalError:
             .Active = True
             .EnableSelect = False
             .Lines.Clear()
-            For I = 0 To CInt(NoItems - 1)
+            ' NoItems points give NoItems - 1 segments; the last point starts none.
+            For I = 0 To CInt(NoItems - 2)
                 id = id + 1
                 ' LineItem starts at index 1 because id is raised before use; element 0 is never
                 ' set.
@@ -249,6 +250,7 @@ LocalError:
     Public Sub LineDraw1()
         UnDoStatus()
         EnableDrawAll = True : ManualScaleChange = True
+        DrawLineEnabled = True : PickObjColor1 = FontColor : PickObjSize1 = 1
         DrawLine1.Active = True
         DrawLine1.Pen.Color = FontColor
         DrawLine1.Pen.Width = 1
@@ -256,35 +258,35 @@ LocalError:
         DrawLine1.EnableDraw = True
     End Sub
     ''' <summary>
-    ''' Removes only the kind of item recorded at ActionText(UndoOrder): the newest DrawLine1 line
+    ''' Removes only the kind of item recorded at UndoString(UndoCount): the newest DrawLine1 line
     ''' or the newest text annotation.
     ''' </summary>
     Private Sub UndoDraw()
         On Error GoTo localerror
-        If CBool(ActionText(CInt(UndoOrder)) = "UndoLine") And CBool(DrawLine1.Lines.Count > 0) Then
-            ' Clamping ItemNo2 to the current line count means the last existing line is removed
+        If CBool(UndoString(UndoCount) = "UndoLine") And CBool(DrawLine1.Lines.Count > 0) Then
+            ' Clamping DrawLine1Count to the current line count means the last existing line is removed
             ' even if the count ran ahead.
-            If CBool(ItemNo2 > DrawLine1.Lines.Count) Then ItemNo2 = DrawLine1.Lines.Count
-            DrawLine1.Selected = DrawLine1.Lines(ItemNo2 - 1)
+            If CBool(DrawLine1Count > DrawLine1.Lines.Count) Then DrawLine1Count = DrawLine1.Lines.Count
+            DrawLine1.Selected = DrawLine1.Lines(DrawLine1Count - 1)
             DrawLine1.DeleteSelected()
-            ItemNo2 = ItemNo2 - 1
+            DrawLine1Count = DrawLine1Count - 1
             Undofunction = "UndoLine"
-            ' Undo is one step deep: after one undo the controls are disabled and UndoOrder goes
+            ' Undo is one step deep: after one undo the controls are disabled and UndoCount goes
             ' back to 0.
             ToolStripButton2.Enabled = False : UndoDrawToolStripMenuItem.Enabled = False
-            UndoOrder = 0
+            UndoCount = 0
             TChart1.Refresh()
-        ElseIf CBool(ActionText(CInt(UndoOrder)) = "UndoText") And CBool(ItemNo3 > 0) Then
-            ' RectA is numbered from 1 and ItemNo3 is the newest annotation. Editing is ended
+        ElseIf CBool(UndoString(UndoCount) = "UndoText") And CBool(DrawText1Count > 0) Then
+            ' DrawText1 is numbered from 1 and DrawText1Count is the newest annotation. Editing is ended
             ' before the tool is deactivated and disposed.
-            CType(RectA(CInt(ItemNo3)), Steema.TeeChart.Tools.Annotation).EndEdit()
-            RectA(CInt(ItemNo3)).Active = False
-            RectA(CInt(ItemNo3)).Dispose()
-            ItemNo3 = ItemNo3 - 1
+            CType(DrawText1(CInt(DrawText1Count)), Steema.TeeChart.Tools.Annotation).EndEdit()
+            DrawText1(CInt(DrawText1Count)).Active = False
+            DrawText1(CInt(DrawText1Count)).Dispose()
+            DrawText1Count = DrawText1Count - 1
             Undofunction = "UndoText"
             ToolStripButton2.Enabled = False : UndoDrawToolStripMenuItem.Enabled = False
-            UndoOrder = 0 : TChart1.Refresh()      'reset counting UndoOrders
-        ElseIf CBool(ItemNo3 = 0) And CBool(ItemNo2 = 0) Then
+            UndoCount = 0 : TChart1.Refresh()      'reset counting undo entries
+        ElseIf CBool(DrawText1Count = 0) And CBool(DrawLine1Count = 0) Then
             ToolStripButton2.Enabled = False : UndoDrawToolStripMenuItem.Enabled = False
         End If
 localError:
@@ -299,9 +301,9 @@ localError:
         Dim MessageTemp = System.Windows.Forms.MessageBox.Show(Tmp, Message, _
                           System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question)
         If CBool(MessageTemp = System.Windows.Forms.DialogResult.No) Then Exit Sub
-        For X = 1 To ItemNo3
-            CType(RectA(CInt(X)), Steema.TeeChart.Tools.Annotation).EndEdit() : RectA(CInt(X)).Active = False
-            RectA(CInt(X)).Dispose() : RectA(CInt(X)).Invalidate() : Next X
+        For X = 1 To DrawText1Count
+            CType(DrawText1(CInt(X)), Steema.TeeChart.Tools.Annotation).EndEdit() : DrawText1(CInt(X)).Active = False
+            DrawText1(CInt(X)).Dispose() : DrawText1(CInt(X)).Invalidate() : Next X
         ' Lines are removed from the end so the indices still to be visited stay valid.
         For X = DrawLine1.Lines.Count - 1 To 0 Step -1 : Dim z As Integer = X
             DrawLine1.Selected = DrawLine1.Lines(CInt(z)) : DrawLine1.DeleteSelected() : Next X
@@ -316,14 +318,15 @@ localError:
         DrawPrior = False : Undrawn = False : EndDrag = False : EnableDrawAll = False
         UndoActivated = False : Undone = False : ManualScaleChange = False : PenDraw = False
         RedoneLine = False : SymbolScaleChange = False : SymbolTextOn = False
-        UndoCountL = 0 : UndoCountT = 0 : RedoCount = 0 : UndoCount = 0 : ItemNo3 = 0
-        DYtopTmp = 0 : ItemNo2 = 0 : ScaleModeChange = 0 : ItemNo = 0 : SetScaleChange = 0
+        UndoCountL = 0 : UndoCountT = 0 : RedoCount = 0 : UndoCount = 0 : DrawText1Count = 0
+        DYtopTmp = 0 : DrawLine1Count = 0 : ScaleModeChange = 0 : ItemNo = 0 : SetScaleChange = 0
         ShowLog = False : LogAtLimit = False : StartLogMode = False
         DrawLine1.EnableDraw = False : Maxder = 0
     End Sub
     Public Sub Ellipse1()
         UnDoStatus()
         EnableDrawEllipse = True : EllipseScaleChange = True
+        DrawEllipseEnabled = True : PickObjColor1 = FontColor : PickObjSize1 = 1
         TChart1.Aspect.View3D = False
         DrawLine1.Active = True
         DrawLine1.Pen.Color = FontColor
@@ -350,10 +353,10 @@ LocalError:
         ' As in ChangeFonts, the reset and Exit Sub both belong to the If, so Cancel1 is cleared
         ' only on a cancelled dialog.
         If Cancel1 = -1 Then Cancel1 = 0 : Exit Sub
-        UnDoStatus() : SymbolTextOn = True : SymbolScaleChange = True
-        ChangeFont = NewSymbolFont.Name : ChangeSize = CSng(NewSymbolFont.Size)
-        ChangeBold = NewSymbolFont.Bold : ChangeItalic = NewSymbolFont.Italic
-        ChangeUnderline = NewSymbolFont.Underline : FontTextColor = NewSymbolColor
+        UnDoStatus() : DrawSymbolEnabled = True : SymbolScaleChange = True
+        TextPickObjFontName = NewSymbolFont.Name : TextPickObjFontSize = CSng(NewSymbolFont.Size)
+        TextPickObjFontBold = NewSymbolFont.Bold : TextPickObjFontItalic = NewSymbolFont.Italic
+        TextPickObjFontUnderline = NewSymbolFont.Underline : TextPickObjColor = NewSymbolColor
         ' With no symbol chosen, the font settings above are already applied, but SymbolType keeps
         ' its old value.
         If SelSymbol = "" Then Exit Sub

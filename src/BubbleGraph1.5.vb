@@ -14,6 +14,7 @@ Partial Public Class BubbleGraph1
     Public Sub GetGraphCoords()
 
         On Error GoTo L2
+        NData = Num
 
         ' XVal must hold index NData because XVal(i) is read for i up to NData below.
         ReDim Preserve XVal(NData)
@@ -55,6 +56,7 @@ Partial Public Class BubbleGraph1
             yVal3(i) = SymbSize1
             XVal1(i) = XVal(i)
             ConvertColors(i)
+            DvalueC = ColValue
             ' With no sample column chosen, column 0 is blanked so every Sample1 entry comes out
             ' empty.
             If SampleCol = 0 Then
@@ -135,6 +137,7 @@ Partial Public Class BubbleGraph1
                     NData = j
             End Select
         Next i
+        GetPlotValues()
         Exit Sub
 L2:
         Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -150,7 +153,7 @@ L2:
             CancelSelect = False
             Exit Sub
         End If
-        DrawColor = ColorDialog1.Color
+        FontColor = ColorDialog1.Color
         Exit Sub
 L0:
         Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -158,7 +161,7 @@ L0:
     Public Sub BoxDraw1()
         UnDoStatus()
         DrawOn = True
-        DrawBox = True
+        DrawBoxEnabled = True : PickObjColor1 = Color2 : PickObjSize1 = 1
         TChart1.Aspect.View3D = False
         DrawLine1.Active = True
         DrawLine1.Pen.Color = Color2
@@ -204,30 +207,15 @@ L0:
         End If
         UnDoStatus()
         TextInBox = True
-        TextOn = True
-        TextFontName3 = FontDialog1.Font.Name
-        TextFontSize3 = FontDialog1.Font.Size
-        TextFontBold3 = FontDialog1.Font.Bold
-        TextFontItalic3 = FontDialog1.Font.Italic
-        TextFontUnderline3 = FontDialog1.Font.Underline
-        TextColor3 = FontDialog1.Color
+        DrawTextEnabled = True
+        TextPickObjFontName = FontDialog1.Font.Name
+        TextPickObjFontSize = FontDialog1.Font.Size
+        TextPickObjFontBold = FontDialog1.Font.Bold
+        TextPickObjFontItalic = FontDialog1.Font.Italic
+        TextPickObjFontUnderline = FontDialog1.Font.Underline
+        TextPickObjColor = FontDialog1.Color
         Exit Sub
 L0:
-    End Sub
-
-    Private Sub ResetDraw_Click(sender As Object, e As EventArgs)
-        If ToHd = False Then ToHd = True
-        Cursor.Current = System.Windows.Forms.Cursors.Default
-        RestoreDrawing = False
-        ResetGraphics = False
-        DrawBox = False
-        TextMove = False
-        TextField = False
-        TextInBox = False
-        MoveText = False
-        InsertText = False
-        TextOn = False
-        MoveLine = False
     End Sub
 
     Private Sub UndoDrawToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UndoDrawToolStripMenuItem.Click
@@ -513,9 +501,9 @@ L0:
                 NSymbSize = NSymbSize + 1
                 ' All four legend arrays are resized together so they stay the same length.
                 ReDim Preserve NSymbSize1(NSymbSize), NSymbStyle1(NSymbSize), NSymbStyle2(NSymbSize), NSymbColor(NSymbSize)
-                NSymbStyle1(NSymbSize) = SymbStyle(k)
-                ' NSymbSize1 is filled from SymbStyle, the same source as NSymbStyle1.
-                NSymbSize1(NSymbSize) = SymbStyle(k)
+                NSymbStyle1(NSymbSize) = SymbStyle1(k)
+                ' NSymbSize1 is filled from SymbStyle1, the same source as NSymbStyle1.
+                NSymbSize1(NSymbSize) = SymbStyle1(k)
                 NSymbStyle2(NSymbSize) = Sample1(k)
                 NSymbColor(NSymbSize) = RGBVal1(k)
             Next k
@@ -527,8 +515,8 @@ L0:
             For k = 0 To M
                 NSymbSize = NSymbSize + 1
                 ReDim Preserve NSymbSize1(NSymbSize), NSymbStyle1(NSymbSize), NSymbStyle2(NSymbSize), NSymbColor(NSymbSize)
-                NSymbStyle1(NSymbSize) = SymbStyle(k)
-                NSymbSize1(NSymbSize) = SymbStyle(k)
+                NSymbStyle1(NSymbSize) = SymbStyle1(k)
+                NSymbSize1(NSymbSize) = SymbStyle1(k)
                 ' In rock-name mode the legend text comes from Name1 instead of Sample1.
                 NSymbStyle2(NSymbSize) = Name1(k)
                 NSymbColor(NSymbSize) = RGBVal1(k)

@@ -70,21 +70,20 @@ Partial Public Class BubbleGraph1
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
 
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
-        ' Symbol arrays are 1-based, so entries run from 1 to SymbolCount; a count of zero writes
-        ' only the heading.
-        For tt1 = 1 To SymbolCount
+        ' The legend lists of GetNumSymbols2 are 1-based, so entries run from 1 to NSymbSize; a
+        ' count of zero writes only the heading.
+        For tt1 = 1 To NSymbSize
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = SymbolColors(tt1)
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = NSymbColor(tt1)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = tt1 & ". "
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Minsymbol", 12, FontStyle.Bold, GraphicsUnit.Pixel)
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = SymbolColors(tt1)
-            ' The Single holds a character code, which Chr turns into the glyph drawn in the
-            ' symbol font.
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(SymbolChars(tt1))
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = NSymbColor(tt1)
+            ' Symbols 1 to 14 are the characters 33 to 46 of the symbol font (as ConvertSymbol).
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(NSymbStyle1(tt1) + 32)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & SymbolNames(tt1)
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & NSymbStyle2(tt1)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
 
         Next
@@ -175,9 +174,6 @@ ErrHand:
     End Sub
 
     Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
-        Ellipse1()
-    End Sub
-    Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Ellipse1()
     End Sub
 

@@ -13,7 +13,7 @@ Partial Public Class BubbleGraph1
     Private BubbleCount As Integer
     Private BubbleStatus As Integer
     ''' <summary>
-    ''' Per-bubble arrays, used from index 1 to BubbleCount in step with RectangleTool1;
+    ''' Per-bubble arrays, used from index 1 to BubbleCount in step with rectangleTools1;
     ''' CompactObjects shifts them together.
     ''' </summary>
     Private SpotTitle() As String
@@ -39,7 +39,7 @@ Partial Public Class BubbleGraph1
     Private TitleFont As String
     Private TitleFontSize As Single
     Private TitleFontColor As Color
-    Private AxisTitles() As String
+    Private AxisTitles(4) As String
     Private LineColour As Color
     Private Labels As Boolean
     Private Ticks As Boolean
@@ -71,7 +71,7 @@ Partial Public Class BubbleGraph1
     Private RectangleTool3() As Steema.TeeChart.Tools.RectangleTool
 
     ''' <summary>
-    ''' Packs the per-bubble arrays and their RectangleTool1 labels, which are 1-based and parallel
+    ''' Packs the per-bubble arrays and their rectangleTools1 labels, which are 1-based and parallel
     ''' with index 0 unused, then updates BubbleCount. Every array must hold at least BubbleCount +
     ''' 1 elements. Any runtime error jumps to the end, so a failure can leave the arrays partly
     ''' shifted with BubbleCount unchanged.
@@ -89,7 +89,7 @@ Partial Public Class BubbleGraph1
         For I = BubbleCount To 1 Step -1 'Get rid of deleted annotation objects
 
             ' Each tool's pending edit is ended before the shift below reads its text.
-            RectangleTool1(I).EndEdit()
+            rectangleTools1(I).EndEdit()
             If DeletedPoint(I) = False Then
                 Shift = Shift + 1
                 For J = I To BubbleCount - 1
@@ -101,7 +101,7 @@ Partial Public Class BubbleGraph1
                     SymbolFontUnderline(J) = SymbolFontUnderline(J + 1)
                     ' The title is read back from the tool's text, not from SpotTitle(J + 1), so
                     ' label text edited on the chart is what gets shifted.
-                    SpotTitle(J) = RectangleTool1(J + 1).Text.ToString()
+                    SpotTitle(J) = rectangleTools1(J + 1).Text.ToString()
                     DeletedPoint(J) = DeletedPoint(J + 1)
                     XvalueArray(J) = XvalueArray(J + 1)
                     YvalueArray(J) = YvalueArray(J + 1)
@@ -109,20 +109,20 @@ Partial Public Class BubbleGraph1
                     BubbleYArray(J) = BubbleYArray(J + 1)
 
 
-                    CType(RectangleTool1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Color = BubbleColor(J)
-                    CType(RectangleTool1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Name = SymbolFontName(J)
-                    CType(RectangleTool1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Size = CInt(SymbolFontSize(J))
-                    CType(RectangleTool1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Bold = SymbolFontBold(J)
-                    CType(RectangleTool1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Italic = SymbolFontItalic(J)
-                    CType(RectangleTool1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Underline = SymbolFontUnderline(J)
+                    CType(rectangleTools1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Color = BubbleColor(J)
+                    CType(rectangleTools1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Name = SymbolFontName(J)
+                    CType(rectangleTools1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Size = CInt(SymbolFontSize(J))
+                    CType(rectangleTools1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Bold = SymbolFontBold(J)
+                    CType(rectangleTools1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Italic = SymbolFontItalic(J)
+                    CType(rectangleTools1(J).Shape, Steema.TeeChart.Drawing.TextShape).Font.Underline = SymbolFontUnderline(J)
                     ' CustomPosition lets the Left and Top below place the label. They are pixel
                     ' positions converted from the bubble's data coordinates, so the label moves
                     ' with its point.
-                    RectangleTool1(J).Shape.CustomPosition = True
-                    RectangleTool1(J).Text = SpotTitle(J)
-                    RectangleTool1(J).EndEdit()
-                    RectangleTool1(J).Left = CType(Bubble1, Steema.TeeChart.Styles.Series).CalcXPosValue(BubbleXArray(J))
-                    RectangleTool1(J).Top = CType(Bubble1, Steema.TeeChart.Styles.Series).CalcYPosValue(BubbleYArray(J))
+                    rectangleTools1(J).Shape.CustomPosition = True
+                    rectangleTools1(J).Text = SpotTitle(J)
+                    rectangleTools1(J).EndEdit()
+                    rectangleTools1(J).Left = CType(Bubble1, Steema.TeeChart.Styles.Series).CalcXPosValue(BubbleXArray(J))
+                    rectangleTools1(J).Top = CType(Bubble1, Steema.TeeChart.Styles.Series).CalcYPosValue(BubbleYArray(J))
                 Next J ' J
             End If 'DeletedPoint(I) = False
         Next I ' I
@@ -132,7 +132,7 @@ Partial Public Class BubbleGraph1
 
         ' Only slots 1 to BubbleCount are reactivated.
         For I = 1 To BubbleCount
-            RectangleTool1(I).Active = True   'set existing annotations to be active
+            rectangleTools1(I).Active = True   'set existing annotations to be active
         Next I ' I
 
         ' Tools past the new count are deactivated and disposed; with bol 5 and BubbleCount 3 that
@@ -140,9 +140,9 @@ Partial Public Class BubbleGraph1
         If bol > BubbleCount Then ' destroy the annotations that are no longer used
 
             For I = BubbleCount + 1 To bol
-                RectangleTool1(I).EndEdit()
-                RectangleTool1(I).Active = False
-                RectangleTool1(I).Dispose()
+                rectangleTools1(I).EndEdit()
+                rectangleTools1(I).Active = False
+                rectangleTools1(I).Dispose()
 
             Next I ' I
         End If
@@ -161,14 +161,15 @@ Err_:
     ''' </summary>
     Public Sub InitVariables()
         On Error GoTo Err_
+        GetPlotOptions()
 
         Dim I As Integer
 
-        ' RectangleTool1 starts with only slot 0, an inactive placeholder; bubble labels use slots
+        ' rectangleTools1 starts with only slot 0, an inactive placeholder; bubble labels use slots
         ' from 1.
-        ReDim RectangleTool1(0)
-        RectangleTool1(0) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
-        RectangleTool1(0).Active = False
+        ReDim rectangleTools1(0)
+        rectangleTools1(0) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+        rectangleTools1(0).Active = False
         Annotation1.Active = False
         ReDim RectangleTool3(1)
         RectangleTool3(1) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
@@ -236,11 +237,12 @@ Err_:
         Fieldlines = CBool(Fieldlines1)  ' display field lines
         ' Axis Tick Marks
         LineColour = ColorTranslator.FromOle(CInt(DefaultColor)) ' sets graph line default color
+        Color2 = LineColour
         ' Tickmarks1 is forced to -1, so Ticks is always True here and the tick-marks menu item
         ' below is always checked, whatever was saved.
         Tickmarks1 = -1
         Ticks = CBool(Tickmarks1)  ' display tickmarks on graph
-        Color1 = ColorTranslator.FromOle(CInt(FontColor1))
+        FontColor = ColorTranslator.FromOle(CInt(FontColor1))
         BGColor = Color.Black ' background color
         Status = False
         SymbSize = SymbSize1 ' initial symbol size for x,y data points
@@ -449,12 +451,6 @@ Err_:
     ''' </summary>
     Public Sub GetXCoord(ByRef Xcoord As Single, ByVal RightVal As Single, ByVal TopVal As Single)
         Xcoord = RightVal + Math.Abs(TopVal / 2)
-    End Sub
-    Private Sub BubbleGraph1_Load(ByVal sender As System.Object,
-                                  ByVal e As System.EventArgs)
-        InitBubble1()
-        GetGraphType()
-
     End Sub
 
 #End Region

@@ -5,9 +5,6 @@ Imports Steema.TeeChart
 Partial Public Class BubbleGraph1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Element 1 is the bottom axis title and element 2 the left one; element 0 is not read here.
-    ''' </summary>
     Dim TitleXY() As String
     Dim TeeFont1Col As Color
     Dim WallsTick As Boolean
@@ -22,9 +19,6 @@ Partial Public Class BubbleGraph1
     ''' as it was.
     ''' </summary>
     Dim AxesBorders As Short
-    ''' <summary>
-    ''' InitBubble1 switches off elements 1 to 20, so the array needs an upper bound of at least 20.
-    ''' </summary>
     Dim RectToolD() As RectangleTool
 
     ''' <summary>
@@ -35,14 +29,15 @@ Partial Public Class BubbleGraph1
         ' Any runtime error jumps to L0 and ends the sub. Every later step is then skipped, and
         ' the chart keeps whatever was set so far.
         On Error GoTo L0
+        ' The options the menus set (Diagram Color, Show Grid, Borders, Symbol Descriptions).
+        TeeFont1Col = Color2 : WallsTick = BubbleGrid : AxesBorders = PlotBorderStyle : filled = SymbolSolid : pointsize = SymbSize1
         DrawLine1.EnableDraw = False
 
         Bubble1.Chart.Panel.Color = Color.White
         Bubble1.Chart.Panel.Brush.Color = Color.White
-        ' If RectToolD is Nothing or shorter than 21 elements, this raises an error. The whole
-        ' rest of the setup is then skipped.
+        ' The 21 tools InitVariables creates in RectangleTool2 (slots 0 to 20).
         For i As Integer = 1 To 20
-            RectToolD(i).Active = False
+            RectangleTool2(i).Active = False
         Next
 
         DrawLine2.Lines.Clear()
@@ -237,10 +232,9 @@ Partial Public Class BubbleGraph1
         Bubble1.Visible = True
 
 
-        ' TitleXY needs at least three elements. If it is Nothing or shorter, an error skips both
-        ' titles.
-        Bubble1.Chart.Axes.Bottom.Title.Text = TitleXY(1)
-        Bubble1.Chart.Axes.Left.Title.Text = TitleXY(2)
+        ' The axis titles InitVariables recalls from AxesTitle.
+        Bubble1.Chart.Axes.Bottom.Title.Text = AxisTitles(1)
+        Bubble1.Chart.Axes.Left.Title.Text = AxisTitles(2)
 L0:
     End Sub
 

@@ -152,6 +152,10 @@ Partial Class BubbleGraph1
         Me.LegendScrollBar1 = New Steema.TeeChart.Tools.LegendScrollBar()
         Me.AxisScroll1 = New Steema.TeeChart.Tools.AxisScroll()
         Me.ChartImage1 = New Steema.TeeChart.Tools.ChartImage()
+        Me.Label31 = New Steema.TeeChart.Tools.Annotation()
+        Me.CurveFitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ResizePlotToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SymbolLegendToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Line2 = New Steema.TeeChart.Styles.Line()
         Me.PolyFitting2 = New Steema.TeeChart.Functions.PolyFitting()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
@@ -702,7 +706,7 @@ Partial Class BubbleGraph1
         '
         'OptionsToolStripMenuItem
         '
-        Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BordersToolStripMenuItem, Me.BorderSizeToolStripMenuItem, Me.ToolStripSeparator16, Me.ToolStripMenuItem13, Me.DisplayTablesToolStripMenuItem, Me.ToolStripSeparator18, Me.ShowGridToolStripMenuItem, Me.ToolStripSeparator19, Me.SymbolDescriprtionsToolStripMenuItem, Me.ToolStripMenuItem4, Me.ToolStripSeparator21, Me.ToolStripMenuItem12, Me.ToolStripMenuItem15, Me.ToolStripSeparator17, Me.TickMarksToolStripMenuItem, Me.ToolStripSeparator15, Me.ToolStripMenuItem19, Me.ToolStripMenuItem14, Me.ToolStripSeparator9, Me.DChartToolStripMenuItem, Me.DDepthToolStripMenuItem})
+        Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BordersToolStripMenuItem, Me.BorderSizeToolStripMenuItem, Me.ToolStripSeparator16, Me.ToolStripMenuItem13, Me.DisplayTablesToolStripMenuItem, Me.ToolStripSeparator18, Me.ShowGridToolStripMenuItem, Me.ToolStripSeparator19, Me.SymbolDescriprtionsToolStripMenuItem, Me.ToolStripMenuItem4, Me.ToolStripSeparator21, Me.ToolStripMenuItem12, Me.ToolStripMenuItem15, Me.ToolStripSeparator17, Me.TickMarksToolStripMenuItem, Me.ToolStripSeparator15, Me.ToolStripMenuItem19, Me.ResizePlotToolStripMenuItem, Me.CurveFitToolStripMenuItem, Me.ToolStripMenuItem14, Me.ToolStripSeparator9, Me.DChartToolStripMenuItem, Me.DDepthToolStripMenuItem})
         Me.OptionsToolStripMenuItem.Name = "OptionsToolStripMenuItem"
         Me.OptionsToolStripMenuItem.Size = New System.Drawing.Size(61, 20)
         Me.OptionsToolStripMenuItem.Text = "Options"
@@ -795,7 +799,7 @@ Partial Class BubbleGraph1
         '
         'ToolStripMenuItem4
         '
-        Me.ToolStripMenuItem4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SampleToolStripMenuItem, Me.RocknameToolStripMenuItem, Me.StandardToolStripMenuItem, Me.ChartLegendToolStripMenuItem})
+        Me.ToolStripMenuItem4.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SampleToolStripMenuItem, Me.RocknameToolStripMenuItem, Me.StandardToolStripMenuItem, Me.ChartLegendToolStripMenuItem, Me.SymbolLegendToolStripMenuItem})
         Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
         Me.ToolStripMenuItem4.Size = New System.Drawing.Size(205, 22)
         Me.ToolStripMenuItem4.Text = "Legends"
@@ -823,6 +827,12 @@ Partial Class BubbleGraph1
         Me.ChartLegendToolStripMenuItem.Name = "ChartLegendToolStripMenuItem"
         Me.ChartLegendToolStripMenuItem.Size = New System.Drawing.Size(154, 22)
         Me.ChartLegendToolStripMenuItem.Text = "Chart Legend..."
+        '
+        'SymbolLegendToolStripMenuItem
+        '
+        Me.SymbolLegendToolStripMenuItem.Name = "SymbolLegendToolStripMenuItem"
+        Me.SymbolLegendToolStripMenuItem.Size = New System.Drawing.Size(154, 22)
+        Me.SymbolLegendToolStripMenuItem.Text = "Symbol Legend..."
         '
         'ToolStripSeparator21
         '
@@ -908,6 +918,18 @@ Partial Class BubbleGraph1
         Me.ToolStripMenuItem19.Name = "ToolStripMenuItem19"
         Me.ToolStripMenuItem19.Size = New System.Drawing.Size(205, 22)
         Me.ToolStripMenuItem19.Text = "Chart Size..."
+        '
+        'ResizePlotToolStripMenuItem
+        '
+        Me.ResizePlotToolStripMenuItem.Name = "ResizePlotToolStripMenuItem"
+        Me.ResizePlotToolStripMenuItem.Size = New System.Drawing.Size(205, 22)
+        Me.ResizePlotToolStripMenuItem.Text = "Resize..."
+        '
+        'CurveFitToolStripMenuItem
+        '
+        Me.CurveFitToolStripMenuItem.Name = "CurveFitToolStripMenuItem"
+        Me.CurveFitToolStripMenuItem.Size = New System.Drawing.Size(205, 22)
+        Me.CurveFitToolStripMenuItem.Text = "Curve Fit..."
         '
         'ToolStripMenuItem14
         '
@@ -1105,6 +1127,7 @@ Partial Class BubbleGraph1
         Me.TChart1.Tools.Add(Me.LegendScrollBar1)
         Me.TChart1.Tools.Add(Me.AxisScroll1)
         Me.TChart1.Tools.Add(Me.ChartImage1)
+        Me.TChart1.Tools.Add(Me.Label31)
         Me.TChart1.Walls.Back.Bevel.ColorOne = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.TChart1.Walls.Back.Bevel.ColorTwo = System.Drawing.Color.FromArgb(CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.TChart1.Walls.Bottom.Bevel.ColorOne = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -1154,6 +1177,10 @@ Partial Class BubbleGraph1
         'DrawLine3
         '
         Me.DrawLine3.Style = Steema.TeeChart.Tools.DrawLineStyle.Line
+        '
+        'Label31
+        '
+        Me.Label31.Active = False
         '
         'Annotation1
         '

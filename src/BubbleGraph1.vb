@@ -231,8 +231,6 @@ Partial Public Class BubbleGraph1
     ''' font leaves its handle alive until garbage collection.
     ''' </summary>
     Private font1 As System.Drawing.Font
-    Private font2 As System.Drawing.Font
-    Private color1 As System.Drawing.Color
     Private color2 As System.Drawing.Color
     Private text7 As String
     Private flag19 As Boolean

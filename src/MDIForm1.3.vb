@@ -71,6 +71,7 @@ Partial Public Class MDIForm1
         ' the key names exactly as written here.
         SaveSetting("XplotterdotNet", "Options", "Grid", [MRight])
         SaveSetting("XplotterdotNet", "Options", "ValueFormat", [ValueFormat1])
+        SaveSetting("XplotterdotNet", "Options", "Headers", [ColHead1])
         SaveSetting("XplotterdotNet", "Options", "Tables", [DTables])
         SaveSetting("XplotterdotNet", "Options", "Symbol Solid", [SymbolSolid])
         SaveSetting("XplotterdotNet", "Options", "Tickmarks", [Tickmarks1])

@@ -5,17 +5,6 @@ Imports System.Math
 Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Private f As ToolStripMenuItem
-    Private t As ToolStripMenuItem
-    Friend WithEvents UndoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MoveRightToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MoveDownToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-
     Private Sub MDIForm1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 #If Not DEBUG Then
         ' Release builds route any load error to fine. Debug builds let the exception surface. A
@@ -36,12 +25,12 @@ Partial Public Class MDIForm1
         Filen(4) = GetSetting("XplotterdotNet", "Files", "File4", "")
         ' GetSetting returns text, and each assignment converts it to the variable's type. A
         ' default given as a number or Boolean is returned as its string form when no value is
-        ' saved.
+        ' saved, so the Integer flags take -1 or 0 as default: "True" does not convert to Integer.
         Prec1 = GetSetting("XplotterdotNet", "Options", "Precision", 3)
         FixedRowHead = GetSetting("XplotterdotNet", "Options", "FixedRowHead", True)
         FixedColHead = GetSetting("XplotterdotNet", "Options", "FixedColHead", True)
         GraphSize1 = GetSetting("XplotterdotNet", "Options", "Size", "Medium")
-        DisplayLabels1 = GetSetting("XplotterdotNet", "Options", "DisplayLabels", False)
+        DisplayLabels1 = GetSetting("XplotterdotNet", "Options", "DisplayLabels", 0)
         SampleCol = GetSetting("XplotterdotNet", "Options", "SampleCol", 1)
         NameCol = GetSetting("XplotterdotNet", "Options", "NameCol", 2)
         SymbolCol = GetSetting("XplotterdotNet", "Options", "SymbolCol", 3)
@@ -79,10 +68,10 @@ Partial Public Class MDIForm1
         MRight = GetSetting("XplotterdotNet", "Options", "Grid", False)
         ValueFormat1 = GetSetting("XplotterdotNet", "Options", "ValueFormat", "#,##0.00")
         ColHead1 = GetSetting("XplotterdotNet", "Options", "Headers", "LETTERS")
-        DTables = GetSetting("XplotterdotNet", "Options", "Tables", True)
-        SymbolSolid = GetSetting("XplotterdotNet", "Options", "SymbolSolid", True)
-        Tickmarks1 = GetSetting("XplotterdotNet", "Options", "Tickmarks", True)
-        Fieldlines1 = GetSetting("XplotterdotNet", "Options", "FieldLines", True)
+        DTables = GetSetting("XplotterdotNet", "Options", "Tables", -1)
+        SymbolSolid = GetSetting("XplotterdotNet", "Options", "Symbol Solid", True)
+        Tickmarks1 = GetSetting("XplotterdotNet", "Options", "Tickmarks", -1)
+        Fieldlines1 = GetSetting("XplotterdotNet", "Options", "FieldLines", -1)
         AxesTFont1 = GetSetting("XplotterdotNet", "Fonts", "AxesTFont1", "Arial")
         AxesTFontBold1 = GetSetting("XplotterdotNet", "Fonts", "AxesTFontBold1", False)
         AxesTFontSize1 = GetSetting("XplotterdotNet", "Fonts", "AxesTFontSize1", 10)

@@ -329,6 +329,10 @@ Partial Public Class MDIForm1
         LogOpt.Show()
     End Sub
 
+    Private Sub ToolStripMenuItem24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem24.Click
+        BubbleOpt.Show()
+    End Sub
+
     Private Sub TernaryDiamondPlotToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TernaryDiamondPlotToolStripMenuItem.Click
         TernaryOpt.Show()
     End Sub
@@ -513,7 +517,32 @@ L0:
     End Sub
 
     Private Sub LettersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LettersToolStripMenuItem.Click
+        ' ColHead1 keeps the choice (saved as "Headers"). Only the grid that has focus is
+        ' relabelled: its header row 0 gets A to Z, then AA to AZ, BA and so on up to CV.
+        ColHead1 = "Letters"
+        LettersToolStripMenuItem.Checked = True
+        NumbersToolStripMenuItem.Checked = False
+        If Main Is Nothing Then Exit Sub
+        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        If Grid1 Is Nothing Then Exit Sub
+        Dim i As Short
+        For i = 1 To 100
+            Grid1.Cell(0, i).Text = IIf(i > 26, Chr(64 + (i - 1) \ 26), "") & Chr(65 + (i - 1) Mod 26)
+        Next i
+    End Sub
 
+    Private Sub NumbersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumbersToolStripMenuItem.Click
+        ' The numbers a new sheet starts with (Main1's Load).
+        ColHead1 = "Numbers"
+        LettersToolStripMenuItem.Checked = False
+        NumbersToolStripMenuItem.Checked = True
+        If Main Is Nothing Then Exit Sub
+        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        If Grid1 Is Nothing Then Exit Sub
+        Dim i As Short
+        For i = 1 To 100
+            Grid1.Cell(0, i).Text = i
+        Next i
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
@@ -599,8 +628,13 @@ L0:
         Dim Temp As Single
         Dim x As Short
 
-        ' The total is summed from the grid as it stands before Normalize1 is shown. The grid is
-        ' read again after the dialog closes, but the loop below divides by this earlier total.
+        ' Normalize1 sets NormalizeCol before the total is summed, so the total is that of the
+        ' chosen column. Its Cancel sets Cancel1 to -1, which leaves the grid unchanged.
+        Normalize1.ShowDialog()
+        If Cancel1 = -1 Then
+            Cancel1 = 0
+            Exit Sub
+        End If
         TotalNormal = 0
         ReadGrid()
 
@@ -610,7 +644,6 @@ L0:
             TotalNormal = CSng(DataB(NormalizeCol, x)) + TotalNormal
         Next x
 
-        Normalize1.ShowDialog()
         ReadGrid()
 
         ' This check only runs after the dialog. With no samples, the handler stops here and
@@ -695,9 +728,9 @@ L0:
         Cancel1 = 0
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
 
-        XYMultiOpt.Show()
+        PolarOpt.Show()
     End Sub
 
     Private Sub XYMultiLinePlotToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles XYMultiLinePlotToolStripMenuItem.Click
@@ -752,5 +785,284 @@ L0:
         XCol = 5
 
 L0:
+    End Sub
+    ' Insert Bar Headings: the three bars at 5 to 7, matching the XColBar, YColBar and ZColBar
+    ' defaults that ReadGridbar reads.
+    Private Sub ToolStripMenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem26.Click
+        If Main Is Nothing Then Exit Sub
+        Dim i As Short
+        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        If Grid1 Is Nothing Then Exit Sub
+
+        For i = 1 To 100
+            Grid1.Cell(1, i).Text = ""
+        Next i
+
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "Bar Chart"
+
+        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
+
+        Grid1.Cell(1, 1).Text = "Sample #"
+        Grid1.Cell(1, 2).Text = "Name"
+        Grid1.Cell(1, 3).Text = "Symbol"
+        Grid1.Cell(1, 4).Text = "Color"
+
+        Grid1.Cell(1, 5).Text = "Series 1"
+        Grid1.Cell(1, 6).Text = "Series 2"
+        Grid1.Cell(1, 7).Text = "Series 3"
+    End Sub
+
+    ' Insert Bubble Headings: X, Y and the bubble size at 5 to 7, matching the XCol, YCol and ZCol
+    ' defaults that ReadGrid reads.
+    Private Sub ToolStripMenuItem25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem25.Click
+        If Main Is Nothing Then Exit Sub
+        Dim i As Short
+        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        If Grid1 Is Nothing Then Exit Sub
+
+        For i = 1 To 100
+            Grid1.Cell(1, i).Text = ""
+        Next i
+
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "Bubble Chart"
+
+        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
+
+        Grid1.Cell(1, 1).Text = "Sample #"
+        Grid1.Cell(1, 2).Text = "Name"
+        Grid1.Cell(1, 3).Text = "Symbol"
+        Grid1.Cell(1, 4).Text = "Color"
+
+        Grid1.Cell(1, 5).Text = "X"
+        Grid1.Cell(1, 6).Text = "Y"
+        Grid1.Cell(1, 7).Text = "Size"
+    End Sub
+
+    ' Insert Line Headings: the X and Y of three series at 5 to 10, matching the XSeries1Col to
+    ' YSeries3Col defaults that ReadGridMultiLIne reads.
+    Private Sub ToolStripMenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem27.Click
+        If Main Is Nothing Then Exit Sub
+        Dim i As Short
+        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        If Grid1 Is Nothing Then Exit Sub
+
+        For i = 1 To 100
+            Grid1.Cell(1, i).Text = ""
+        Next i
+
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "XY Multi-Line Plot"
+
+        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
+
+        Grid1.Cell(1, 1).Text = "Sample #"
+        Grid1.Cell(1, 2).Text = "Name"
+        Grid1.Cell(1, 3).Text = "Symbol"
+        Grid1.Cell(1, 4).Text = "Color"
+
+        Grid1.Cell(1, 5).Text = "X1"
+        Grid1.Cell(1, 6).Text = "Y1"
+        Grid1.Cell(1, 7).Text = "X2"
+        Grid1.Cell(1, 8).Text = "Y2"
+        Grid1.Cell(1, 9).Text = "X3"
+        Grid1.Cell(1, 10).Text = "Y3"
+    End Sub
+
+    ' Insert Polar Headings: the bar length at 5 (XCol) and its angle in degrees at 6 (YCol), as
+    ' ReadGridPolar reads them.
+    Private Sub ToolStripMenuItem35_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem35.Click
+        If Main Is Nothing Then Exit Sub
+        Dim i As Short
+        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        If Grid1 Is Nothing Then Exit Sub
+
+        For i = 1 To 100
+            Grid1.Cell(1, i).Text = ""
+        Next i
+
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "Polar Chart"
+
+        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
+
+        Grid1.Cell(1, 1).Text = "Sample #"
+        Grid1.Cell(1, 2).Text = "Name"
+        Grid1.Cell(1, 3).Text = "Symbol"
+        Grid1.Cell(1, 4).Text = "Color"
+
+        Grid1.Cell(1, 5).Text = "Value"
+        Grid1.Cell(1, 6).Text = "Angle"
+    End Sub
+
+    ' Insert Vector Headings: the start point at 5 and 6 (XCol, YCol), the direction in degrees at 7
+    ' (ZCol) and the length at 8 (Z2Col).
+    Private Sub ToolStripMenuItem37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem37.Click
+        If Main Is Nothing Then Exit Sub
+        Dim i As Short
+        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        If Grid1 Is Nothing Then Exit Sub
+
+        For i = 1 To 100
+            Grid1.Cell(1, i).Text = ""
+        Next i
+
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "Vector Plot"
+
+        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
+
+        Grid1.Cell(1, 1).Text = "Sample #"
+        Grid1.Cell(1, 2).Text = "Name"
+        Grid1.Cell(1, 3).Text = "Symbol"
+        Grid1.Cell(1, 4).Text = "Color"
+
+        Grid1.Cell(1, 5).Text = "X"
+        Grid1.Cell(1, 6).Text = "Y"
+        Grid1.Cell(1, 7).Text = "Direction"
+        Grid1.Cell(1, 8).Text = "Magnitude"
+    End Sub
+
+    ' Define Columns for the charts whose readers take XCol, YCol, ZCol and Z2Col (ReadGrid,
+    ' ReadGridPolar): the same dialog as Define Columns (XY).
+    Private Sub ToolStripMenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem34.Click
+        DefCols.Show()
+    End Sub
+
+    Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
+        DefCols.Show()
+    End Sub
+
+    Private Sub ToolStripMenuItem31_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem31.Click
+        DefCols.Show()
+    End Sub
+
+    Private Sub ToolStripMenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem38.Click
+        DefCols.Show()
+    End Sub
+
+    Private Sub ToolStripMenuItem32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem32.Click
+        DefColsBar.Show()
+    End Sub
+
+    Private Sub ToolStripMenuItem33_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
+        DefColsMulti.Show()
+    End Sub
+
+    ' Demo Data (XY)
+    Private Sub ToolStripMenuItem23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem23.Click
+        On Error GoTo L0
+
+        Filename1 = My.Application.Info.DirectoryPath + "\data\xydemo.plt"
+        Filter1 = 2
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Open1(Filename1, Delimiter1, Skip1, Filter1)
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XCol = 5
+        YCol = 6
+L0:
+    End Sub
+
+    ' Demo Data (Bar Chart)
+    Private Sub ToolStripMenuItem30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem30.Click
+        On Error GoTo L0
+
+        Filename1 = My.Application.Info.DirectoryPath + "\data\barchartdemo.plt"
+        Filter1 = 2
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Open1(Filename1, Delimiter1, Skip1, Filter1)
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XColBar = 5
+        YColBar = 6
+        ZColBar = 7
+L0:
+    End Sub
+
+    ' Demo Data (Bubble Chart)
+    Private Sub ToolStripMenuItem28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem28.Click
+        On Error GoTo L0
+
+        Filename1 = My.Application.Info.DirectoryPath + "\data\bubblechartdemo.plt"
+        Filter1 = 2
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Open1(Filename1, Delimiter1, Skip1, Filter1)
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XCol = 5
+        YCol = 6
+        ZCol = 7
+L0:
+    End Sub
+
+    ' Demo Data (Multi-Line)
+    Private Sub ToolStripMenuItem29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem29.Click
+        On Error GoTo L0
+
+        Filename1 = My.Application.Info.DirectoryPath + "\data\multilinedemo.plt"
+        Filter1 = 2
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Open1(Filename1, Delimiter1, Skip1, Filter1)
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XSeries1Col = 5
+        YSeries1Col = 6
+        XSeries2Col = 7
+        YSeries2Col = 8
+        XSeries3Col = 9
+        YSeries3Col = 10
+L0:
+    End Sub
+
+    ' Demo Data (Polar Chart)
+    Private Sub ToolStripMenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
+        On Error GoTo L0
+
+        Filename1 = My.Application.Info.DirectoryPath + "\data\polarchartdemo.plt"
+        Filter1 = 2
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Open1(Filename1, Delimiter1, Skip1, Filter1)
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XCol = 5
+        YCol = 6
+L0:
+    End Sub
+
+    ' Demo Data (Vector)
+    Private Sub ToolStripMenuItem39_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem39.Click
+        On Error GoTo L0
+
+        Filename1 = My.Application.Info.DirectoryPath + "\data\vectordemo.plt"
+        Filter1 = 2
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Open1(Filename1, Delimiter1, Skip1, Filter1)
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XCol = 5
+        YCol = 6
+        ZCol = 7
+        Z2Col = 8
+L0:
+    End Sub
+
+    ' Window > More Windows > List: a list of the open child windows to bring one to the front.
+    Private Sub ListToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListToolStripMenuItem.Click
+        WinList1.Show()
     End Sub
 End Class

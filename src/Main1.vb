@@ -43,11 +43,11 @@ Main1_Activated_Err:
         Dim Msg As String
         Dim Title As String
         Dim Filename As String
-        Me.Focus()
+        Me.Activate()
         Filename = Me.Text
         ' The prompt appears only when a key press or double-click has set Edit1; an untouched
         ' sheet closes silently.
-        If FState(Val(MDIForm1.ActiveMdiChild.Tag)).Edit1 = True Then
+        If FState(Val(Me.Tag)).Edit1 = True Then
             If Filename <> "" Then
                 Msg = "Save changes to " & Filename & " now?"
             Else
@@ -57,13 +57,13 @@ Main1_Activated_Err:
             DialogResult = MessageBox.Show(Msg, Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If DialogResult = Windows.Forms.DialogResult.Yes Then
                 Dim InputDialog As New SaveFileDialog
-                InputDialog.Filter = "Xplotter File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
+                InputDialog.Filter = "Flexcell Files (*.flx)|*.flx|Xplotter File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
                 ' Cancelling the save dialog cancels the close, so the sheet stays open with its
                 ' edits.
                 If InputDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     Filename1 = InputDialog.FileName()
-                    ' FilterIndex is 1-based in the order of the filter string, e.g. 3 for the
-                    ' .csv entry and 8 for All Files.
+                    ' FilterIndex is 1-based in the order of the filter string, e.g. 4 for the
+                    ' .csv entry and 9 for All Files, the same order as SaveAs1's formats.
                     Filter1 = InputDialog.FilterIndex()
                     Call SaveAs1(Filename1, Filter1)
                     e.Cancel = False

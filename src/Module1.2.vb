@@ -102,12 +102,12 @@ Module Module1
 
 
     Public Main() As Main1    'Array of Main form child's
-    Public TernPlot1() As TernGraph1
-    Public XYPlot() As XYGraph1
+    Public TernPlot1() As BubbleGraph1
+    Public XYPlot() As XYMultiLine
     Public XYMultiPlot() As XYMultiLine
-    Public QAPFPlot() As QAPFGraph1
+    Public QAPFPlot() As BubbleGraph1
     Public BarPLot() As BarGraph
-    Public LineGraphPLot() As LineGraph
+    Public LineGraphPLot() As XYMultiLine
     Public PieChart() As PieGraph1
     Public BubblePlot() As BubbleGraph1
     Public PolarChart() As PolarGraph1
@@ -818,11 +818,12 @@ Errhand:
                                 gc.Rows = gc.Rows + 1
                                 gc.Cols = 102
                                 ' UBound is the field count minus 1. The cap of 101 loads at most
-                                ' 102 fields per line.
+                                ' 102 fields per line. The first Skip1 lines are passed over and the
+                                ' next one goes to row 1.
                                 Numb1 = UBound(datafile, 1)
                                 If Numb1 > 101 Then Numb1 = 101
                                 For Count2 = 0 To Numb1
-                                    If Count1 < Skip1 Then Exit For Else gc.Cell(Count1, Count2 + 1).Text = datafile(Count2)
+                                    If Count1 <= Skip1 Then Exit For Else gc.Cell(Count1 - Skip1, Count2 + 1).Text = datafile(Count2)
                                 Next Count2
 
                             Loop
@@ -965,7 +966,7 @@ Errhand:
     ''' </summary>
     Public Sub SearchForT()        'Sheet Search mode on
         On Error GoTo Errhand
-        Dim A1 As Short = 1, A3 As Short = 0, Count1 As Long = 1, Count2 As Short, Count3&, Count4& = 1, Count5& = 1000000
+        Dim A1 As Short = 1, A3 As Short = 0, Count1 As Long = 1, Count2 As Short, Count3 As Long, Count4& = 1, Count5& = 1000000
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         If (Main) Is Nothing Then
@@ -1045,7 +1046,7 @@ Errhand:
     ''' </summary>
     Public Sub ReplaceAllT()        'Sheet Search mode on
         On Error GoTo Errhand
-        Dim A1 As Short = 1, A3 As Short = 0, Count1 As Long = 1, Count2 As Short, Count3&, Count4& = 1, Count5& = 1000000
+        Dim A1 As Short = 1, A3 As Short = 0, Count1 As Long = 1, Count2 As Short, Count3 As Long, Count4& = 1, Count5& = 1000000
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         If (Main) Is Nothing Then
@@ -1720,7 +1721,8 @@ Errhand:
         Next Count1
         MaxVal1 = Min1(Num)
         MinVal1 = Min1(1)
-        Count3 = Num / 2
+        ' Count3 is the middle position: whole for an odd Num, halfway between two for an even one.
+        Count3 = (Num + 1) / 2
         If (Count3 - Fix(Count3) = 0) Then
             Median1 = Min1(Count3)
         Else

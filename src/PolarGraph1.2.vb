@@ -54,6 +54,8 @@ Partial Public Class PolarGraph1
 
     Public Sub GetGraphCoords()
         Dim I As Long
+        ' The point count ReadGridPolar left.
+        ᡵ = Num
         ReDim Preserve XVal(ᡵ)
 
         For I = 1 To ᡵ
@@ -89,6 +91,19 @@ Partial Public Class PolarGraph1
             ᠢ(I - 1) = Symbol(I)
             ᡇ(I - 1) = ᡇ(I)
         Next I
+        ' Hands the zero-based rows on: value (Min1, the radius) and angle (Min2) to PlotPolarBar,
+        ' with the radius axis running from 0 to the largest value ReadGridPolar found, and the
+        ' sample labels, names, symbols and colours to the marks and the legends.
+        Loopmax = ᡵ
+        myNumberofRows = ᡵ
+        DisplayValues = ᢖ
+        DisplayValues2 = ᢗ
+        YMaxGrid1 = GlobXMax
+        numseries1 = ᡵ
+        LName5 = ᡊ
+        SCalloutLegend = ᡘ
+        contM1 = ᠢ
+        colors3 = ᠮ
     End Sub
     ''' <summary>
     ''' Sets the drawing colour ᣑ. Cancellation is read from the shared CancelSelect flag rather
@@ -103,6 +118,8 @@ Partial Public Class PolarGraph1
             Exit Sub
         End If
         ᣑ = ColorDialog1.Color
+        DrawLineColor = ᣑ
+        LineColor1 = ᣑ
         Exit Sub
 
 ErrHandler:
@@ -116,6 +133,7 @@ ErrHandler:
         UnDoStatus()
         ᡍ = True
         ᢊ = True
+        DrawBoxSelect = True
         TChart1.Aspect.View3D = False
         DrawLine1.Active = True
         DrawLine1.Pen.Color = ᣃ
@@ -146,6 +164,14 @@ ErrHandler:
         ᢥ = FontDialog1.Font.Italic
         ᢦ = FontDialog1.Font.Underline
         ᣄ = FontDialog1.Color
+        ' The chart click (PolarGraph1_MouseDown) places the text with these settings.
+        DrawText = True
+        DrawTextFont = ᢢ
+        DrawTextFonstSize = ᢣ
+        DrawTextBold = ᢤ
+        DrawTextItalic = ᢥ
+        DrawTextunderLine = ᢦ
+        TextColor = ᣄ
         Exit Sub
 
 ErrHandler:
@@ -247,7 +273,7 @@ ErrHandler:
         End If
         ' The colour is kept twice: as an OLE value in DefaultColor and as a Color in ᣃ.
         ' GetPlotType then rebuilds the plot.
-        DefaultColor = ColorTranslator.ToOle(ColorDialog1.Color)
+        Module1.DefaultColor = ColorTranslator.ToOle(ColorDialog1.Color)
         ᣃ = ColorDialog1.Color
         GetPlotType()
         Exit Sub
@@ -391,8 +417,8 @@ ErrHandler:
         ' The dialog is modal, so SymbolSolid and SymbSize1 already hold the user's choices when
         ' they are read below.
         SymbolDesc.ShowDialog()
-        ᥱ = SymbolSolid
-        ᤛ = SymbSize1
+        OutlineData2 = SymbolSolid
+        XScreenSampleSize1 = SymbSize1
         InitXY()
         ResizePlots1()
     End Sub
@@ -518,10 +544,7 @@ ErrHandler:
     Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
         Ellipse1()
     End Sub
-    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Ellipse1()
-    End Sub
-    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
+    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
         Color1()
     End Sub
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
@@ -661,5 +684,21 @@ ErrHandler:
         End If
 
 ErrHandler:
+    End Sub
+    ''' <summary>
+    ''' TChart1_ClickSeries: the callout for the clicked point (see ᝏ).
+    ''' </summary>
+    Private Overloads Sub ResetCursor(ByVal PointIndex As Integer, ByVal X As Integer, ByVal Y As Integer)
+        ᝏ(PointIndex, X, Y)
+    End Sub
+    Private Sub WriteCalloutText3(ByVal X As Integer, ByVal Y As Integer, ByVal PointIndex As Integer)
+        ᝏ(PointIndex, X, Y)
+    End Sub
+    ' Edit > Undo Draw and Edit > Delete All do what the Undo and Delete All buttons do.
+    Private Sub ᙗ()
+        UndoText1()
+    End Sub
+    Private Sub ᙀ()
+        DrawingErase1()
     End Sub
 End Class

@@ -105,6 +105,8 @@ Partial Public Class PolarGraph1
         TChart1.Cursor = Cursors.Arrow
         DrawLine1.EnableSelect = True
         SelectFlag = True
+        ' A chart click then selects a text box (CheckObject1).
+        MovePoint = True
     End Sub
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
         Dim dlg
@@ -344,8 +346,15 @@ out2:
 
         Next Count6
 
-        ' LegendTools is not resized here, so it must already hold index 3 before this call.
-        ' Likewise Legend_text must hold index 4 below.
+        ' InitXY switches off LabelBox1 1 to 20.
+        ReDim LabelBox1(20)
+        For Count6 = 1 To 20
+            LabelBox1(Count6) = New RectangleTool(TChart1.Chart)
+            LabelBox1(Count6).Active = False
+        Next Count6
+
+        ReDim LegendTools(3)
+        ReDim Legend_text(4)
         For Count6 = 1 To 3
             LegendTools(Count6) = New Annotation(TChart1.Chart)
             LegendTools(Count6).Active = False
@@ -400,6 +409,9 @@ out2:
         ' non-PolarView chart square and sized to the window height at the time of the call.
         PolarHt = Me.ClientSize.Height - Me.ToolStrip1.Height - Me.MenuStrip1.Height
         PolarWdth = Me.ClientSize.Height - Me.ToolStrip1.Height - Me.MenuStrip1.Height
+        ' ResizePlots1 keeps the chart at this size until Options > Chart Size... changes it.
+        Xsizeplot = PolarWdth
+        Ysizeplot = PolarHt
         ' Both scroll bars start at position 50.
         HScrollBar1.Value = 50
         VScrollBar1.Value = 50
@@ -410,11 +422,13 @@ out2:
         SymbolColor = System.Drawing.Color.Black
 
         Legendcleared = False
-        ManYSpace = SymbSize1
-        SolidSymbols = SymbolSolid
+        ' InitXY sizes and fills the points from these.
+        XScreenSampleSize1 = SymbSize1
+        OutlineData2 = SymbolSolid
         DrawLines = LinePlot
         TitleNum = 1
-        APLTitle = Title11
+        ' The title and its font go to the fields PlotTitle draws from.
+        ᢕ = Title11
 
         AxesTitleFont = New Font("Minsymbol", 12, FontStyle.Regular, GraphicsUnit.Pixel)
         SymbCntr = CLng(Num)
@@ -460,8 +474,12 @@ out2:
 
         AxesFontColor = System.Drawing.ColorTranslator.FromOle(CInt(AxesFontColor1))
 
-        FontString = TitleFont1
-        FontSize = TitleFontSize1
+        agd = TitleFont1
+        agf = TitleFontSize1
+        age = TitleFontBold1
+        agg = TitleFontItalic1
+        ᢰ = TitleFontUnderline1
+        ᢱ = TitleFontStrikeOut1
         Dim FontStyleTitle As FontStyle = FontStyle.Regular
         If TitleFontBold1 = True Then
             FontStyleTitle = FontStyleTitle Or FontStyle.Bold
@@ -475,7 +493,7 @@ out2:
         If TitleFontStrikeOut1 = True Then
             FontStyleTitle = FontStyleTitle Or FontStyle.Strikeout
         End If
-        TitleColor = System.Drawing.ColorTranslator.FromOle(CInt(TitleFontColor1))
+        agh = System.Drawing.ColorTranslator.FromOle(CInt(TitleFontColor1))
 
         SymbolFont = New Font("Symbol", 8, FontStyleTitle, GraphicsUnit.Pixel)
         Dim FontStyleNewSym As FontStyle = FontStyle.Regular

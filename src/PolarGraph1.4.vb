@@ -15,7 +15,6 @@ Partial Public Class PolarGraph1
     Private ActiveTextBox As Integer
     Private DisplayValues2() As Double
     Private DisplayValues() As Double
-    Private AxesTFontColor1 As System.Drawing.Color
     Private YMaxGrid1 As Single
     Private YMinGrid1 As Single
     Private DChartOk As Boolean
@@ -109,10 +108,10 @@ Partial Public Class PolarGraph1
         PolarBar1.Chart.Axes.Left.Title.Font.Strikeout = AxesTFontStrikeOut1
         PolarBar1.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
 
-        PolarBar1.Chart.Axes.Bottom.Title.Font.Color = AxesTFontColor1
-        PolarBar1.Chart.Axes.Right.Title.Font.Color = AxesTFontColor1
-        PolarBar1.Chart.Axes.Left.Title.Font.Color = AxesTFontColor1
-        PolarBar1.Chart.Axes.Top.Title.Font.Color = AxesTFontColor1
+        PolarBar1.Chart.Axes.Bottom.Title.Font.Color = AxesTFontColor
+        PolarBar1.Chart.Axes.Right.Title.Font.Color = AxesTFontColor
+        PolarBar1.Chart.Axes.Left.Title.Font.Color = AxesTFontColor
+        PolarBar1.Chart.Axes.Top.Title.Font.Color = AxesTFontColor
 
         PolarBar1.Chart.Axes.Bottom.Title.AutoSize = True
         PolarBar1.Chart.Axes.Right.Title.AutoSize = True
@@ -148,7 +147,8 @@ Partial Public Class PolarGraph1
         PolarBar1.Chart.Axes.Top.Ticks.Width = 1
         PolarBar1.Pen.Width = CInt(BordSize1)
 
-        Select Case OutlineData1
+        ' Options > Axes Visible sets PlotType2.
+        Select Case PlotType2
             Case Is = 1
                 PolarBar1.Chart.Axes.Top.Visible = True
             Case Is = 2
@@ -193,9 +193,9 @@ nef:
         PolarBar1.Chart.Axes.Right.Labels.Style = Steema.TeeChart.AxisLabelStyle.Auto
         PolarBar1.Chart.Axes.Top.Labels.Style = Steema.TeeChart.AxisLabelStyle.Auto
         If DChartOk = False Then
-            ' When DChartOk is False, the vertical axis is fixed to the grid limits. When it is
-            ' True, all axes scale themselves.
-            PolarBar1.GetVertAxis.SetMinMax(YBot1, YTop1)
+            ' When DChartOk is False, the vertical axis is fixed to the grid limits (lowest, then
+            ' highest). When it is True, all axes scale themselves.
+            PolarBar1.GetVertAxis.SetMinMax(YTop1, YBot1)
             PolarBar1.Chart.Axes.Top.Labels.RoundFirstLabel = True
         ElseIf DChartOk = True Then
             PolarBar1.Chart.Axes.Bottom.AutomaticMaximum = True
@@ -234,7 +234,7 @@ nef:
             ' X values are negated, so 30 is plotted at -30.
             XVal1 = -DisplayValues2(index)
 
-            PolarBar1.Add(XVal1, DisplayValues(index))
+            PolarBar1.Add(XVal1, DisplayValues(index), ᡊ(index), ᠮ(index))
 
         Next index
 
@@ -380,6 +380,8 @@ nef:
         CalloutAnnot.Active = False
         CalloutAnnot.Left = TChart1.Left
         CalloutAnnot.Top = TChart1.Top
+        ' ᝏ writes the clicked point's data into this callout.
+        ᙥᙂ = CalloutAnnot
 
 
     End Sub
@@ -409,11 +411,6 @@ nef:
         Dim KeyValue1 As Integer = e.KeyValue
     End Sub
 
-
-    Private Sub TChart1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-
-
-    End Sub
 
     Private Sub sg_RowColChange(ByVal sender As System.Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs)
         Dim myRow As Long
@@ -517,13 +514,13 @@ nerr9902:
                 If NumbTextBox = True Then
                     UndoDrawToolStripMenuItem.Enabled = False
                     ' A text box is removed by hiding its border, making it transparent and
-                    ' clearing VoorGrNumb. The tool itself stays in TextBox1.
+                    ' clearing UndoTextStore. The tool itself stays in TextBox1.
                     TextBox1(ActiveTextBox).Shape.Pen.Visible = True
                     TextBox1(ActiveTextBox).Shape.Pen.Color = Color.Black
                     TextBox1(ActiveTextBox).Shape.Pen.Visible = False
                     TextBox1(ActiveTextBox).Shape.Transparent = True
                     NumbTextBox = False
-                    VoorGrNumb(ActiveTextBox) = False
+                    UndoTextStore(ActiveTextBox) = False
                     CompactObjects()
                     NumbTextBox = False
 
@@ -542,25 +539,26 @@ nerr7:
         On Error GoTo EndofSub4598
 
         ' All boxes lose their highlight first, so at most one box is shown as selected after the
-        ' search. TextBox1, XPos, YPos and VoorGrNumb are indexed from 1 to NumberTextBoxes.
-        For index = 1 To NumberTextBoxes
+        ' search. TextBox1, UndoTextXX, UndoTextYY and UndoTextStore are indexed from 1 to
+        ' VarTextCount, as PolarGraph1_MouseDown fills them.
+        For index = 1 To VarTextCount
             TextBox1(index).Shape.Pen.Visible = True
             TextBox1(index).Shape.Pen.Color = Color.Black
             TextBox1(index).Shape.Pen.Visible = False
             TextBox1(index).Shape.Transparent = True
             NumbTextBox = False
         Next
-        For index = 1 To NumberTextBoxes
+        For index = 1 To VarTextCount
             XText = TextBox1(index).Width
             YText = TextBox1(index).Height
 
-            ' Boxes removed with Delete have VoorGrNumb cleared, so they can no longer be picked
+            ' Boxes removed with Delete have UndoTextStore cleared, so they can no longer be picked
             ' here.
-            If VoorGrNumb(index) = True Then
+            If UndoTextStore(index) = True Then
                 ' A box is hit only when the point lies inside its pixel rectangle, whose top-left
-                ' corner comes from XPos/YPos in axis units and whose size comes from the box's
+                ' corner comes from UndoTextXX/UndoTextYY in axis units and whose size comes from the box's
                 ' Width and Height. Only the first match is selected.
-                If (XPix >= PolarBar1.CalcXPosValue(XPos(index))) And (XPix <= PolarBar1.CalcXPosValue(XPos(index)) + XText) And (YPix >= PolarBar1.CalcYPosValue(YPos(index))) And (YPix <= PolarBar1.CalcYPosValue(YPos(index)) + YText) Then
+                If (XPix >= PolarBar1.CalcXPosValue(UndoTextXX(index))) And (XPix <= PolarBar1.CalcXPosValue(UndoTextXX(index)) + XText) And (YPix >= PolarBar1.CalcYPosValue(UndoTextYY(index))) And (YPix <= PolarBar1.CalcYPosValue(UndoTextYY(index)) + YText) Then
                     ActiveTextBox = index
                     NumbTextBox = True
                     ActiveTextBox = index

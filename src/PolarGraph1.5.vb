@@ -6,6 +6,38 @@ Imports Steema.TeeChart.Styles
 Partial Public Class PolarGraph1
     Inherits System.Windows.Forms.Form
 
+    ' Mode flags set by the draw-mode starters (InsertText1, SymbolText, LineDraw1, BoxDraw1,
+    ' Ellipse1, the Cursor button) and cleared by UnDoStatus.
+    Private MovePoint, DrawText, DrawSymbol, DrawLineSelect As Boolean
+    Private DrawBox, DrawBoxSelect, DrawEllipseSelect, DrawEllipsefillSelect As Boolean
+    Private CursorXpos, CursorYpos As Integer
+    ' The undo stack: one "UndoText" or "UndoLine" entry per placed object.
+    Private UndoCount As Integer
+    Private UndoAction() As String
+    ' Text boxes and symbols placed on the chart (TextBox1) and their settings.
+    Private VarTextCount, TextBoxCounter As Integer
+    Private TextColor As Color
+    Private DrawTextFont As String
+    Private DrawTextFonstSize As Single
+    Private DrawTextBold, DrawTextItalic, DrawTextunderLine As Boolean
+    Private UnDoTextColor() As Color
+    Private UnDodrawTextString(), UndoTextStr() As String
+    Private UnDoDrawTextSize(), UndoTextX(), UndoTextY() As Single
+    Private UnDoTextBold(), UnDoTextItalic(), UnDoTextUnderLine(), UndoTextStore() As Boolean
+    Private UndoTextXX(), UndoTextYY() As Double
+    ' Lines, boxes and ellipses drawn with DrawLine1. The pen starts black, 1 pixel, solid.
+    Private DrawLineCount As Integer
+    Private DrawLineColor As Color = Color.Black
+    Private DrawLineWidth As Integer = 1
+    Private DrawLineType As System.Drawing.Drawing2D.DashStyle
+    Private DrawLineBrushSetup As Boolean
+    Private DrawLineStyle() As System.Drawing.Drawing2D.DashStyle
+    Private DrawLineStr() As String
+    Private DrawLineBrush(), DrawLineWidths() As Boolean
+    Private DrawLineColour() As Color
+    Private XDrawLineS(), YDrawLineS() As Integer
+    Private XDrawLine(), YDrawLine() As Double
+
 #Region "Events"
 
     Private Sub PolarGraph1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.MouseDown

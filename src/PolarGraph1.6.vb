@@ -346,7 +346,8 @@ Partial Public Class PolarGraph1
     End Sub
     Private Sub TChart1_RoundRectClicked(ByVal obj As DrawLine) Handles DrawLine1.Select
 
-        DrawLine1Select = True
+        ' A selected line is deleted with the Delete key (TChart1_KeyDown1).
+        DrawLineNumb = True
     End Sub
 
     Private Sub ChartLegendToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChartLegendToolStripMenuItem.Click
@@ -399,6 +400,8 @@ Partial Public Class PolarGraph1
             ToolStripMenuItem10.Checked = True
             ShowCallouts1 = True
         End If
+        ' ᝏ shows the callout of a clicked point only while this item is checked.
+        ᙏᙂ = ShowCallouts1
     End Sub
     Private Sub TrueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
         TChart1.Zoom.Direction = ZoomDirections.Both
@@ -447,8 +450,8 @@ Partial Public Class PolarGraph1
         GetPapsize5()
         ' Converts the current pixel size back to centimetres so the resize dialog opens with the
         ' current values.
-        Xplotsize = Xsizeplot / SX8 * 2.54
-        Yplotsize = Ysizeplot / SY8 * 2.54
+        Xplotsize = TChart1.Width / SX8 * 2.54
+        Yplotsize = TChart1.Height / SY8 * 2.54
         ResizePlot1.ShowDialog()
         ' A Cancel1 of -1 means the dialog was cancelled. It is reset to 0 so the next dialog
         ' starts clear.
@@ -579,6 +582,15 @@ Partial Public Class PolarGraph1
             Next
 
         End If
+        ' DisplaySymbols draws these: the count, colours and names, and for each entry its
+        ' Minsymbol character (symbol code + 32, as ConvertSymbol maps it).
+        ᠨ = NumColor1
+        ᢎ = Contour1
+        ᡆ = PlotName1
+        ReDim ᡈ(CInt(NumColor1))
+        For J = 1 To NumColor1
+            ᡈ(J) = ᡇ(J - 1) + 32
+        Next
         Exit Sub
 1:
         Cursor.Current = Cursors.Default

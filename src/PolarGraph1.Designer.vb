@@ -8,38 +8,13 @@ Partial Class PolarGraph1
 
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
-    Friend WithEvents NewToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents BakProcToolStripButton As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents WindowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents UndoToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents RedoToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents FToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents IToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents GToolStripButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents TextToolStripSeparator As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents bbToolStripLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents HHToolStripLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UndoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RedoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents FindToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FindAndReplaceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GoToToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TimeDateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents AutoWordSelectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents WordWrapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SetFontToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
@@ -62,62 +37,30 @@ Partial Class PolarGraph1
     Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UndoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintSetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
     Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
-    Friend WithEvents StatusBarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents GToolStripButton1 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents OToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ContentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
     Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
     Friend WithEvents PrintDocument2 As System.Drawing.Printing.PrintDocument
     Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
     Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
-    Friend WithEvents SaveToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents FromtFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RagToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CysToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TChart1 As Steema.TeeChart.TChart
     Friend WithEvents DrawLine1 As Steema.TeeChart.Tools.DrawLine
     Friend WithEvents DrawLine3 As Steema.TeeChart.Tools.DrawLine
     Friend WithEvents RectangleTool1 As Steema.TeeChart.Tools.RectangleTool
     Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ContentsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DrawLine2 As Steema.TeeChart.Tools.DrawLine
     Friend WithEvents DrawLine6 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents DrawLine7 As Steema.TeeChart.Tools.DrawLine
-    Friend WithEvents DrawLine8 As Steema.TeeChart.Tools.DrawLine
     Friend WithEvents Rotate1 As Steema.TeeChart.Tools.Rotate
-    Friend WithEvents ChartsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LegendScrollBar1 As Steema.TeeChart.Tools.LegendScrollBar
-    Friend WithEvents FrequencyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents CToolStripButton As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FToolStripButton1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents VScrollBar1 As System.Windows.Forms.VScrollBar
     Friend WithEvents HScrollBar1 As System.Windows.Forms.HScrollBar
-    Friend WithEvents CallOutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PolarBar1 As Steema.TeeChart.Styles.PolarBar
-    Friend WithEvents ThemesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PtSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DiSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents WindowsClassicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents IemsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents StandardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
 
     Private intValue1 As Integer
     Private intValue2 As Integer
@@ -230,7 +173,6 @@ Partial Class PolarGraph1
     Private flag18 As Boolean
     Private font1 As System.Drawing.Font
     Private font2 As System.Drawing.Font
-    Private color1 As System.Drawing.Color
     Private color2 As System.Drawing.Color
     Private text7 As String
     Private flag19 As Boolean

@@ -8,7 +8,6 @@ Partial Public Class PolarGraph1
     Friend WithEvents SampleLegendToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NameLegendToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
-    Private Symbol() As Single
     Private GraphType As String
     Private Loopmax As Long
     Private SymbolType1() As Single
@@ -33,7 +32,7 @@ Partial Public Class PolarGraph1
     Private TextBold As Boolean
     Private TextItalics As Boolean
     Private TextUnderLine As Boolean
-    Private LineColor1 As System.Drawing.Color
+    Private LineColor1 As System.Drawing.Color = System.Drawing.Color.Black
     Private TextColor1 As System.Drawing.Color
     Private PolarX() As Single
     Private PolarY() As Single
@@ -212,6 +211,13 @@ stoperror1:
         POLARAct = False
         POLARActivate = False
 
+        MovePoint = False
+        DrawText = False
+        DrawSymbol = False
+        DrawLineSelect = False
+        DrawBoxSelect = False
+        DrawEllipseSelect = False
+
         DrawLine1.EnableDraw = False
 
     End Sub
@@ -246,7 +252,7 @@ stoperror1:
     End Sub
 
     ''' <summary>
-    ''' Fills Color1 from the ColSet1 palette for entries 1 to Loopmax. Entry 0 is never set here.
+    ''' Fills ᠭ (read by GetGraphCoords) from the ColSet1 palette for entries 1 to Loopmax. Entry 0 is never set here.
     ''' </summary>
     Public Sub GetColors()
 
@@ -257,30 +263,30 @@ stoperror1:
         '        '   May change symbol colors
         '        '======================================
         For i = 1 To Loopmax
-            ' Color1 is grown by one on each pass, so after the loop its upper bound equals
+            ' ᠭ is grown by one on each pass, so after the loop its upper bound equals
             ' Loopmax.
-            ReDim Preserve Color1(i)
+            ReDim Preserve ᠭ(i)
             Select Case ColorCode(i)
                 ' Any colour code outside 1 to 14 is replaced with 5 before the palette lookup.
                 Case Is < 1, Is > 14
                     ColorCode(i) = 5
             End Select
             'If redraw symbols with another set of colors then clear area
-            If ColorCode(i) = 1 Then Color1(i) = ColSet1(1)
-            If ColorCode(i) = 2 Then Color1(i) = ColSet1(2)
-            If ColorCode(i) = 3 Then Color1(i) = ColSet1(3)
-            If ColorCode(i) = 4 Then Color1(i) = ColSet1(4)
-            If ColorCode(i) = 5 Then Color1(i) = ColSet1(5)
-            If ColorCode(i) = 6 Then Color1(i) = ColSet1(6)
-            If ColorCode(i) = 7 Then Color1(i) = ColSet1(7)
-            If ColorCode(i) = 8 Then Color1(i) = ColSet1(8)
-            If ColorCode(i) = 9 Then Color1(i) = ColSet1(9)
-            If ColorCode(i) = 10 Then Color1(i) = ColSet1(10)
-            If ColorCode(i) = 11 Then Color1(i) = ColSet1(11)
-            If ColorCode(i) = 12 Then Color1(i) = ColSet1(12)
-            If ColorCode(i) = 13 Then Color1(i) = ColSet1(13)
-            If ColorCode(i) = 14 Then Color1(i) = ColSet1(14)
-            If ColorCode(i) = 15 Then Color1(i) = ColSet1(15)
+            If ColorCode(i) = 1 Then ᠭ(i) = ColSet1(1)
+            If ColorCode(i) = 2 Then ᠭ(i) = ColSet1(2)
+            If ColorCode(i) = 3 Then ᠭ(i) = ColSet1(3)
+            If ColorCode(i) = 4 Then ᠭ(i) = ColSet1(4)
+            If ColorCode(i) = 5 Then ᠭ(i) = ColSet1(5)
+            If ColorCode(i) = 6 Then ᠭ(i) = ColSet1(6)
+            If ColorCode(i) = 7 Then ᠭ(i) = ColSet1(7)
+            If ColorCode(i) = 8 Then ᠭ(i) = ColSet1(8)
+            If ColorCode(i) = 9 Then ᠭ(i) = ColSet1(9)
+            If ColorCode(i) = 10 Then ᠭ(i) = ColSet1(10)
+            If ColorCode(i) = 11 Then ᠭ(i) = ColSet1(11)
+            If ColorCode(i) = 12 Then ᠭ(i) = ColSet1(12)
+            If ColorCode(i) = 13 Then ᠭ(i) = ColSet1(13)
+            If ColorCode(i) = 14 Then ᠭ(i) = ColSet1(14)
+            If ColorCode(i) = 15 Then ᠭ(i) = ColSet1(15)
         Next i
         Exit Sub
 stoperror1:
@@ -318,6 +324,16 @@ stoperror1:
         Dim MyPosY2 As Single
 
         Dim i As Integer
+
+        ' Each template line read by Open Template runs from the point (top X, left Y, right C) to
+        ' the point (top X size, left Y size, right U).
+        PointCount = numVtemplate
+        PolarX = VXplottemplate
+        PolarY2 = VYplottemplate
+        PolarY3 = VCplottemplate
+        PolarY = Xsizetemplate
+        PolarY1 = Ysizetemplate
+        PolarY6 = Uplot
 
         DrawLine6.Pen.Color = LineColor1
         DrawLine6.Pen.Width = 1
@@ -442,29 +458,29 @@ stoperror1:
 
         On Error GoTo stoperror1
         '      '=====================================================================
-        '      'Color1 array has to be redimensioned to hold the reclassed colours
+        '      'ᠭ array has to be redimensioned to hold the reclassed colours
         '      '=====================================================================
-        ReDim Preserve Color1(I)
+        ReDim Preserve ᠭ(I)
         Select Case ColorCode(I)
             Case Is < 1, Is > 14
                 ColorCode(I) = 5
         End Select
         'If redraw symbols with another set of colors then clear area
-        If ColorCode(I) = 1 Then Color1(I) = ColSet1(1)
-        If ColorCode(I) = 2 Then Color1(I) = ColSet1(2)
-        If ColorCode(I) = 3 Then Color1(I) = ColSet1(3)
-        If ColorCode(I) = 4 Then Color1(I) = ColSet1(4)
-        If ColorCode(I) = 5 Then Color1(I) = ColSet1(5)
-        If ColorCode(I) = 6 Then Color1(I) = ColSet1(6)
-        If ColorCode(I) = 7 Then Color1(I) = ColSet1(7)
-        If ColorCode(I) = 8 Then Color1(I) = ColSet1(8)
-        If ColorCode(I) = 9 Then Color1(I) = ColSet1(9)
-        If ColorCode(I) = 10 Then Color1(I) = ColSet1(10)
-        If ColorCode(I) = 11 Then Color1(I) = ColSet1(11)
-        If ColorCode(I) = 12 Then Color1(I) = ColSet1(12)
-        If ColorCode(I) = 13 Then Color1(I) = ColSet1(13)
-        If ColorCode(I) = 14 Then Color1(I) = ColSet1(14)
-        If ColorCode(I) = 15 Then Color1(I) = ColSet1(15)
+        If ColorCode(I) = 1 Then ᠭ(I) = ColSet1(1)
+        If ColorCode(I) = 2 Then ᠭ(I) = ColSet1(2)
+        If ColorCode(I) = 3 Then ᠭ(I) = ColSet1(3)
+        If ColorCode(I) = 4 Then ᠭ(I) = ColSet1(4)
+        If ColorCode(I) = 5 Then ᠭ(I) = ColSet1(5)
+        If ColorCode(I) = 6 Then ᠭ(I) = ColSet1(6)
+        If ColorCode(I) = 7 Then ᠭ(I) = ColSet1(7)
+        If ColorCode(I) = 8 Then ᠭ(I) = ColSet1(8)
+        If ColorCode(I) = 9 Then ᠭ(I) = ColSet1(9)
+        If ColorCode(I) = 10 Then ᠭ(I) = ColSet1(10)
+        If ColorCode(I) = 11 Then ᠭ(I) = ColSet1(11)
+        If ColorCode(I) = 12 Then ᠭ(I) = ColSet1(12)
+        If ColorCode(I) = 13 Then ᠭ(I) = ColSet1(13)
+        If ColorCode(I) = 14 Then ᠭ(I) = ColSet1(14)
+        If ColorCode(I) = 15 Then ᠭ(I) = ColSet1(15)
         Exit Sub
 stoperror1:
         Windows.Forms.Cursor.Current = Cursors.Default
@@ -504,6 +520,7 @@ stoperror1:
         UnDoStatus()
         LinePlotActivate = True
         LinePlotActive = True
+        DrawLineSelect = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = LineColor1
         DrawLine1.Pen.Width = 1
@@ -514,46 +531,46 @@ stoperror1:
 
     ''' <summary>
     ''' Undoes only the most recent drawing step. Afterwards both undo controls are disabled and
-    ''' Undo returns to 0, so undo stays off until something re-enables it. Any error, including
-    ''' DrawUndo1 not being allocated, is swallowed by the empty handler.
+    ''' UndoCount returns to 0, so undo stays off until something re-enables it. Any error, including
+    ''' UndoAction not being allocated, is swallowed by the empty handler.
     ''' </summary>
     Private Sub UndoText1()
         On Error GoTo Procedure_Err
-        If DrawUndo1(Undo) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
+        If UndoAction(UndoCount) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
             ' Lines may have been removed by other means, so the line counter is clamped to the
             ' real count before it is used as an index.
-            If Undo1 > DrawLine1.Lines.Count Then
-                Undo1 = DrawLine1.Lines.Count
+            If DrawLineCount > DrawLine1.Lines.Count Then
+                DrawLineCount = DrawLine1.Lines.Count
             End If
-            ' Undo1 is a count, so the newest line is at Undo1 - 1.
-            DrawLine1.Selected = DrawLine1.Lines.Item(Undo1 - 1)
+            ' DrawLineCount is a count, so the newest line is at DrawLineCount - 1.
+            DrawLine1.Selected = DrawLine1.Lines.Item(DrawLineCount - 1)
             DrawLine1.DeleteSelected()
-            Undo1 = Undo1 - 1
+            DrawLineCount = DrawLineCount - 1
 
             DrawUndo = "UndoLine"
 
 
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
-            Undo = 0
+            UndoCount = 0
             TChart1.Refresh()
 
-        ElseIf DrawUndo1(Undo) = "UndoText" And CancelDrawing1 > 0 Then
-            ' TempLine1 is 1-based and CancelDrawing1 is its count. The topmost entry is disposed,
+        ElseIf UndoAction(UndoCount) = "UndoText" And VarTextCount > 0 Then
+            ' TextBox1 is 1-based and VarTextCount is its count. The topmost entry is disposed,
             ' and the count is lowered so it is not touched again.
-            TempLine1(CancelDrawing1).EndEdit()
-            TempLine1(CancelDrawing1).Active = False
+            TextBox1(VarTextCount).EndEdit()
+            TextBox1(VarTextCount).Active = False
 
-            TempLine1(CancelDrawing1).Dispose()   'Keep disposing because text on TempLine always enabled 
-            CancelDrawing1 = CancelDrawing1 - 1
+            TextBox1(VarTextCount).Dispose()   'Keep disposing because text on TextBox1 always enabled 
+            VarTextCount = VarTextCount - 1
             DrawUndo = "UndoText"
 
 
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
-            Undo = 0
+            UndoCount = 0
             TChart1.Refresh()
-        ElseIf CancelDrawing1 = 0 And Undo1 = 0 Then
+        ElseIf VarTextCount = 0 And DrawLineCount = 0 Then
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
             GoTo Procedure_Exit
@@ -579,13 +596,13 @@ Procedure_Err:
         If response = DialogResult.No Then 'User chose No
             Exit Sub
         End If
-        ' Disposed TempLine1 entries stay in the array. Resetting CancelDrawing1 to 0 below is
+        ' Disposed TextBox1 entries stay in the array. Resetting VarTextCount to 0 below is
         ' what stops them from being reused.
-        For i = 1 To CancelDrawing1
-            TempLine1(i).EndEdit()
-            TempLine1(i).Active = False
-            TempLine1(i).Dispose()   'Keep Dispose because text on Templine always enabled 
-            TempLine1(i).Invalidate()
+        For i = 1 To VarTextCount
+            TextBox1(i).EndEdit()
+            TextBox1(i).Active = False
+            TextBox1(i).Dispose()   'Keep Dispose because text on TextBox1 always enabled 
+            TextBox1(i).Invalidate()
         Next
         ' Deleting from the end keeps the lower indices valid while the list shrinks.
         For i = DrawLine1.Lines.Count - 1 To 0 Step -1
@@ -616,9 +633,10 @@ Procedure_Err:
         ShapeNum1 = 0
         TextST = 0
         ' All counters return to zero, so the next drawing starts numbering again from 1.
-        CancelDrawing1 = 0
+        VarTextCount = 0
         UndoText = 0
-        Undo1 = 0
+        DrawLineCount = 0
+        UndoCount = 0
         Triangle2 = 0
         PointCount = 0
         Triangle1 = 0
@@ -637,6 +655,7 @@ Procedure_Err:
         UnDoStatus()
         SliceLineBox = True
         PieSliceActive = True
+        DrawEllipseSelect = True
 
         ' 3D view is switched off before drawing ellipses.
         TChart1.Aspect.View3D = False
@@ -688,6 +707,14 @@ stoperror1:
         TextItalics = NewSymbolFont.Italic
         TextUnderLine = NewSymbolFont.Underline
         TextColor1 = NewSymbolColor
+        ' The chart click (PolarGraph1_MouseDown) places the symbol with these settings.
+        DrawSymbol = True
+        DrawTextFont = TextFont
+        DrawTextFonstSize = TextSize
+        DrawTextBold = TextBold
+        DrawTextItalic = TextItalics
+        DrawTextunderLine = TextUnderLine
+        TextColor = TextColor1
         ' With no symbol chosen, symbol mode is already on but SymbolType keeps its previous
         ' value.
         If SelSymbol = "" Then Exit Sub

@@ -268,14 +268,14 @@ Trap1:
             ' Docking is turned off so the size and location set below take effect.
             TChart1.Dock = System.Windows.Forms.DockStyle.None
 
-            If WidthHeight = True Then
+            If ᝫᙂ = True Then
                 ' Fills the client area below both strips; otherwise the stored plate size is
                 ' used.
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
-                TChart1.Height = HeightPlateValueDown
-                TChart1.Width = WidthPlateValueDown
+                TChart1.Height = ᝪᙂ
+                TChart1.Width = ᝩᙂ
             End If
 
 
@@ -342,12 +342,12 @@ Trap1:
         If Me.WindowState = System.Windows.Forms.FormWindowState.Maximized Then
             TChart1.Dock = System.Windows.Forms.DockStyle.None
 
-            If WidthHeight = True Then
+            If ᝫᙂ = True Then
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
             Else
-                TChart1.Height = HeightPlateValueDown
-                TChart1.Width = WidthPlateValueDown
+                TChart1.Height = ᝪᙂ
+                TChart1.Width = ᝩᙂ
             End If
 
 
@@ -425,15 +425,15 @@ Trap1:
 
     Private Sub CallOutAnnotationsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem12.Click
 
-        ' The check mark on ToolStripMenuItem10 holds the callout state; InitAnnotCallout runs
+        ' The check mark on ToolStripMenuItem12 holds the callout state; InitAnnotCallout runs
         ' only when turning callouts on.
-        If ToolStripMenuItem10.Checked = True Then
-            ToolStripMenuItem10.Checked = False
+        If ToolStripMenuItem12.Checked = True Then
+            ToolStripMenuItem12.Checked = False
             TAnnot = False
         Else
             'Initialize the annotations 
             InitAnnotCallout()
-            ToolStripMenuItem10.Checked = True
+            ToolStripMenuItem12.Checked = True
             TAnnot = True
         End If
 

@@ -52,6 +52,7 @@ Partial Public Class XYMultiLine
             Open1(Filename1, Delimiter1, Skip1, Filter1)
             ReadGridMultiLIne()
             GetGraphCoords()
+            GetPlotType()
 
 
         End If
@@ -161,6 +162,9 @@ ErrHandler:
         ' Converts the centimetre sizes chosen in the dialog to pixels before ResizePlots1 uses
         ' them.
         GetPapsize5()
+        ᝫᙂ = Autosizemap
+        ᝩᙂ = pixwidth
+        ᝪᙂ = pixheight
         ResizePlots1()
 
         If TChart1.Width > Me.Width Or TChart1.Height > Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height Then

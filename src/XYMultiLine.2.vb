@@ -239,54 +239,54 @@ Err_Renamed:
     Public Sub ConvertColors(ByRef I As Integer)
         On Error GoTo Err_Renamed
         ReDim Preserve ᢾ(I)
-        ' Codes outside 1..14 are written back to Module1.Color as 5. A code n then picks
+        ' Codes outside 1..14 are written back to Module1.ColorCode as 5. A code n then picks
         ' ColSet1(n).
-        If Module1.Color(I) < 1 Or Module1.Color(I) > 14 Then
-            Module1.Color(I) = 5
+        If Module1.ColorCode(I) < 1 Or Module1.ColorCode(I) > 14 Then
+            Module1.ColorCode(I) = 5
         End If
-        If Module1.Color(I) = 1 Then
+        If Module1.ColorCode(I) = 1 Then
             ᢾ(I) = ColSet1(1)
         End If
-        If Module1.Color(I) = 2 Then
+        If Module1.ColorCode(I) = 2 Then
             ᢾ(I) = ColSet1(2)
         End If
-        If Module1.Color(I) = 3 Then
+        If Module1.ColorCode(I) = 3 Then
             ᢾ(I) = ColSet1(3)
         End If
-        If Module1.Color(I) = 4 Then
+        If Module1.ColorCode(I) = 4 Then
             ᢾ(I) = ColSet1(4)
         End If
-        If Module1.Color(I) = 5 Then
+        If Module1.ColorCode(I) = 5 Then
             ᢾ(I) = ColSet1(5)
         End If
-        If Module1.Color(I) = 6 Then
+        If Module1.ColorCode(I) = 6 Then
             ᢾ(I) = ColSet1(6)
         End If
-        If Module1.Color(I) = 7 Then
+        If Module1.ColorCode(I) = 7 Then
             ᢾ(I) = ColSet1(7)
         End If
-        If Module1.Color(I) = 8 Then
+        If Module1.ColorCode(I) = 8 Then
             ᢾ(I) = ColSet1(8)
         End If
-        If Module1.Color(I) = 9 Then
+        If Module1.ColorCode(I) = 9 Then
             ᢾ(I) = ColSet1(9)
         End If
-        If Module1.Color(I) = 10 Then
+        If Module1.ColorCode(I) = 10 Then
             ᢾ(I) = ColSet1(10)
         End If
-        If Module1.Color(I) = 11 Then
+        If Module1.ColorCode(I) = 11 Then
             ᢾ(I) = ColSet1(11)
         End If
-        If Module1.Color(I) = 12 Then
+        If Module1.ColorCode(I) = 12 Then
             ᢾ(I) = ColSet1(12)
         End If
-        If Module1.Color(I) = 13 Then
+        If Module1.ColorCode(I) = 13 Then
             ᢾ(I) = ColSet1(13)
         End If
-        If Module1.Color(I) = 14 Then
+        If Module1.ColorCode(I) = 14 Then
             ᢾ(I) = ColSet1(14)
         End If
-        If Module1.Color(I) = 15 Then
+        If Module1.ColorCode(I) = 15 Then
             ᢾ(I) = ColSet1(15)
         End If
         Exit Sub
@@ -342,7 +342,7 @@ Err_Renamed:
         DrawLine1.Pen.Width = 1
         ' One DrawLine tool serves both lines and ellipses. The Style set here decides which shape
         ' the next drag produces.
-        DrawLine1.Style = DrawLineStyle.Line
+        DrawLine1.Style = Steema.TeeChart.Tools.DrawLineStyle.Line
         DrawLine1.EnableDraw = True
     End Sub
     Private Sub UndoDrawLine()
@@ -463,7 +463,7 @@ err_renam:
         DrawLine1.Active = True
         DrawLine1.Pen.Color = ᤞ
         DrawLine1.Pen.Width = 1
-        DrawLine1.Style = DrawLineStyle.Ellipse
+        DrawLine1.Style = Steema.TeeChart.Tools.DrawLineStyle.Ellipse
         DrawLine1.EnableDraw = True
 
     End Sub

@@ -12,7 +12,7 @@ Partial Public Class XYMultiLine
     Dim LabelOffset As Integer
     Dim PrintGrid As Boolean
     Dim PrintLinePlot As Boolean
-    Dim PlotTitle As String
+    Dim GraphTitle As String
     Dim PrintMultiBar As Boolean
     Dim AnnotFontName As String
     Dim AnnotFontSize As Single
@@ -25,7 +25,7 @@ Partial Public Class XYMultiLine
     Dim PlotTitleFontName As String
     Dim PlotTitleFontSize As Single
     Dim PlotTitleColor As System.Drawing.Color
-    Dim AxisTitles() As String
+    Dim AxisTitles(4) As String
     Dim PlotDefaultColor As System.Drawing.Color
     Dim PrintFontColor As System.Drawing.Color
     Dim PrintLabels As Boolean
@@ -63,9 +63,7 @@ Partial Public Class XYMultiLine
         ' Any runtime error jumps to pp, which only restores the cursor. Every step after the
         ' failing line is skipped without any message, including the border-width menu at the end.
         On Error GoTo pp
-        ReDim RectangleTool1(0)
-        RectangleTool1(0) = New RectangleTool(TChart1.Chart)
-        RectangleTool1(0).Active = False
+        RectangleTool1.Active = False
         Annotation1.Active = False
         ' Only index 1 is filled, so RectangleTool2(0) stays Nothing.
         ReDim RectangleTool2(1)
@@ -189,19 +187,19 @@ Partial Public Class XYMultiLine
         PrintFieldLines = Fieldlines1    ' solo verticali
         ' FromOle reads the integer as an OLE colour in BGR order. For example, &HFF gives red and
         ' &HFF0000 gives blue.
-        PlotDefaultColor = ColorTranslator.FromOle(DefaultColor)
+        AxesColor = ColorTranslator.FromOle(DefaultColor)
         ' Tickmarks1 is forced to True before it is copied. ShowTickMarks therefore always starts
         ' True, and on this path the tick-mark menu item always ends up checked.
         Tickmarks1 = True
         ShowTickMarks = Tickmarks1
         PrintPreview = False
         PrintFontColor = ColorTranslator.FromOle(FontColor1)
-        PrintLineColor = Color.Black
-        PrintGrid = False
+        ᤞ = Color.Black
+        GridVisible = False
         PrintMargin = 10
         PrintMultiBar = MultiBar1
-        PrintSymbolSize = SymbSize1
-        PrintSymbolSolid = SymbolSolid
+        PointSize = SymbSize1
+        PointFilled = SymbolSolid
         PrintLinePlot = LinePlot
         PrintLineWidth = 1
 
@@ -213,6 +211,8 @@ Partial Public Class XYMultiLine
         ' Records the form size at setup as the starting reference.
         StartWidth = Me.Width
         StartHeight = Me.Height
+        ' Until a chart size is chosen (Options > Chart Size...) the chart fills the window.
+        ᝫᙂ = True
 
         ' Both scroll bars restart at 50, and ScrollReset marks that they were just reset.
         HScrollBar1.Value = 50
@@ -225,7 +225,7 @@ Partial Public Class XYMultiLine
         PlotMinY = MinYT1
         PlotMaxY = MaxYT1
 
-        PlotTitle = Title11
+        GraphTitle = Title11
         Line1.Title = Series1Title
         Line2.Title = Series2Title
         Line3.Title = Series3Title
@@ -268,7 +268,7 @@ Partial Public Class XYMultiLine
         If TitleFontUnderline1 = True Then fStyle = fStyle Or FontStyle.Underline
         If TitleFontStrikeOut1 = True Then fStyle = fStyle Or FontStyle.Strikeout
 
-        PlotTitleColor = ColorTranslator.FromOle(TitleFontColor1)
+        TitleColor = ColorTranslator.FromOle(TitleFontColor1)
 
         ' The Greek symbol font takes the title's style flags built just above. The title name and
         ' size are stored separately, without the style.
@@ -287,8 +287,6 @@ Partial Public Class XYMultiLine
         AnnotFontSize = 10
         AnnotFontBold = False
         AnnotFontItalic = False
-        ' AxisTitles must already have an upper bound of at least 4. Otherwise the error handler
-        ' is taken here and the rest of the setup never runs.
         AxisTitles(0) = AxesTitle(0)
         AxisTitles(1) = AxesTitle(1)
         AxisTitles(2) = AxesTitle(2)
@@ -380,7 +378,7 @@ pp:
     End Sub
     ''' <summary>
     ''' Copies the global axis font settings onto all four axes of the chart that Line1 belongs to.
-    ''' PlotDefaultColor must already be set, so this belongs after InitVariables. Unlike the
+    ''' AxesColor must already be set, so this belongs after InitVariables. Unlike the
     ''' routines above, this one has no error handler, so an error here reaches the caller.
     ''' </summary>
     Public Sub SetChartFonts()
@@ -414,12 +412,12 @@ pp:
         Line1.Chart.Axes.Left.Labels.Font.Strikeout = AxesFontStrikeOut1
         Line1.Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
 
-        ' Axis labels and titles both take PlotDefaultColor. The label and title colours built in
+        ' Axis labels and titles both take AxesColor. The label and title colours built in
         ' InitVariables are not applied here.
-        Line1.Chart.Axes.Bottom.Labels.Font.Color = PlotDefaultColor
-        Line1.Chart.Axes.Right.Labels.Font.Color = PlotDefaultColor
-        Line1.Chart.Axes.Left.Labels.Font.Color = PlotDefaultColor
-        Line1.Chart.Axes.Top.Labels.Font.Color = PlotDefaultColor
+        Line1.Chart.Axes.Bottom.Labels.Font.Color = AxesColor
+        Line1.Chart.Axes.Right.Labels.Font.Color = AxesColor
+        Line1.Chart.Axes.Left.Labels.Font.Color = AxesColor
+        Line1.Chart.Axes.Top.Labels.Font.Color = AxesColor
 
         '************************
         Line1.Chart.Axes.Bottom.Title.Font.Name = AxesTFont1
@@ -452,10 +450,10 @@ pp:
         Line1.Chart.Axes.Left.Title.Font.Strikeout = AxesTFontStrikeOut1
         Line1.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
 
-        Line1.Chart.Axes.Bottom.Title.Font.Color = PlotDefaultColor
-        Line1.Chart.Axes.Right.Title.Font.Color = PlotDefaultColor
-        Line1.Chart.Axes.Left.Title.Font.Color = PlotDefaultColor
-        Line1.Chart.Axes.Top.Title.Font.Color = PlotDefaultColor
+        Line1.Chart.Axes.Bottom.Title.Font.Color = AxesColor
+        Line1.Chart.Axes.Right.Title.Font.Color = AxesColor
+        Line1.Chart.Axes.Left.Title.Font.Color = AxesColor
+        Line1.Chart.Axes.Top.Title.Font.Color = AxesColor
 
         '================================================================================
         Line1.Chart.Axes.Bottom.Title.AutoSize = True

@@ -38,10 +38,9 @@ Partial Public Class XYMultiLine
         On Error GoTo 2
 
         DrawLine1.EnableDraw = False
-        ' Marker tools 1 to 20 are switched off on every refresh, so the array must hold at least
-        ' 21 slots (index 0 unused).
+        ' Marker tools 1 to 20 (made in InitVariables) are switched off on every refresh.
         For i1 As Integer = 1 To 20
-            MarkerTools(i1).Active = False
+            RectangleTool3(i1).Active = False
         Next i1
         DrawLine2.Lines.Clear()
         DrawLine4.Lines.Clear()
@@ -155,10 +154,10 @@ Partial Public Class XYMultiLine
                 Line1.Chart.Axes.Right.Ticks.Visible = True
                 Line1.Chart.Axes.Bottom.Ticks.Visible = True
                 Line1.Chart.Axes.Top.Ticks.Visible = True
-                Line1.Chart.Axes.Bottom.MinorTicks.Visible = MinorTicksVisible
-                Line1.Chart.Axes.Left.MinorTicks.Visible = MinorTicksVisible
-                Line1.Chart.Axes.Right.MinorTicks.Visible = MinorTicksVisible
-                Line1.Chart.Axes.Top.MinorTicks.Visible = MinorTicksVisible
+                Line1.Chart.Axes.Bottom.MinorTicks.Visible = minorticks
+                Line1.Chart.Axes.Left.MinorTicks.Visible = minorticks
+                Line1.Chart.Axes.Right.MinorTicks.Visible = minorticks
+                Line1.Chart.Axes.Top.MinorTicks.Visible = minorticks
             ' Minor tick visibility is not touched here, so it keeps whatever value it had before.
             Case False
                 Line1.Chart.Axes.Right.Labels.Visible = False
@@ -223,7 +222,7 @@ Partial Public Class XYMultiLine
         TChart1.Chart.Header.Font.Italic = TitleFontItalic1
         TChart1.Chart.Header.Font.Underline = TitleFontUnderline1
         TChart1.Chart.Header.Font.Color = TitleColor
-        TChart1.Chart.Header.Text = ChartTitle
+        TChart1.Chart.Header.Text = GraphTitle
         ' AxisTitles is read from index 1, and only the bottom and left titles are set.
         Line1.Chart.Axes.Bottom.Title.Text = AxisTitles(1)
         Line1.Chart.Axes.Left.Title.Text = AxisTitles(2)

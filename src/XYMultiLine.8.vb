@@ -1,8 +1,6 @@
 Partial Public Class XYMultiLine
     Inherits System.Windows.Forms.Form
 
-    Private showGrid As Boolean
-    Private pointerFilled As Boolean
 
 
     ''' <summary>
@@ -86,7 +84,7 @@ Partial Public Class XYMultiLine
         Line2.Pointer.HorizSize = pointerSize
         Line2.Pointer.VertSize = pointerSize
         Line2.Pointer.Visible = True
-        If pointerFilled = True Then
+        If PointFilled = True Then
             Line2.Pointer.Brush.Visible = True
         Else
             Line2.Pointer.Brush.Visible = False
@@ -182,8 +180,8 @@ Partial Public Class XYMultiLine
         End Select
 
         ' With the grid on, the method returns here and leaves the gridlines as they are. Any step
-        ' added below this line is skipped whenever showGrid is True.
-        If showGrid = True Then Exit Sub
+        ' added below this line is skipped whenever GridVisible is True.
+        If GridVisible = True Then Exit Sub
         Line2.Chart.Axes.Bottom.Grid.Visible = False
         Line2.Chart.Axes.Left.Grid.Visible = False
         Line2.Chart.Axes.Right.Grid.Visible = False

@@ -204,7 +204,6 @@ Partial Public Class XYMultiLine
     Private flag19 As Boolean
     Private font1 As System.Drawing.Font
     Private font2 As System.Drawing.Font
-    Private color1 As System.Drawing.Color
     Private color2 As System.Drawing.Color
     Private text7 As String
     Private flag20 As Boolean

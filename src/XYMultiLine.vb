@@ -70,8 +70,6 @@ Partial Public Class XYMultiLine
         On Error GoTo Labelerr
         InitVariables()
         InitTools = True
-        AddHandler Line1.GetPointerStyle, AddressOf Line1_GetPointerStyle
-        AddHandler Line1.GetSeriesMark, AddressOf Line1_GetSeriesMark
         RectangleTool1.[Active] = False
         TChart1.Cursor = System.Windows.Forms.Cursors.Arrow
         ' With Num at zero the form is forced into view mode, so the points label shows 0 and the
@@ -291,14 +289,14 @@ LabelErr:
         DrawLine5.Lines.Clear()
         DrawLine5.Pen.Style = DashStyle.Solid
         If GraphType <> "XY Plot" Then Exit Sub
-        ' Coordinate arrays are 1-based with LineCount entries. Segment k runs from (Xco1(k),
-        ' Y1Co1(k)) to (XCo(k), YCo(k)), all in axis units.
-        For k = 1 To LineCount
+        ' Coordinate arrays are 1-based with NoPoints entries (the template file's rows). Segment k
+        ' runs from (XLine1(k), YLine1(k)) to (XLine2(k), YLine2(k)), all in axis units.
+        For k = 1 To NoPoints
             ReDim Preserve locs(k)
-            I = Xco1(k)
-            J = Y1Co1(k)
-            L = XCo(k)
-            M = YCo(k)
+            I = XLine1(k)
+            J = YLine1(k)
+            L = XLine2(k)
+            M = YLine2(k)
             Dim pX As Double = I
             Dim pY As Double = J
             Dim pX1 As Double = L

@@ -9,6 +9,37 @@ Imports System.Runtime.InteropServices
 Partial Public Class XYMultiLine
     Inherits System.Windows.Forms.Form
 
+#Region "Plot data and settings"
+    'Points of the three series (GetGraphCoords), filled from 0 to iNumRecs - 1
+    Private iNumRecs As Long
+    Private X1Data() As Double, Y1Data() As Double, X2Data() As Double, Y2Data() As Double, X3Data() As Double, Y3Data() As Double
+    Private PointColor() As System.Drawing.Color, PointSymbol() As Single, SymbolSize() As Single, XPoints() As Single
+    Private SampleID() As String, PointName() As String
+    Private DiagramMinX As Single, DiagramMaxX As Single, DiagramMinY As Single, DiagramMaxY As Single
+    Private NoLog As Boolean
+    'Series handed to PlotMultiLIne (PrepareSeriesParameters, CalculateXrange, SetAxesForXYGraphs)
+    Private indx As Long
+    Private xpt() As Double, ypt() As Double, x2pt() As Double, y2pt() As Double, x3pt() As Double, y3pt() As Double
+    Private xmin As Double, xmax As Double, ymin As Double, ymax As Double
+    Private FormBlack As Boolean, boa As Boolean, reglin As Boolean, lthck As Single
+    Private xrangemin As Single, xrangemax As Single, xcolminval As Single, xcolmaxval As Single
+    'The series TChart2 and TChart3 once held are all on TChart1; these keep the axis settings PlotMultiLIne writes for them
+    Private TChart2 As New Steema.TeeChart.TChart
+    Private TChart3 As New Steema.TeeChart.TChart
+    'Title and legend settings
+    Private Titlefont As String, TitleSize As Single, TitleBold As Boolean, TitleItalic As Boolean, TitleUnderline As Boolean, TitleStrikeOut As Boolean
+    Private ReversePlot As Boolean
+    'Draw tools: modes and the marks TChart1_MouseDown records
+    Private InsertText As Boolean, TextInserted As Boolean, DrawBox As Boolean, ShowDrawLine As Boolean, FillRect As Boolean, EllipsePlacement As Boolean
+    Private oxx As Integer, oyy As Integer, REPsymbol As Integer
+    Private fcol() As System.Drawing.Color, ftype() As String, fsize() As Single, fbold() As Boolean, fitalic() As Boolean, funderline() As Boolean
+    Private DrawType() As String, DrawTextLeft() As Single, DrawTextTop() As Single
+    Private LineStyle As System.Drawing.Drawing2D.DashStyle, DrawLineStyle() As System.Drawing.Drawing2D.DashStyle
+    Private DrawHatchStyle As System.Drawing.Drawing2D.HatchStyle, hatchDrawType() As System.Drawing.Drawing2D.HatchStyle
+    Private lineDrawType() As String, lineDrawColor() As System.Drawing.Color, lineDrawLineFill() As Boolean
+    Private Linex1() As Single, Liney1() As Single
+#End Region
+
     ''' <summary>
     ''' Loads the three X/Y series from DataB for records 1 to iNumRecs. For the log and XY graph
     ''' types it keeps only in-range points and packs them to the front. Only series 1 is filtered
@@ -19,6 +50,9 @@ Partial Public Class XYMultiLine
         ' Any runtime error ends the routine with the arrays partly filled and only the cursor
         ' reset.
         On Error GoTo errhandler
+        iNumRecs = Num
+        Numvar = Num
+        NoLog = PlotAutoScale 'automatic scaling keeps every point: no diagram range to clip to
         ' XVal is sized to iNumRecs before the loop, so XVal(RecordCounter) exists on every pass
         ' even though iNumRecs is rewritten inside the loop.
         ReDim Preserve XVal(iNumRecs)
@@ -42,7 +76,7 @@ Partial Public Class XYMultiLine
             ReDim Preserve PointSymbol(RecordCounter)
             ReDim Preserve SampleID(RecordCounter)
             ReDim Preserve PointName(RecordCounter)
-            ReDim Preserve SymbolType(RecordCounter)
+            ReDim Preserve ᢙ(RecordCounter)
             ReDim Preserve SymbolSize(RecordCounter)
 
 
@@ -67,13 +101,13 @@ Partial Public Class XYMultiLine
             SampleID(RecordCounter) = DataB(SampleCol, RecordCounter)
             ' Symbol codes outside 1 to 14 fall back to 5, e.g. 0 or 20 becomes 5.
             If Symbol(RecordCounter) < 1 Or Symbol(RecordCounter) > 14 Then Symbol(RecordCounter) = 5
-            SymbolType(RecordCounter) = Symbol(RecordCounter)
+            ᢙ(RecordCounter) = Symbol(RecordCounter)
             PointName(RecordCounter) = DataB(NameCol, RecordCounter)
             PointSymbol(RecordCounter) = Symbol(RecordCounter)
-            PointColor(RecordCounter) = ColorTranslator.FromOle(OleColor(RecordCounter))
+            PointColor(RecordCounter) = ColorTranslator.FromOle(ᢾ(RecordCounter))
             ' Copies the attributes one slot down so slot RecordCounter - 1 lines up with the
             ' 0-based X/Y values written above.
-            SymbolType(RecordCounter - 1) = SymbolType(RecordCounter)
+            ᢙ(RecordCounter - 1) = ᢙ(RecordCounter)
             PointColor(RecordCounter - 1) = PointColor(RecordCounter)
             SampleID(RecordCounter - 1) = SampleID(RecordCounter)
             XPoints(RecordCounter - 1) = XPoints(RecordCounter)
@@ -87,21 +121,21 @@ Partial Public Class XYMultiLine
                     ' is not rewritten for it.
                     If NoLog = True Then Continue For 'possible -ve values in non-log coordinate
 
-                    DiagramMaxX = MaxXAxis
-                    DiagramMinX = MinXAxis
+                    DiagramMaxX = PlotMaxX
+                    DiagramMinX = PlotMinX
 
 
                     ' Bounds are inclusive: with 0 to 10 on an axis, 10 is kept and 10.1 is
                     ' dropped.
-                    If ((X1Data(RecordCounter) >= DiagramMinX) And (X1Data(RecordCounter) <= DiagramMaxX)) And ((Y1Data(RecordCounter) >= MinYAxis) And (Y1Data(RecordCounter) <= MaxYAxis)) Then
+                    If ((X1Data(RecordCounter - 1) >= DiagramMinX) And (X1Data(RecordCounter - 1) <= DiagramMaxX)) And ((Y1Data(RecordCounter - 1) >= PlotMinY) And (Y1Data(RecordCounter - 1) <= PlotMaxY)) Then
                         ' Kept points are packed from index 0 and i counts them; i is at most
                         ' RecordCounter - 1 here. Example: if only two records pass, they end in
                         ' slots 0 and 1 and iNumRecs becomes 2.
-                        X1Data(i) = X1Data(RecordCounter)
-                        Y1Data(i) = Y1Data(RecordCounter)
+                        X1Data(i) = X1Data(RecordCounter - 1)
+                        Y1Data(i) = Y1Data(RecordCounter - 1)
                         SampleID(i) = SampleID(RecordCounter)
-                        SymbolType(i) = SymbolType(RecordCounter)
-                        PointColor(i) = ColorTranslator.FromOle(OleColor(RecordCounter))
+                        ᢙ(i) = ᢙ(RecordCounter)
+                        PointColor(i) = ColorTranslator.FromOle(ᢾ(RecordCounter))
                         PointName(i) = PointName(RecordCounter)
                         i = i + 1
                     End If
@@ -118,14 +152,14 @@ Partial Public Class XYMultiLine
 
                     If NoLog = True Then Continue For 'possible -ve values in non-log coordinate
 
-                    DiagramMaxY = MaxYAxis
-                    DiagramMinY = MinYAxis
-                    If ((X1Data(RecordCounter) >= MinXAxis) And (X1Data(RecordCounter) <= MaxXAxis)) And ((Y1Data(RecordCounter) >= MinYAxis) And (Y1Data(RecordCounter) <= MaxYAxis)) Then
-                        X1Data(i) = X1Data(RecordCounter)
-                        Y1Data(i) = Y1Data(RecordCounter)
+                    DiagramMaxY = PlotMaxY
+                    DiagramMinY = PlotMinY
+                    If ((X1Data(RecordCounter - 1) >= PlotMinX) And (X1Data(RecordCounter - 1) <= PlotMaxX)) And ((Y1Data(RecordCounter - 1) >= PlotMinY) And (Y1Data(RecordCounter - 1) <= PlotMaxY)) Then
+                        X1Data(i) = X1Data(RecordCounter - 1)
+                        Y1Data(i) = Y1Data(RecordCounter - 1)
                         SampleID(i) = SampleID(RecordCounter)
-                        SymbolType(i) = SymbolType(RecordCounter)
-                        PointColor(i) = ColorTranslator.FromOle(OleColor(RecordCounter))
+                        ᢙ(i) = ᢙ(RecordCounter)
+                        PointColor(i) = ColorTranslator.FromOle(ᢾ(RecordCounter))
                         PointName(i) = PointName(RecordCounter)
                         i = i + 1
                     End If
@@ -137,17 +171,17 @@ Partial Public Class XYMultiLine
                     ' With NoLog set, nothing is filtered or counted for XY Plot. Any GraphType
                     ' not listed here skips filtering entirely.
                     If Not NoLog Then 'no -ve values in either coordinate
-                        DiagramMaxY = MaxYAxis
-                        DiagramMinY = MinYAxis
-                        DiagramMaxX = MaxXAxis
-                        DiagramMinX = MinXAxis
+                        DiagramMaxY = PlotMaxY
+                        DiagramMinY = PlotMinY
+                        DiagramMaxX = PlotMaxX
+                        DiagramMinX = PlotMinX
 
-                        If ((X1Data(RecordCounter) >= DiagramMinX) And (X1Data(RecordCounter) <= DiagramMaxX)) And ((Y1Data(RecordCounter) >= DiagramMinY) And (Y1Data(RecordCounter) <= DiagramMaxY)) Then
-                            X1Data(i) = X1Data(RecordCounter)
-                            Y1Data(i) = Y1Data(RecordCounter)
+                        If ((X1Data(RecordCounter - 1) >= DiagramMinX) And (X1Data(RecordCounter - 1) <= DiagramMaxX)) And ((Y1Data(RecordCounter - 1) >= DiagramMinY) And (Y1Data(RecordCounter - 1) <= DiagramMaxY)) Then
+                            X1Data(i) = X1Data(RecordCounter - 1)
+                            Y1Data(i) = Y1Data(RecordCounter - 1)
                             SampleID(i) = SampleID(RecordCounter)
-                            SymbolType(i) = SymbolType(RecordCounter)
-                            PointColor(i) = ColorTranslator.FromOle(OleColor(RecordCounter))
+                            ᢙ(i) = ᢙ(RecordCounter)
+                            PointColor(i) = ColorTranslator.FromOle(ᢾ(RecordCounter))
                             PointName(i) = PointName(RecordCounter)
                             i = i + 1
                         End If
@@ -179,7 +213,7 @@ errhandler:
             Exit Sub
         End If
 
-        DrawColor = ColorDialog1.Color
+        ᤞ = ColorDialog1.Color
         Exit Sub
 errhandler:
 
@@ -194,10 +228,10 @@ errhandler:
         TChart1.Aspect.View3D = False
 
         DrawLine1.Active = True
-        DrawLine1.Pen.Color = DiagramColor
+        DrawLine1.Pen.Color = AxesColor
         DrawLine1.Pen.Width = 1
         ' The draw tool is set to a 1-pixel rectangle in the diagram colour, with 3D view off.
-        DrawLine1.Style = DrawLineStyle.Rectangle
+        DrawLine1.Style = Steema.TeeChart.Tools.DrawLineStyle.Rectangle
         DrawLine1.EnableDraw = True
     End Sub
 
@@ -213,35 +247,18 @@ errhandler:
             UnDoStatus()
             InsertText = True
             TextInserted = True
-            FontName = FontDialog1.Font.Name
-            TextFontSize = FontDialog1.Font.Size
-            TextBold = FontDialog1.Font.Bold
-            TextItalic = FontDialog1.Font.Italic
-            TextUnderline = FontDialog1.Font.Underline
-            FontColor = FontDialog1.Color
+            ᤋ = FontDialog1.Font.Name
+            ᤘ = FontDialog1.Font.Size
+            ᤍ = FontDialog1.Font.Bold
+            ᤎ = FontDialog1.Font.Italic
+            ᤏ = FontDialog1.Font.Underline
+            blw = FontDialog1.Color
         End If
 
 
         Exit Sub
 errhandler:
         Cursor.Current = Cursors.Default
-    End Sub
-
-    Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' RowCalcs ends True whichever value it started with.
-        If RowCalcs = False Then RowCalcs = True
-
-        Cursor.Current = Cursors.Default
-        UndoOK = False 'prevent undo for these operations
-        ReDrawOK = False
-        ShowDrawLine = False
-        DrawLineOn = False
-        DrawTextOn = False
-        InsertText = False
-        CSVDataOutput = False
-        LineDrawn = False
-        TextInserted = False
-        DrawOn = False
     End Sub
 
     Private Sub UndoDrawToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UndoDrawToolStripMenuItem.Click
@@ -260,11 +277,11 @@ errhandler:
             Exit Sub
         End If
 
-        ChartTool1.Active = False
+        តᙂ.Active = False
 
 
         ' The font dialog hides its colour choice, so axis titles always take the diagram colour.
-        AxesTitleColor = DiagramColor
+        AxesTitleColor = AxesColor
 
         AxesTFont1 = FontDialog1.Font.Name
         AxesTFontSize1 = FontDialog1.Font.Size
@@ -294,7 +311,7 @@ errhandler:
             Exit Sub
         End If
 
-        ChartTool1.Active = False
+        តᙂ.Active = False
 
         AxesLabelColor = FontDialog1.Color
 
@@ -304,7 +321,7 @@ errhandler:
         AxesFontItalic1 = FontDialog1.Font.Italic
         AxesFontUnderline1 = FontDialog1.Font.Underline
         AxesFontStrikeOut1 = FontDialog1.Font.Strikeout
-        AxesFontColor1 = ColorTranslator.ToOle(DiagramColor)
+        AxesFontColor1 = ColorTranslator.ToOle(AxesColor)
 
         Line1.Chart.Axes.Bottom.Labels.Font.Name = AxesFont1
         Line1.Chart.Axes.Right.Labels.Font.Name = AxesFont1
@@ -332,9 +349,9 @@ errhandler:
 
         ' Labels take the diagram colour. Only the bottom, left and right axes are set; the top
         ' axis keeps its labels.
-        Line1.Chart.Axes.Bottom.Labels.Font.Color = DiagramColor
-        Line1.Chart.Axes.Right.Labels.Font.Color = DiagramColor
-        Line1.Chart.Axes.Left.Labels.Font.Color = DiagramColor
+        Line1.Chart.Axes.Bottom.Labels.Font.Color = AxesColor
+        Line1.Chart.Axes.Right.Labels.Font.Color = AxesColor
+        Line1.Chart.Axes.Left.Labels.Font.Color = AxesColor
 
         InitLine1()
         GetGraphType()
@@ -354,9 +371,9 @@ errhandler:
         End If
 
         ' The choice is kept twice: as an OLE colour in DefaultColor and as a Color in
-        ' DiagramColor.
+        ' AxesColor.
         DefaultColor = ColorTranslator.ToOle(ColorDialog1.Color)
-        DiagramColor = ColorDialog1.Color
+        AxesColor = ColorDialog1.Color
 
         ' The stored values are set before InitLine1 and GetGraphType redraw the chart.
         InitLine1()
@@ -413,7 +430,7 @@ errhandler:
         GraphTitle = Title11
         ' Graph type names must match these strings exactly. This path sets Bold but not Strikeout
         ' or alignment; PlotTitle sets Strikeout and centres the header but leaves Bold as it is.
-        If Graph1Type = "LogLog" Or Graph1Type = "Y+Nb vs Rb, Pearce et al, 1984" Or Graph1Type = "Y vs Nb, Pearce et al, 1984" Or Graph1Type = "Ta+Yb vs Rb, Pearce et al, 1984" Or Graph1Type = "Yb vs Ta, Pearce et al, 1984" Or Graph1Type = "Nb/Y-Zr/TiO2-Winchester and Floyd 1977" Then
+        If GraphType = "LogLog" Or GraphType = "Y+Nb vs Rb, Pearce et al, 1984" Or GraphType = "Y vs Nb, Pearce et al, 1984" Or GraphType = "Ta+Yb vs Rb, Pearce et al, 1984" Or GraphType = "Yb vs Ta, Pearce et al, 1984" Or GraphType = "Nb/Y-Zr/TiO2-Winchester and Floyd 1977" Then
             TChart1.Chart.Header.Visible = True
             TChart1.Chart.Header.Font.Name = TitleFont1
             TChart1.Chart.Header.Font.Size = TitleFontSize1
@@ -458,22 +475,22 @@ errhandler:
         Borders1.ShowDialog()
         ' Borderstyle1 is read after the dialog closes, so the redraw uses the chosen border
         ' style.
-        PlotBorderStyle = Borderstyle1
+        AxesMode = Borderstyle1
         InitLine1()
         GetGraphType()
     End Sub
 
     Private Sub TickMarksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TickMarksToolStripMenuItem.Click
 
-        ChartTool1.Active = False
+        តᙂ.Active = False
         ' The menu tick and Tickmarks flip together, so the tick always matches the tick mark
         ' setting.
         If TickMarksToolStripMenuItem.Checked = True Then
             TickMarksToolStripMenuItem.Checked = False
-            Tickmarks = False
+            ShowTickMarks = False
         Else
             TickMarksToolStripMenuItem.Checked = True
-            Tickmarks = True
+            ShowTickMarks = True
         End If
 
         InitLine1()
@@ -491,9 +508,9 @@ errhandler:
         ' The menu tick and Gridlines flip together, so the tick always matches the grid setting.
         If ShowGridToolStripMenuItem.Checked = True Then
             ShowGridToolStripMenuItem.Checked = False
-            Gridlines = False
+            GridVisible = False
         Else
-            Gridlines = True
+            GridVisible = True
             ShowGridToolStripMenuItem.Checked = True
         End If
 
@@ -554,12 +571,12 @@ errhandler:
         On Error GoTo errhandler
 
         SymbolDesc.ShowDialog()
-        SymbolSolid1 = SymbolSolid
-        EquivPointSize = SymbSize1
+        PointFilled = SymbolSolid
+        PointSize = SymbSize1
 
         ' Dividing with / gives a Double, which is rounded to even when stored in a Short: 10 / 4
         ' = 2.5 gives 2, and 14 / 4 = 3.5 gives 4.
-        I = EquivPointSize / 4
+        I = PointSize / 4
 
         Line1.Pointer.HorizSize = I
         Line1.Pointer.VertSize = I
@@ -572,7 +589,7 @@ errhandler:
         ' visibility.
         Line1.Pointer.Visible = True
 
-        If SymbolSolid1 = True Then
+        If PointFilled = True Then
             Line1.Pointer.Brush.Visible = True
             Line2.Pointer.Brush.Visible = True
             Line3.Pointer.Brush.Visible = True
@@ -624,9 +641,9 @@ errhandler:
                 ' series. The refresh above runs first so the items are built before their text is
                 ' set.
                 If ReversePlot = True Then
-                    TChart1.Chart.Legend.Items.Item(0).Text = LegendName1
-                    TChart1.Chart.Legend.Items.Item(1).Text = LegendName2
-                    TChart1.Chart.Legend.Items.Item(2).Text = LegendName3
+                    TChart1.Chart.Legend.Items.Item(0).Text = LegendTitle1
+                    TChart1.Chart.Legend.Items.Item(1).Text = LegendTitle2
+                    TChart1.Chart.Legend.Items.Item(2).Text = LegendTitle3
                 End If
             ' One is always True, so this arm runs when the item was already checked, and it hides
             ' the legend.
@@ -637,5 +654,125 @@ errhandler:
 
         TChart1.Refresh()
     End Sub
+
+#Region "Hand-off to the plots"
+    ''' <summary>
+    ''' Opens a new window on the active sheet, as GenNew opens a sheet: the sheet is read while it is
+    ''' still the active child.
+    ''' </summary>
+    Public Shared Sub GenMultiLine(ByVal PlotType As String)
+        On Error GoTo Errhand
+        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+        ReadGridMultiLIne()
+        Module1.GraphType = PlotType
+        Thisname = MDIForm1.ActiveMdiChild.Text
+        Arraycount7 = Arraycount7 + 1
+        ReDim Preserve XYMultiPlot(Arraycount7)
+        XYMultiPlot(Arraycount7) = New XYMultiLine
+        XYMultiPlot(Arraycount7).MdiParent = MDIForm1
+        XYMultiPlot(Arraycount7).Show()
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+        Exit Sub
+Errhand:
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Gives PlotXYLine the first series GetGraphCoords left (points, colours, symbol codes in ᢙ)
+    ''' and the axis settings InitVariables took from the options (PlotAutoScale, PlotMinX..PlotMaxY).
+    ''' </summary>
+    Public Sub PrepareGraph()
+        ᢖ = iNumRecs
+        ᣬ = X1Data
+        ᣭ = Y1Data
+        ᢑ = PointColor
+        ReDim Preserve blk(ᢖ)
+        ᥧ = PlotAutoScale
+        ᥳ = PlotMinX
+        ᥚ = PlotMaxX
+        ᥛ = PlotMinY
+        ᥙ = PlotMaxY
+        ᝀᙂ = PrintLineWidth
+        ᝮᙂ = Line1.Pointer.Visible
+        ' One legend text per point (the legend lists the points of a single series)
+        ᢟ = SampleID
+        ReversePlot = False
+    End Sub
+
+    ''' <summary>
+    ''' Gives PlotMultiLIne the three series GetGraphCoords left, one point per record, with the
+    ''' titles of the series shown as the legend texts.
+    ''' </summary>
+    Public Sub PrepareSeriesParameters()
+        indx = iNumRecs
+        xpt = X1Data
+        ypt = Y1Data
+        x2pt = X2Data
+        y2pt = Y2Data
+        x3pt = X3Data
+        y3pt = Y3Data
+        ReDim Preserve blk(indx)
+        ' The Find box and the data callout pick points of Line1 by ᢖ and restore their colour from ᢑ
+        ᢖ = indx
+        ᢑ = PointColor
+        lthck = PrintLineWidth
+        reglin = Line1.Pointer.Visible
+        ' One legend text per series shown (the legend lists the series)
+        ᢟ = (From s In {Line1, Line2, Line3} Where s.Active Select s.Title).ToArray()
+        ReversePlot = True
+    End Sub
+
+    ''' <summary>
+    ''' The fixed axis range PlotMultiLIne applies when the scale is not automatic: the limits set
+    ''' in the options (MinXT1..MaxYT1, copied by InitVariables).
+    ''' </summary>
+    Public Sub CalculateXrange()
+        xmin = PlotMinX
+        xmax = PlotMaxX
+        ymin = PlotMinY
+        ymax = PlotMaxY
+    End Sub
+
+    ''' <summary>
+    ''' Automatic or fixed axes (AutoPlotScale) and the minor tick choice for PlotMultiLIne.
+    ''' </summary>
+    Public Sub SetAxesForXYGraphs()
+        FormBlack = PlotAutoScale
+        boa = minorticks
+    End Sub
+
+    ''' <summary>
+    ''' A click on a point of Line1 (GetMouse set by Line1_ClickPointer) shows its data callout.
+    ''' </summary>
+    Public Sub ProcessMouseClick(ByVal i As Integer, ByVal x As Integer, ByVal y As Integer)
+        If GetMouse = True Then ᝊ(i, x, y)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the data callout (Options > Data Information Display) for point i of Line1 at pixel x, y.
+    ''' </summary>
+    Public Sub ᝊ(ByVal i As Integer, ByVal x As Integer, ByVal y As Integer)
+        On Error GoTo L0
+        If TAnnot = False Then Exit Sub
+        តᙂ.Text = "Point: " & (i + 1) & vbCrLf & "Value: " & Format(Line1.XValues(i), "##0.000") & " " & Format(Line1.YValues(i), "##0.000") & vbCrLf & "Sample #: " & SampleID(i)
+        តᙂ.Left = x
+        តᙂ.Top = y
+        តᙂ.Callout.XPosition = x
+        តᙂ.Callout.YPosition = y
+        តᙂ.Callout.Visible = True
+        តᙂ.Active = True
+        Exit Sub
+L0:
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    Public Sub DeleteAll1()
+        DeleteAll()
+    End Sub
+
+    Public Sub UndoDraw()
+        UndoDrawLine()
+    End Sub
+#End Region
 
 End Class

@@ -10,25 +10,17 @@ Imports System.Math
 Partial Public Class XYMultiLine
     Inherits System.Windows.Forms.Form
 
-    Private col As System.Drawing.Color
-
-    Private Grider1stLine3 As Boolean
-
-    Private vpoints As Single
-
-    Private AllowBackup As Boolean
-
     Private vAxesmode As Short
 
     ''' <summary>
-    ''' Applies the saved formatting to the chart behind Line3. It reads col, vpoints, AllowBackup,
-    ''' vAxesmode, Grider1stLine3, the two menu checks and the shared axis font settings. Every step
+    ''' Applies the saved formatting to the chart behind Line3. It reads AxesColor, PointSize, PointFilled,
+    ''' vAxesmode, GridVisible, the two menu checks and the shared axis font settings. Every step
     ''' assigns fixed values, so calling it again re-applies the same state.
     ''' </summary>
     Public Sub InitLine3()
         Dim vTicks As Boolean = True
 
-        ' Label fonts on all four axes come from one shared set of settings. col is reused for
+        ' Label fonts on all four axes come from one shared set of settings. AxesColor is reused for
         ' label text, titles, axis lines and ticks, so a single colour setting drives the whole
         ' axis styling.
         Line3.Chart.Axes.Bottom.Labels.Font.Name = AxesFont1
@@ -66,11 +58,11 @@ Partial Public Class XYMultiLine
 
         Line3.Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
 
-        Line3.Chart.Axes.Bottom.Labels.Font.Color = col
-        Line3.Chart.Axes.Right.Labels.Font.Color = col
-        Line3.Chart.Axes.Left.Labels.Font.Color = col
+        Line3.Chart.Axes.Bottom.Labels.Font.Color = AxesColor
+        Line3.Chart.Axes.Right.Labels.Font.Color = AxesColor
+        Line3.Chart.Axes.Left.Labels.Font.Color = AxesColor
 
-        Line3.Chart.Axes.Top.Labels.Font.Color = col
+        Line3.Chart.Axes.Top.Labels.Font.Color = AxesColor
 
         Line3.Chart.Axes.Bottom.Title.Font.Name = AxesTFont1
         Line3.Chart.Axes.Right.Title.Font.Name = AxesTFont1
@@ -108,11 +100,11 @@ Partial Public Class XYMultiLine
 
         Line3.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
 
-        Line3.Chart.Axes.Bottom.Title.Font.Color = col
-        Line3.Chart.Axes.Right.Title.Font.Color = col
-        Line3.Chart.Axes.Left.Title.Font.Color = col
+        Line3.Chart.Axes.Bottom.Title.Font.Color = AxesColor
+        Line3.Chart.Axes.Right.Title.Font.Color = AxesColor
+        Line3.Chart.Axes.Left.Title.Font.Color = AxesColor
 
-        Line3.Chart.Axes.Top.Title.Font.Color = col
+        Line3.Chart.Axes.Top.Title.Font.Color = AxesColor
 
         ' Titles resize to fit their font instead of keeping a fixed box.
         Line3.Chart.Axes.Bottom.Title.AutoSize = True
@@ -122,18 +114,18 @@ Partial Public Class XYMultiLine
         Line3.Chart.Axes.Top.Title.AutoSize = True
 
 
-        ' CShort rounds half to even, so vpoints 10 gives 2.5, which becomes 2, and vpoints 14
+        ' CShort rounds half to even, so PointSize 10 gives 2.5, which becomes 2, and PointSize 14
         ' gives 3.5, which becomes 4. A quotient above 32767 throws an OverflowException. The same
         ' value feeds both sizes, so the pointer stays square.
-        Dim HorizDisp As Integer = CShort(vpoints / 4)
+        Dim HorizDisp As Integer = CShort(PointSize / 4)
 
 
         Line3.Pointer.HorizSize = HorizDisp
         Line3.Pointer.VertSize = HorizDisp
         Line3.Pointer.Visible = True
-        ' Without AllowBackup the pointer is drawn unfilled, and its brush foreground is reset to
+        ' Without PointFilled the pointer is drawn unfilled, and its brush foreground is reset to
         ' black.
-        If AllowBackup = True Then
+        If PointFilled = True Then
             Line3.Pointer.Brush.Visible = True
 
         Else
@@ -145,16 +137,16 @@ Partial Public Class XYMultiLine
 
 
         'Affecte la couleur à l’axe des X
-        Line3.Chart.Axes.Bottom.AxisPen.Color = col
+        Line3.Chart.Axes.Bottom.AxisPen.Color = AxesColor
 
         'Affecte la couleur à l’axe des Y
-        Line3.Chart.Axes.Left.AxisPen.Color = col
+        Line3.Chart.Axes.Left.AxisPen.Color = AxesColor
 
         'Affecte la couleur à l’axe des Y2
-        Line3.Chart.Axes.Right.AxisPen.Color = col
+        Line3.Chart.Axes.Right.AxisPen.Color = AxesColor
 
         'Affecte la couleur à l’axe des X2
-        Line3.Chart.Axes.Top.AxisPen.Color = col
+        Line3.Chart.Axes.Top.AxisPen.Color = AxesColor
         ' tick marks length 
         Line3.Chart.Axes.Left.Ticks.Length = 7
         ' Every axis gets the same tick length of 7 and width of 1, so ticks look identical on all
@@ -173,35 +165,35 @@ Partial Public Class XYMultiLine
 
         'AXE INFERIEUR
         '*****************************************************************************************
-        Line3.Chart.Axes.Bottom.Ticks.Color = col
+        Line3.Chart.Axes.Bottom.Ticks.Color = AxesColor
 
         'AXE DE GAUCHE
         '*****************************************************************************************
-        Line3.Chart.Axes.Left.Ticks.Color = col
+        Line3.Chart.Axes.Left.Ticks.Color = AxesColor
 
         'AXE DE DROITE
         '*****************************************************************************************
-        Line3.Chart.Axes.Right.Ticks.Color = col
+        Line3.Chart.Axes.Right.Ticks.Color = AxesColor
 
         'AXE SUPERIEUR
         '*****************************************************************************************
-        Line3.Chart.Axes.Top.Ticks.Color = col
+        Line3.Chart.Axes.Top.Ticks.Color = AxesColor
 
         'AXE INFERIEUR
         '*****************************************************************************************
-        Line3.Chart.Axes.Bottom.MinorTicks.Color = col
+        Line3.Chart.Axes.Bottom.MinorTicks.Color = AxesColor
         ' minor ticks color
         'AXE DE GAUCHE
         '*****************************************************************************************
-        Line3.Chart.Axes.Left.MinorTicks.Color = col
+        Line3.Chart.Axes.Left.MinorTicks.Color = AxesColor
         ' minor ticks color...
         'AXE DE DROITE
         '*****************************************************************************************
-        Line3.Chart.Axes.Right.MinorTicks.Color = col
+        Line3.Chart.Axes.Right.MinorTicks.Color = AxesColor
         ' minor ticks color...
         'AXE SUPERIEUR
         '*****************************************************************************************
-        Line3.Chart.Axes.Top.MinorTicks.Color = col
+        Line3.Chart.Axes.Top.MinorTicks.Color = AxesColor
         ' minor ticks color
 
 
@@ -297,7 +289,7 @@ Partial Public Class XYMultiLine
         ' When the flag is True the method returns here and leaves the grid lines as they are. Any
         ' step added after this block would then be skipped too. Grids are only ever hidden here,
         ' never shown.
-        If Grider1stLine3 = True Then
+        If GridVisible = True Then
             Exit Sub
         Else
             Line3.Chart.Axes.Bottom.Grid.Visible = False

@@ -16,8 +16,9 @@ Public Module TestSupport
         Application.DoEvents()
     End Sub
 
-    ' File > New (GenNew), then rows(r)(c) goes to the new sheet's Grid1.Cell(r, c + 1): row 0 holds the
-    ' column headings, column 0 is the grid's row-number column. Returns the sheet, the active child.
+    ' File > New (GenNew), then rows(r)(c) goes to the new sheet's Grid1.Cell(r + 1, c + 1): rows(0) holds the
+    ' column titles (grid row 1, where the readers take them; data from grid row 2), and rows(r)(0) is sheet
+    ' column 1 (SampleCol by default; column 0 is the row-number column). Returns the sheet, the active child.
     Public Function NewSheet(rows As String()()) As Main1
         Mdi()
         GenNew()
@@ -25,7 +26,7 @@ Public Module TestSupport
         Dim sheet = CType(Mdi().ActiveMdiChild, Main1)
         For r = 0 To rows.Length - 1
             For c = 0 To rows(r).Length - 1
-                sheet.Grid1.Cell(r, c + 1).Text = rows(r)(c)
+                sheet.Grid1.Cell(r + 1, c + 1).Text = rows(r)(c)
             Next
         Next
         Return sheet

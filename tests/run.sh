@@ -4,13 +4,17 @@
 set -o pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/XplotterTests.vbproj -nologo -v:q || exit 1
-runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+# The runner is copied beside the tests: the program finds its data folder beside the entry assembly.
+out=tests/bin/Debug/net48
+cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe* \
+   "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.runner.*.dll "$out"/
+runner="$out/xunit.console.exe"
 export MONO_IOMAP=all
 log=$(mktemp)
 if [ -z "$DISPLAY" ]; then
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/XplotterTests.dll -parallel none -noshadow "$@" 2>&1 | tee "$log"
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
 else
-  mono "$runner" tests/bin/Debug/net48/XplotterTests.dll -parallel none -noshadow "$@" 2>&1 | tee "$log"
+  mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
 fi
 status=$?
 summary=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$log" | tail -1)

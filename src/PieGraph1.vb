@@ -1,0 +1,2 @@
+Public Class PieGraph1
+End Class

@@ -1,0 +1,2 @@
+Public Class PieOpt
+End Class

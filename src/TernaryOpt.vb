@@ -1,0 +1,2 @@
+Public Class TernaryOpt
+End Class

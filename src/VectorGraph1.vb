@@ -1,0 +1,2 @@
+Public Class VectorGraph1
+End Class

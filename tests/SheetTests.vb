@@ -1,0 +1,237 @@
+Imports System.IO
+Imports System.Reflection
+
+' The sheet's jobs, driven through MDIForm1's menu items and Module1's file routines (SaveAs1, Open1,
+' OpenTextFile) with the file name and filter the dialogs would hand them.
+Public Class SheetTests
+
+    Private Shared ReadOnly Cells As String()() = {
+        New String() {"Sample", "Name", "X"}, New String() {"1", "a b", "2.5"}, New String() {"2", "c", "-3"}}
+
+    Private Shared Function Grid() As FlexCell.Grid
+        Return CType(Mdi().ActiveMdiChild, Main1).Grid1
+    End Function
+
+    Private Shared Function TempFile(ext As String) As String
+        Return Path.Combine(Path.GetTempPath(), "sheet" & Guid.NewGuid().ToString("N") & ext)
+    End Function
+
+    ' A key as the user types it: KeyDown, then KeyPress for a character.
+    Private Shared Sub Key(g As Control, k As Keys, Optional ch As Char = Nothing)
+        Dim t = GetType(Control), f = BindingFlags.NonPublic Or BindingFlags.Instance
+        t.GetMethod("OnKeyDown", f).Invoke(g, {New KeyEventArgs(k)})
+        If ch <> Nothing Then t.GetMethod("OnKeyPress", f).Invoke(g, {New KeyPressEventArgs(ch)})
+    End Sub
+
+    ' Selects the block from (r1, c1) to (r2, c2) as Shift+arrows do.
+    Private Shared Sub SelectBlock(g As FlexCell.Grid, r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
+        g.Cell(r1, c1).SetFocus()
+        For i = r1 To r2 - 1 : Key(g, Keys.Down Or Keys.Shift) : Next
+        For i = c1 To c2 - 1 : Key(g, Keys.Right Or Keys.Shift) : Next
+    End Sub
+
+    Private Shared Sub AssertCells(g As FlexCell.Grid, firstRow As Integer, firstCol As Integer)
+        For r = 0 To Cells.Length - 1
+            For c = 0 To Cells(r).Length - 1
+                Assert.Equal(Cells(r)(c), g.Cell(firstRow + r, firstCol + c).Text)
+            Next
+        Next
+    End Sub
+
+    ' Save As in each format then Open with the same filter index shows the same cells in a new sheet.
+    <Theory>
+    <InlineData(1, ".flx", "")>
+    <InlineData(2, ".plt", vbTab)>
+    <InlineData(3, ".txt", vbTab)>
+    <InlineData(4, ".csv", ",")>
+    <InlineData(5, ".xls", "")>
+    <InlineData(6, ".xml", "")>
+    Public Sub SaveAsThenOpenGivesTheSameCells(filter As Integer, ext As String, delimiter As String)
+        Dim sheet = NewSheet(Cells)
+        Dim fn = TempFile(ext)
+        SaveAs1(fn, filter)
+        Open1(fn, delimiter, 0, filter)
+        Pump()
+        Assert.NotSame(sheet, Mdi().ActiveMdiChild)
+        AssertCells(Grid(), 1, 1)
+        Assert.Equal("", Grid().Cell(4, 1).Text)
+        Assert.EndsWith(fn, Mdi().ActiveMdiChild.Text)
+    End Sub
+
+    ' File > Save on a sheet named *.plt writes without a dialog: tab text, 100 fields a line, grid rows
+    ' 1 to Rows - 1; the file goes to the top of the recent list.
+    <Fact>
+    Public Sub SaveWritesPltAsHundredColumnTabText()
+        Dim sheet = NewSheet(Cells)
+        Dim fn = TempFile(".plt")
+        sheet.Text = "Sheet1-" & fn
+        Mdi().mnuSave.PerformClick()
+        Dim lines = File.ReadAllLines(fn)
+        Assert.Equal(sheet.Grid1.Rows - 1, lines.Length)
+        Assert.Equal(100, lines(0).Split(CChar(vbTab)).Length)
+        Assert.StartsWith("1" & vbTab & "a b" & vbTab & "2.5" & vbTab & vbTab, lines(1))
+        Assert.Equal(fn, Mdi().ToolStripMenuItem7.Text)
+    End Sub
+
+    ' A recent-file item reopens its file as tab text in a new sheet.
+    <Fact>
+    Public Sub RecentFileItemOpensItsFile()
+        Dim fn = TempFile(".plt")
+        File.WriteAllText(fn, String.Join(vbCrLf, Cells.Select(Function(r) String.Join(vbTab, r))))
+        Mdi().ToolStripMenuItem8.Text = fn
+        Mdi().ToolStripMenuItem8.PerformClick()
+        Pump()
+        AssertCells(Grid(), 1, 1)
+        Assert.Equal("Sheet" & NewFile & "-" & fn, Mdi().ActiveMdiChild.Text)
+    End Sub
+
+    ' A name already on the list moves to the top; a new one enters at the top and pushes out the fourth.
+    <Fact>
+    Public Sub UpDateMenuKeepsFourMostRecent()
+        Dim m = Mdi(), items = {m.ToolStripMenuItem7, m.ToolStripMenuItem8, m.ToolStripMenuItem9, m.ToolStripMenuItem10}
+        For i = 0 To 3 : items(i).Text = "ABCD"(i) : Next
+        UpDateMenu("C")
+        UpDateMenu("E")
+        Assert.Equal("ECAB", String.Concat(items.Select(Function(t) t.Text)))
+    End Sub
+
+    ' The first Skip1 lines are passed over and the next goes to row 1; fields split on the delimiter only.
+    <Fact>
+    Public Sub OpenTextFileSkipsLinesAndSplitsOnDelimiter()
+        Dim fn = TempFile(".dat")
+        File.WriteAllText(fn, "note;x" & vbLf & "Sample;Name" & vbLf & "1;a,b" & vbLf)
+        Mdi()
+        OpenTextFile(fn, ";", 1, 3)
+        Pump()
+        Dim g = Grid()
+        Assert.Equal("Sample", g.Cell(1, 1).Text)
+        Assert.Equal("a,b", g.Cell(2, 2).Text)
+        Assert.Equal("", g.Cell(2, 3).Text)
+        Assert.Equal("", g.Cell(3, 1).Text)
+    End Sub
+
+    ' An empty file opens as an empty, unedited sheet titled with its name.
+    <Fact>
+    Public Sub OpenTextFileOfAnEmptyFileGivesAnEmptySheet()
+        Dim fn = TempFile(".txt")
+        File.WriteAllText(fn, "")
+        Mdi()
+        OpenTextFile(fn, vbTab, 0, 3)
+        Pump()
+        Assert.Equal(2, Grid().Rows)
+        Assert.Equal("", Grid().Cell(1, 1).Text)
+        Assert.EndsWith(fn, Mdi().ActiveMdiChild.Text)
+        Assert.False(FState(Val(Mdi().ActiveMdiChild.Tag)).Edit1)
+    End Sub
+
+    <Fact>
+    Public Sub CutThenPasteMovesABlock()
+        Dim g = NewSheet(Cells).Grid1
+        SelectBlock(g, 1, 1, 3, 3)
+        Mdi().CutToolStripMenuItem.PerformClick()
+        Assert.Equal("", g.Cell(2, 2).Text)
+        g.Cell(5, 4).SetFocus()
+        Mdi().PasteToolStripMenuItem.PerformClick()
+        AssertCells(g, 5, 4)
+    End Sub
+
+    <Fact>
+    Public Sub CopyThenPasteDuplicatesABlock()
+        Dim g = NewSheet(Cells).Grid1
+        SelectBlock(g, 1, 1, 3, 3)
+        Mdi().CopyToolStripMenuItem.PerformClick()
+        g.Cell(10, 2).SetFocus()
+        Mdi().PasteToolStripMenuItem.PerformClick()
+        AssertCells(g, 1, 1)
+        AssertCells(g, 10, 2)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRowsRemovesTheSelectedRows()
+        Dim g = NewSheet(Cells).Grid1
+        Dim rows = g.Rows
+        SelectBlock(g, 1, 2, 2, 2)
+        Mdi().DeleteRowToolStripMenuItem.PerformClick()
+        Assert.Equal("2", g.Cell(1, 1).Text)
+        Assert.Equal(rows - 2, g.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub InsertRowsAddsEmptyRowsAtTheSelection()
+        Dim g = NewSheet(Cells).Grid1
+        Dim rows = g.Rows
+        SelectBlock(g, 2, 1, 3, 1)
+        Mdi().InsertRowToolStripMenuItem.PerformClick()
+        Assert.Equal("", g.Cell(2, 1).Text)
+        Assert.Equal("1", g.Cell(4, 1).Text)
+        Assert.Equal(rows + 2, g.Rows)
+    End Sub
+
+    ' Typing into a cell marks the sheet edited and arms Undo, which puts the old text back.
+    <Fact>
+    Public Sub UndoRestoresTheEditedCell()
+        Dim sheet = NewSheet(Cells)
+        Dim g = sheet.Grid1
+        g.Cell(2, 2).SetFocus()
+        Key(g, Keys.Z, "z"c)
+        Key(g, Keys.Enter)
+        Assert.Equal("z", g.Cell(2, 2).Text)
+        Assert.True(FState(Val(sheet.Tag)).Edit1)
+        Mdi().UndoToolStripMenuItem.PerformClick()
+        Assert.Equal("a b", g.Cell(2, 2).Text)
+    End Sub
+
+    <Fact>
+    Public Sub StatusBarShowsTheActiveRowAndColumn()
+        Dim g = NewSheet(Cells).Grid1
+        g.Cell(4, 3).SetFocus()
+        Assert.Equal("4", Mdi().ToolStripStatusLabel3.Text)
+        Assert.Equal("3", Mdi().ToolStripStatusLabel5.Text)
+    End Sub
+
+    ' A modal box the code is about to show gets the given answer; Asked keeps its caption.
+    Private Shared Asked As String
+    Private Shared Sub AnswerNextBox(result As DialogResult)
+        Asked = Nothing
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then Asked = f.Text : t.Stop() : f.DialogResult = result : Exit For
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' A double-click marks the sheet edited; closing it then asks to save, and No closes it unsaved.
+    <Fact>
+    Public Sub ClosingAnEditedSheetAsksToSave()
+        Dim sheet = NewSheet(Cells)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sheet.Grid1, {EventArgs.Empty})
+        Assert.True(FState(Val(sheet.Tag)).Edit1)
+        AnswerNextBox(DialogResult.No)
+        sheet.Close()
+        Pump()
+        Assert.Equal("Save File", Asked)
+        Assert.DoesNotContain(sheet, Mdi().MdiChildren)
+    End Sub
+
+    ' File > Exit asks first; No keeps the program open.
+    <Fact>
+    Public Sub ExitAsksAndNoKeepsTheProgramOpen()
+        AnswerNextBox(DialogResult.No)
+        Mdi().ExitToolStripMenuItem.PerformClick()
+        Pump()
+        Assert.Equal("Exit Now?", Asked)
+        Assert.True(Mdi().Visible)
+    End Sub
+
+    ' An unedited sheet closes without asking and is no longer counted as loaded.
+    <Fact>
+    Public Sub ClosingAnUneditedSheetClosesItSilently()
+        Dim sheet = NewSheet(Cells)
+        sheet.Close()
+        Pump()
+        Assert.DoesNotContain(sheet, Mdi().MdiChildren)
+        Assert.False(FState(Val(sheet.Tag)).Loaded)
+    End Sub
+End Class
