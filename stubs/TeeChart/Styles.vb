@@ -133,6 +133,8 @@ Public Class SeriesXYPoint
     End Property
 End Class
 
+' Serializable so the designers' resources can hold a (blank) colour list.
+<Serializable()>
 Public Class ColorList
     Inherits List(Of Color)
 End Class
