@@ -189,40 +189,74 @@ Public Class SheetTests
         Assert.Equal("3", Mdi().ToolStripStatusLabel5.Text)
     End Sub
 
-    ' A modal box the code is about to show gets the given answer; Asked keeps its caption.
-    Private Shared Asked As String
-    Private Shared Sub AnswerNextBox(result As DialogResult)
-        Asked = Nothing
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal Then Asked = f.Text : t.Stop() : f.DialogResult = result : Exit For
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
+    ' While in use, every modal box the code shows gets the given answer (and text typed into its text box).
+    Private Class Answerer
+        Implements IDisposable
+        Public ReadOnly Captions As New List(Of String)
+        Private ReadOnly Ticker As New Timer With {.Interval = 50}
+        Public Sub New(result As DialogResult, Optional typed As String = Nothing)
+            AddHandler Ticker.Tick, Sub()
+                                        For Each f In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Modal).ToList()
+                                            Captions.Add(f.Text)
+                                            If typed IsNot Nothing Then f.Controls.OfType(Of TextBox)().First().Text = typed
+                                            f.DialogResult = result
+                                        Next
+                                    End Sub
+            Ticker.Start()
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Ticker.Dispose()
+        End Sub
+    End Class
 
-    ' A double-click marks the sheet edited; closing it then asks to save, and No closes it unsaved.
+    ' A double-click marks the sheet edited; closing it (even behind another sheet) then asks to save,
+    ' and No closes it unsaved.
     <Fact>
     Public Sub ClosingAnEditedSheetAsksToSave()
         Dim sheet = NewSheet(Cells)
         GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(sheet.Grid1, {EventArgs.Empty})
         Assert.True(FState(Val(sheet.Tag)).Edit1)
-        AnswerNextBox(DialogResult.No)
-        sheet.Close()
-        Pump()
-        Assert.Equal("Save File", Asked)
+        NewSheet(Cells)
+        Using box As New Answerer(DialogResult.No)
+            sheet.Close()
+            Pump()
+            Assert.Equal({"Save File"}, box.Captions)
+        End Using
         Assert.DoesNotContain(sheet, Mdi().MdiChildren)
     End Sub
 
     ' File > Exit asks first; No keeps the program open.
     <Fact>
     Public Sub ExitAsksAndNoKeepsTheProgramOpen()
-        AnswerNextBox(DialogResult.No)
-        Mdi().ExitToolStripMenuItem.PerformClick()
-        Pump()
-        Assert.Equal("Exit Now?", Asked)
-        Assert.True(Mdi().Visible)
+        Dim main = Mdi()
+        Using box As New Answerer(DialogResult.No)
+            main.ExitToolStripMenuItem.PerformClick()
+            Pump()
+            Assert.Contains("Exit Now?", box.Captions)
+        End Using
+        Assert.False(main.IsDisposed)
+        Assert.True(main.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub SetNumberOfRowsMakesThatManyDataRows()
+        Dim g = NewSheet(Cells).Grid1
+        Using New Answerer(DialogResult.OK, "7")
+            Mdi().SetNumberOfRowsToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Equal(8, g.Rows)
+        Assert.Equal("2", g.Cell(3, 1).Text)
+    End Sub
+
+    ' Save As PDF and HTML write those documents.
+    <Theory>
+    <InlineData(7, ".pdf", "%PDF")>
+    <InlineData(8, ".html", "<html>")>
+    Public Sub SaveAsPdfAndHtmlWriteThoseFormats(filter As Integer, ext As String, start As String)
+        NewSheet(Cells)
+        Dim fn = TempFile(ext)
+        SaveAs1(fn, filter)
+        Assert.Contains(start, File.ReadAllText(fn).Substring(0, 200))
     End Sub
 
     ' An unedited sheet closes without asking and is no longer counted as loaded.

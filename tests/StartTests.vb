@@ -6,7 +6,7 @@ Public Class StartTests
     Public Sub MainWindowOpensAndFileNewAddsASheet()
         Dim main = Mdi()
         Assert.StartsWith("Xplotter V", main.Text)
-        Assert.True(main.ToolStripMenuItem7.Visible)
+        Assert.True(main.ToolStripMenuItem7.Available)
         Dim before = main.MdiChildren.Length
         main.NewToolStripMenuItem.PerformClick()
         Pump()
