@@ -2,7 +2,7 @@
 ' This file: the grid's file work and printing. SaveFile/OpenFile use an XML format of this stand-in's
 ' own that keeps every cell and the column widths; ExportToXML/LoadFromXML the same form without the
 ' widths; ExportToExcel writes a real .xls through NPOI; ExportToPDF a real PDF through PdfSharpCore;
-' printing goes through System.Drawing.Printing.
+' printing goes through System.Drawing.Printing, its preview through PagePreview (no printer needed).
 Imports System.Globalization
 Imports System.IO
 Imports System.Text
@@ -258,12 +258,16 @@ Namespace FlexCell
         Private mPrintPage As Integer
         Private mPrintFontSize As Single
 
+        Private Function PageMargins() As Printing.Margins
+            Return New Printing.Margins(CInt(mPageSetup.LeftMargin * 100), CInt(mPageSetup.RightMargin * 100),
+                                        CInt(mPageSetup.TopMargin * 100), CInt(mPageSetup.BottomMargin * 100))
+        End Function
+
         Private Function MakeDocument() As Printing.PrintDocument
             CommitEdit()
             Dim pd As New Printing.PrintDocument With {.DocumentName = If(FindForm()?.Text, "Grid")}
             pd.DefaultPageSettings.Landscape = mPageSetup.Landscape
-            pd.DefaultPageSettings.Margins = New Printing.Margins(CInt(mPageSetup.LeftMargin * 100), CInt(mPageSetup.RightMargin * 100),
-                                                                  CInt(mPageSetup.TopMargin * 100), CInt(mPageSetup.BottomMargin * 100))
+            pd.DefaultPageSettings.Margins = PageMargins()
             AddHandler pd.BeginPrint, Sub() mPrintPage = 0
             AddHandler pd.PrintPage, AddressOf PrintOnePage
             Return pd
@@ -296,10 +300,26 @@ Namespace FlexCell
             MakeDocument().Print()
         End Sub
 
+        ''' <summary>Draws the pages as Print lays them out (A4 at 100 dpi) and shows them in PagePreview.</summary>
         Public Sub PrintPreview()
-            Using dlg As New PrintPreviewDialog With {.Document = MakeDocument(), .Width = 800, .Height = 600}
-                dlg.ShowDialog(FindForm())
-            End Using
+            CommitEdit()
+            Dim w = If(mPageSetup.Landscape, 1169, 827), h = If(mPageSetup.Landscape, 827, 1169)
+            Dim m = PageMargins()
+            Dim pages As New List(Of Bitmap)
+            Dim e As Printing.PrintPageEventArgs
+            mPrintPage = 0
+            Do
+                Dim bmp As New Bitmap(w, h)
+                bmp.SetResolution(100, 100)
+                Using g = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                    e = New Printing.PrintPageEventArgs(g, New Rectangle(m.Left, m.Top, w - m.Left - m.Right, h - m.Top - m.Bottom), New Rectangle(0, 0, w, h), Nothing)
+                    PrintOnePage(Me, e)
+                    g.DrawRectangle(Pens.Gray, 0, 0, w - 1, h - 1)
+                End Using
+                pages.Add(bmp)
+            Loop While e.HasMorePages
+            PagePreview.Show(FindForm(), pages, AddressOf MakeDocument)
         End Sub
 
         ''' <summary>Shows the page setup dialog on the grid's PageSetup; OK keeps the margins and orientation chosen.</summary>
