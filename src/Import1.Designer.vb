@@ -76,7 +76,7 @@ Partial Class Import1
         '
         'TabButton
         '
-        Me.TabButton.AutoSize = True
+        Me.TabButton.Size = New System.Drawing.Size(70, 22)
         Me.TabButton.Location = New System.Drawing.Point(15, 22)
         Me.TabButton.Text = "Tab"
         Me.TabButton.Checked = True
@@ -85,7 +85,7 @@ Partial Class Import1
         '
         'CommaButton
         '
-        Me.CommaButton.AutoSize = True
+        Me.CommaButton.Size = New System.Drawing.Size(80, 22)
         Me.CommaButton.Location = New System.Drawing.Point(95, 22)
         Me.CommaButton.Text = "Comma"
         Me.CommaButton.Name = "CommaButton"
@@ -93,7 +93,7 @@ Partial Class Import1
         '
         'SpaceButton
         '
-        Me.SpaceButton.AutoSize = True
+        Me.SpaceButton.Size = New System.Drawing.Size(75, 22)
         Me.SpaceButton.Location = New System.Drawing.Point(185, 22)
         Me.SpaceButton.Text = "Space"
         Me.SpaceButton.Name = "SpaceButton"
@@ -101,7 +101,7 @@ Partial Class Import1
         '
         'SemicolonButton
         '
-        Me.SemicolonButton.AutoSize = True
+        Me.SemicolonButton.Size = New System.Drawing.Size(110, 22)
         Me.SemicolonButton.Location = New System.Drawing.Point(270, 22)
         Me.SemicolonButton.Text = "Semicolon"
         Me.SemicolonButton.Name = "SemicolonButton"
@@ -109,7 +109,7 @@ Partial Class Import1
         '
         'OtherButton
         '
-        Me.OtherButton.AutoSize = True
+        Me.OtherButton.Size = New System.Drawing.Size(70, 22)
         Me.OtherButton.Location = New System.Drawing.Point(15, 50)
         Me.OtherButton.Text = "Other:"
         Me.OtherButton.Name = "OtherButton"
@@ -117,7 +117,7 @@ Partial Class Import1
         '
         'OtherBox
         '
-        Me.OtherBox.Location = New System.Drawing.Point(95, 48)
+        Me.OtherBox.Location = New System.Drawing.Point(95, 49)
         Me.OtherBox.Size = New System.Drawing.Size(40, 22)
         Me.OtherBox.Name = "OtherBox"
         Me.OtherBox.TabIndex = 9

@@ -35,7 +35,7 @@ Partial Class Symbols1
         Me.SymbolGrid.Location = New System.Drawing.Point(15, 15)
         Me.SymbolGrid.ReadOnly = True
         Me.SymbolGrid.RowHeadersVisible = False
-        Me.SymbolGrid.Size = New System.Drawing.Size(210, 360)
+        Me.SymbolGrid.Size = New System.Drawing.Size(185, 333)
         Me.SymbolGrid.Name = "SymbolGrid"
         Me.SymbolGrid.TabIndex = 0
         '
@@ -47,7 +47,7 @@ Partial Class Symbols1
         '
         'SymbolColumn
         '
-        SymbolColumnStyle.Font = New System.Drawing.Font("Minsymbol", 12.0!)
+        SymbolColumnStyle.Font = New System.Drawing.Font("Minsymbol", 8.25!)
         Me.SymbolColumn.DefaultCellStyle = SymbolColumnStyle
         Me.SymbolColumn.HeaderText = "Symbol"
         Me.SymbolColumn.Width = 100
@@ -55,7 +55,7 @@ Partial Class Symbols1
         '
         'OK_Button
         '
-        Me.OK_Button.Location = New System.Drawing.Point(145, 385)
+        Me.OK_Button.Location = New System.Drawing.Point(120, 358)
         Me.OK_Button.Size = New System.Drawing.Size(80, 28)
         Me.OK_Button.Text = "OK"
         Me.OK_Button.Name = "OK_Button"
@@ -65,7 +65,7 @@ Partial Class Symbols1
         '
         Me.AcceptButton = Me.OK_Button
         Me.CancelButton = Me.OK_Button
-        Me.ClientSize = New System.Drawing.Size(240, 428)
+        Me.ClientSize = New System.Drawing.Size(215, 400)
         Me.Controls.Add(Me.SymbolGrid)
         Me.Controls.Add(Me.OK_Button)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
