@@ -56,8 +56,8 @@ Partial Public Class BubbleGraph1
     Dim PlotBorderStyle As Short
 
     ''' <summary>
-    ''' Takes the plot type and the axis limits that the creator (BubbleOpt, LogOpt) left in
-    ''' Module1: GraphType "Bubble", "LogLog" or "LogLinear".
+    ''' Takes the plot type and the axis limits that the creator (BubbleOpt, LogOpt, TernaryOpt) left
+    ''' in Module1: GraphType "Bubble", "LogLog" or "LogLinear", or a ternary or diamond diagram.
     ''' </summary>
     Sub GetPlotOptions()
         GraphType = Module1.GraphType
@@ -66,13 +66,22 @@ Partial Public Class BubbleGraph1
             XRangeMin = MinXT1 : XRangeMax = MaxXT1 : YRangeMin = MinYT1 : YRangeMax = MaxYT1
             ' Automatic scaling plots every point; fixed limits keep only the points inside them.
             CancelRange = AutoPlotScale
+        ElseIf TernaryShape(GraphType) <> "" Then
+            ' Percent, every point plotted: the triangle Left (0, 0), Top (50, 100), Right (100, 0)
+            ' (PlotTemplate's segments 1 to 3); the diamond adds the one below to Bottom (50, -100)
+            ' (segments 4 and 5), on the same scale.
+            XRangeMin = 0 : XRangeMax = 100 : YRangeMin = 0 : YRangeMax = 100 : NumCorners = 3
+            If TernaryShape(GraphType) = "Diamond" Then XRangeMin = -50 : XRangeMax = 150 : YRangeMin = -100 : NumCorners = 5
+            CornerX = New Single() {0, 0, 50, 100, 100, 50} : CornerY = New Single() {0, 0, 100, 0, 0, -100}
+            CornerLogX = New Single() {0, 50, 100, 0, 50, 0} : CornerLogY = New Single() {0, 100, 0, 0, -100, 0}
+            CancelRange = True
         Else
             XRangeMin = MinXTLog1 : XRangeMax = MaxXTLog1 : YRangeMin = MinYTLog1 : YRangeMax = MaxYTLog1
             CancelRange = False
         End If
-        XYscaleMode = AutoPlotScale
+        XYscaleMode = AutoPlotScale And TernaryShape(GraphType) = ""
         XLimLeft = XRangeMin : XLimRight = XRangeMax : YLimBottom = YRangeMin : YLimTop = YRangeMax
-        ScaleBubbleSize = GlobNormBubble
+        ScaleBubbleSize = GlobNormBubble And TernaryShape(GraphType) = ""
         ' LogPlot: ᢂ is the mode, nw/nx the vertical (Left) and nu/nv the horizontal (Bottom) range.
         ᢂ = PlotDataFiles
         oh = False
@@ -81,6 +90,17 @@ Partial Public Class BubbleGraph1
         Automapsize1 = True
         Title1 = Title11
     End Sub
+
+    ''' <summary>
+    ''' The outline of a Plot > Ternary/Diamond Plot diagram (TernaryOpt's choices, named as in the
+    ''' graph-type table of the Load): "Ternary" for a triangle, "Diamond" for a diamond, "" for any
+    ''' other graph type.
+    ''' </summary>
+    Public Shared Function TernaryShape(ByVal PlotType As String) As String
+        If PlotType = "Ternary1" Or PlotType = "ACF" Or PlotType = "AKF" Or PlotType = "AFM" Then Return "Ternary"
+        If PlotType = "Diamond" Or PlotType = "QAPF-Plutonic, IUGS" Or PlotType = "QAPF-Volcanic, IUGS" Then Return "Diamond"
+        Return ""
+    End Function
 
     ''' <summary>
     ''' Hands the points GetGraphCoords kept (0 to NData-1) to the arrays PlotBubble and LogPlot

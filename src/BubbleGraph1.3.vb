@@ -299,9 +299,9 @@ Whoops:
         Me.DrawLine5.Lines.Clear()
         Me.DrawLine5.Pen.Style = System.Drawing.Drawing2D.DashStyle.Solid
 
-        ' Only the Bubble graph type draws an outline; for any other type, DrawLine5 is left
-        ' active but empty.
-        If CurrentGraphType = "Bubble" Then
+        ' Only the Bubble graph type and the ternary and diamond diagrams draw an outline; for any
+        ' other type, DrawLine5 is left active but empty.
+        If CurrentGraphType = "Bubble" Or TernaryShape(GraphType) <> "" Then
             For k1 As Integer = 1 To NumCorners
                 ' Index 0 of DrawnTernary stays unused, matching the 1-based corner arrays.
                 ReDim Preserve DrawnTernary(k1)

@@ -81,6 +81,14 @@ Partial Public Class BubbleGraph1
             Sample1(i - 1) = Sample1(i)
             XVal1(i - 1) = XVal1(i)
             Name1(i - 1) = Name1(i)
+            ' A ternary or diamond diagram (ConvertXYZ made Top, Left, Right, Bottom percentages): the
+            ' height is Top, or minus Bottom in the diamond's lower half, and GetXCoord puts the point
+            ' at Right plus half of it; all symbols the same size.
+            If TernaryShape(GraphType) <> "" Then
+                Dim Height1 As Single = If(Min1(i) <> 0, Min1(i), -Min4(i)), Xcoord As Single
+                GetXCoord(Xcoord, Min3(i), Height1)
+                xV1(i - 1) = Xcoord : ZVal1(i - 1) = Height1 : ZVal2(i - 1) = 1.5
+            End If
             ' When the range filter is on, kept points are packed from index 0 with j. j is never
             ' more than i-1, so packing never overwrites a point that has not been read yet. For
             ' example, if points 1 and 3 pass, they land at 0 and 1 and NData becomes 2.

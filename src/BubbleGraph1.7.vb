@@ -404,14 +404,15 @@ Err_:
         Cursor.Current = Cursors.Default
     End Sub
     ''' <summary>
-    ''' Any PlotDataFiles value other than Bubble, LogLog or LogLinear draws no data, but the line
-    ''' overlay and title still run. An error skips the rest and only restores the cursor.
+    ''' Any PlotDataFiles value other than Bubble, LogLog, LogLinear or a ternary or diamond diagram
+    ''' draws no data, but the line overlay and title still run. An error skips the rest and only
+    ''' restores the cursor.
     ''' </summary>
     Public Sub GetPlotType()
         On Error GoTo Err_
         InitBubble1()
 
-        If PlotDataFiles = "Bubble" Then
+        If PlotDataFiles = "Bubble" Or TernaryShape(PlotDataFiles) <> "" Then
             SampleToolStripMenuItem.Enabled = True
             DataGridView2.Visible = False
             Grid1.Height = TChart1.Height
@@ -422,6 +423,8 @@ Err_:
             ' The Z caption is set while its label stays hidden.
             ToolStripLabel1.Text = "Z:"
             PlotBubble()  ' get values from grid and plot curve
+            ' A ternary or diamond diagram: its outline, from the corners GetPlotOptions set.
+            If TernaryShape(PlotDataFiles) <> "" Then PlotTemplate()
         ElseIf PlotDataFiles = "LogLog" Or PlotDataFiles = "LogLinear" Then
             SampleToolStripMenuItem.Enabled = True
             DataGridView2.Visible = False

@@ -341,6 +341,11 @@ Partial Public Class MDIForm1
         XYOpt.Show()
     End Sub
 
+    ' Plot > Vector Plot: the vector window of the active sheet (it has no options).
+    Private Sub ToolStripMenuItem21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem21.Click
+        VectorGraph1.GenVector()
+    End Sub
+
     Private Sub mnuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSave.Click
 
 
@@ -629,12 +634,8 @@ L0:
         Dim x As Short
 
         ' Normalize1 sets NormalizeCol before the total is summed, so the total is that of the
-        ' chosen column. Its Cancel sets Cancel1 to -1, which leaves the grid unchanged.
+        ' chosen column.
         Normalize1.ShowDialog()
-        If Cancel1 = -1 Then
-            Cancel1 = 0
-            Exit Sub
-        End If
         TotalNormal = 0
         ReadGrid()
 

@@ -103,11 +103,9 @@ Module Module1
 
     Public Main() As Main1    'Array of Main form child's
     Public TernPlot1() As BubbleGraph1
-    Public XYPlot() As XYMultiLine
     Public XYMultiPlot() As XYMultiLine
     Public QAPFPlot() As BubbleGraph1
     Public BarPLot() As BarGraph
-    Public LineGraphPLot() As XYMultiLine
     Public PieChart() As PieGraph1
     Public BubblePlot() As BubbleGraph1
     Public PolarChart() As PolarGraph1

@@ -20,8 +20,12 @@ Partial Class PieGraph1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.SuspendLayout()
+        Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(600, 450)
+        Me.DoubleBuffered = True
+        Me.ResizeRedraw = True
         Me.Name = "PieGraph1"
+        Me.Text = "Pie Chart"
         Me.ResumeLayout(False)
     End Sub
 End Class

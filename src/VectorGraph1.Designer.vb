@@ -20,8 +20,12 @@ Partial Class VectorGraph1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.SuspendLayout()
+        Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(600, 450)
+        Me.DoubleBuffered = True
+        Me.ResizeRedraw = True
         Me.Name = "VectorGraph1"
+        Me.Text = "Vector Plot"
         Me.ResumeLayout(False)
     End Sub
 End Class
