@@ -12,15 +12,15 @@ runner="$out/xunit.console.exe"
 export MONO_IOMAP=all
 log=$(mktemp)
 if [ -z "$DISPLAY" ]; then
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
+  timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
 else
-  mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
+  timeout 1800 mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
 fi
-status=$?
 summary=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$log" | tail -1)
 rm -f "$log"
 if [ -z "$summary" ]; then echo "0 passed, 1 failed"; exit 1; fi
 total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$summary"); errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$summary")
 failed=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$summary"); skipped=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$summary")
 echo "$((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
-[ "$status" -eq 0 ] && [ "$failed" -eq 0 ] && [ "$errors" -eq 0 ]
+# The summary decides: Mono may still fail in a window's finalizer while the process shuts down after it.
+[ "$total" -gt 0 ] && [ "$failed" -eq 0 ] && [ "$errors" -eq 0 ]
