@@ -787,9 +787,10 @@ L0:
 
 L0:
     End Sub
-    ' Insert Bar Headings: the three bars at 5 to 7, matching the XColBar, YColBar and ZColBar
-    ' defaults that ReadGridbar reads.
-    Private Sub ToolStripMenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem26.Click
+    ' Writes the title row of a chart's headings into the active sheet and sets its GraphType, as the
+    ' XY, Ternary and Diamond headings items do: columns 1 to 100 of row 1 are blanked, sample, name,
+    ' symbol and colour go to 1 to 4, and the chart's own titles from 5 on.
+    Private Sub InsertHeadings(ByVal GraphType1 As String, ByVal ParamArray Titles() As String)
         If Main Is Nothing Then Exit Sub
         Dim i As Short
         Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
@@ -799,7 +800,7 @@ L0:
             Grid1.Cell(1, i).Text = ""
         Next i
 
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "Bar Chart"
+        FState(Val(ActiveMdiChild.Tag)).GraphType = GraphType1
 
         ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
 
@@ -807,134 +808,44 @@ L0:
         Grid1.Cell(1, 2).Text = "Name"
         Grid1.Cell(1, 3).Text = "Symbol"
         Grid1.Cell(1, 4).Text = "Color"
+        For i = 0 To Titles.Length - 1
+            Grid1.Cell(1, 5 + i).Text = Titles(i)
+        Next i
+    End Sub
 
-        Grid1.Cell(1, 5).Text = "Series 1"
-        Grid1.Cell(1, 6).Text = "Series 2"
-        Grid1.Cell(1, 7).Text = "Series 3"
+    ' Insert Bar Headings: the three bars at 5 to 7, matching the XColBar, YColBar and ZColBar
+    ' defaults that ReadGridbar reads.
+    Private Sub ToolStripMenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem26.Click
+        InsertHeadings("Bar Chart", "Series 1", "Series 2", "Series 3")
     End Sub
 
     ' Insert Bubble Headings: X, Y and the bubble size at 5 to 7, matching the XCol, YCol and ZCol
     ' defaults that ReadGrid reads.
     Private Sub ToolStripMenuItem25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem25.Click
-        If Main Is Nothing Then Exit Sub
-        Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
-        If Grid1 Is Nothing Then Exit Sub
-
-        For i = 1 To 100
-            Grid1.Cell(1, i).Text = ""
-        Next i
-
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "Bubble Chart"
-
-        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
-
-        Grid1.Cell(1, 1).Text = "Sample #"
-        Grid1.Cell(1, 2).Text = "Name"
-        Grid1.Cell(1, 3).Text = "Symbol"
-        Grid1.Cell(1, 4).Text = "Color"
-
-        Grid1.Cell(1, 5).Text = "X"
-        Grid1.Cell(1, 6).Text = "Y"
-        Grid1.Cell(1, 7).Text = "Size"
+        InsertHeadings("Bubble Chart", "X", "Y", "Size")
     End Sub
 
     ' Insert Line Headings: the X and Y of three series at 5 to 10, matching the XSeries1Col to
     ' YSeries3Col defaults that ReadGridMultiLIne reads.
     Private Sub ToolStripMenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem27.Click
-        If Main Is Nothing Then Exit Sub
-        Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
-        If Grid1 Is Nothing Then Exit Sub
-
-        For i = 1 To 100
-            Grid1.Cell(1, i).Text = ""
-        Next i
-
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "XY Multi-Line Plot"
-
-        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
-
-        Grid1.Cell(1, 1).Text = "Sample #"
-        Grid1.Cell(1, 2).Text = "Name"
-        Grid1.Cell(1, 3).Text = "Symbol"
-        Grid1.Cell(1, 4).Text = "Color"
-
-        Grid1.Cell(1, 5).Text = "X1"
-        Grid1.Cell(1, 6).Text = "Y1"
-        Grid1.Cell(1, 7).Text = "X2"
-        Grid1.Cell(1, 8).Text = "Y2"
-        Grid1.Cell(1, 9).Text = "X3"
-        Grid1.Cell(1, 10).Text = "Y3"
+        InsertHeadings("XY Multi-Line Plot", "X1", "Y1", "X2", "Y2", "X3", "Y3")
     End Sub
 
     ' Insert Polar Headings: the bar length at 5 (XCol) and its angle in degrees at 6 (YCol), as
     ' ReadGridPolar reads them.
     Private Sub ToolStripMenuItem35_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem35.Click
-        If Main Is Nothing Then Exit Sub
-        Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
-        If Grid1 Is Nothing Then Exit Sub
-
-        For i = 1 To 100
-            Grid1.Cell(1, i).Text = ""
-        Next i
-
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "Polar Chart"
-
-        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
-
-        Grid1.Cell(1, 1).Text = "Sample #"
-        Grid1.Cell(1, 2).Text = "Name"
-        Grid1.Cell(1, 3).Text = "Symbol"
-        Grid1.Cell(1, 4).Text = "Color"
-
-        Grid1.Cell(1, 5).Text = "Value"
-        Grid1.Cell(1, 6).Text = "Angle"
+        InsertHeadings("Polar Chart", "Value", "Angle")
     End Sub
 
     ' Insert Vector Headings: the start point at 5 and 6 (XCol, YCol), the direction in degrees at 7
     ' (ZCol) and the length at 8 (Z2Col).
     Private Sub ToolStripMenuItem37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem37.Click
-        If Main Is Nothing Then Exit Sub
-        Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
-        If Grid1 Is Nothing Then Exit Sub
-
-        For i = 1 To 100
-            Grid1.Cell(1, i).Text = ""
-        Next i
-
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "Vector Plot"
-
-        ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
-
-        Grid1.Cell(1, 1).Text = "Sample #"
-        Grid1.Cell(1, 2).Text = "Name"
-        Grid1.Cell(1, 3).Text = "Symbol"
-        Grid1.Cell(1, 4).Text = "Color"
-
-        Grid1.Cell(1, 5).Text = "X"
-        Grid1.Cell(1, 6).Text = "Y"
-        Grid1.Cell(1, 7).Text = "Direction"
-        Grid1.Cell(1, 8).Text = "Magnitude"
+        InsertHeadings("Vector Plot", "X", "Y", "Direction", "Magnitude")
     End Sub
 
     ' Define Columns for the charts whose readers take XCol, YCol, ZCol and Z2Col (ReadGrid,
     ' ReadGridPolar): the same dialog as Define Columns (XY).
-    Private Sub ToolStripMenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem34.Click
-        DefCols.Show()
-    End Sub
-
-    Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
-        DefCols.Show()
-    End Sub
-
-    Private Sub ToolStripMenuItem31_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem31.Click
-        DefCols.Show()
-    End Sub
-
-    Private Sub ToolStripMenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem38.Click
+    Private Sub ToolStripMenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem34.Click, ToolStripMenuItem36.Click, ToolStripMenuItem31.Click, ToolStripMenuItem38.Click
         DefCols.Show()
     End Sub
 
@@ -946,11 +857,12 @@ L0:
         DefColsMulti.Show()
     End Sub
 
-    ' Demo Data (XY)
-    Private Sub ToolStripMenuItem23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem23.Click
+    ' Loads a tab-delimited demo file from the data folder beside the program into a new sheet, as
+    ' the Ternary and Pie demo items do, with sample, name, symbol and colour in columns 1 to 4.
+    Private Sub OpenDemo(ByVal File As String)
         On Error GoTo L0
 
-        Filename1 = My.Application.Info.DirectoryPath + "\data\xydemo.plt"
+        Filename1 = My.Application.Info.DirectoryPath + "\data\" + File
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
@@ -959,107 +871,57 @@ L0:
         NameCol = 2
         SymbolCol = 3
         ColorCol = 4
+L0:
+    End Sub
+
+    ' Demo Data (XY)
+    Private Sub ToolStripMenuItem23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem23.Click
+        OpenDemo("xydemo.plt")
         XCol = 5
         YCol = 6
-L0:
     End Sub
 
     ' Demo Data (Bar Chart)
     Private Sub ToolStripMenuItem30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem30.Click
-        On Error GoTo L0
-
-        Filename1 = My.Application.Info.DirectoryPath + "\data\barchartdemo.plt"
-        Filter1 = 2
-        Delimiter1 = vbTab
-        Skip1 = 0
-        Open1(Filename1, Delimiter1, Skip1, Filter1)
-        SampleCol = 1
-        NameCol = 2
-        SymbolCol = 3
-        ColorCol = 4
+        OpenDemo("barchartdemo.plt")
         XColBar = 5
         YColBar = 6
         ZColBar = 7
-L0:
     End Sub
 
     ' Demo Data (Bubble Chart)
     Private Sub ToolStripMenuItem28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem28.Click
-        On Error GoTo L0
-
-        Filename1 = My.Application.Info.DirectoryPath + "\data\bubblechartdemo.plt"
-        Filter1 = 2
-        Delimiter1 = vbTab
-        Skip1 = 0
-        Open1(Filename1, Delimiter1, Skip1, Filter1)
-        SampleCol = 1
-        NameCol = 2
-        SymbolCol = 3
-        ColorCol = 4
+        OpenDemo("bubblechartdemo.plt")
         XCol = 5
         YCol = 6
         ZCol = 7
-L0:
     End Sub
 
     ' Demo Data (Multi-Line)
     Private Sub ToolStripMenuItem29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem29.Click
-        On Error GoTo L0
-
-        Filename1 = My.Application.Info.DirectoryPath + "\data\multilinedemo.plt"
-        Filter1 = 2
-        Delimiter1 = vbTab
-        Skip1 = 0
-        Open1(Filename1, Delimiter1, Skip1, Filter1)
-        SampleCol = 1
-        NameCol = 2
-        SymbolCol = 3
-        ColorCol = 4
+        OpenDemo("multilinedemo.plt")
         XSeries1Col = 5
         YSeries1Col = 6
         XSeries2Col = 7
         YSeries2Col = 8
         XSeries3Col = 9
         YSeries3Col = 10
-L0:
     End Sub
 
     ' Demo Data (Polar Chart)
     Private Sub ToolStripMenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
-        On Error GoTo L0
-
-        Filename1 = My.Application.Info.DirectoryPath + "\data\polarchartdemo.plt"
-        Filter1 = 2
-        Delimiter1 = vbTab
-        Skip1 = 0
-        Open1(Filename1, Delimiter1, Skip1, Filter1)
-        SampleCol = 1
-        NameCol = 2
-        SymbolCol = 3
-        ColorCol = 4
+        OpenDemo("polarchartdemo.plt")
         XCol = 5
         YCol = 6
-L0:
     End Sub
 
     ' Demo Data (Vector)
     Private Sub ToolStripMenuItem39_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem39.Click
-        On Error GoTo L0
-
-        Filename1 = My.Application.Info.DirectoryPath + "\data\vectordemo.plt"
-        Filter1 = 2
-        Delimiter1 = vbTab
-        Skip1 = 0
-        Open1(Filename1, Delimiter1, Skip1, Filter1)
-        SampleCol = 1
-        NameCol = 2
-        SymbolCol = 3
-        ColorCol = 4
+        OpenDemo("vectordemo.plt")
         XCol = 5
         YCol = 6
         ZCol = 7
         Z2Col = 8
-L0:
     End Sub
 
     ' Window > More Windows > List: a list of the open child windows to bring one to the front.
