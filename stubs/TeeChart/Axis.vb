@@ -147,6 +147,14 @@ Public Class Axis
             If Horizontal Then p0 = c.X : p1 = c.X + rad Else p0 = c.Y : p1 = c.Y - rad
         ElseIf Horizontal Then
             p0 = r.Left + MinimumOffset : p1 = r.Right - MaximumOffset
+            ' Bars keep half a bar of room at each end, so the end bars are drawn whole.
+            Dim hw = ch.BarMargin(Me)
+            If hw > 0 AndAlso Not logar Then
+                Dim mn, mx As Double
+                GetRange(mn, mx)
+                Dim m = hw * (p1 - p0) / (Math.Abs(mx - mn) + 2 * hw)
+                p0 += m : p1 -= m
+            End If
         Else
             p0 = r.Bottom - MinimumOffset : p1 = r.Top + MaximumOffset
         End If
@@ -246,6 +254,35 @@ Public Class Axis
             res.Add(New KeyValuePair(Of Double, String)(v, FormatValue(v)))
         Next
         Return res
+    End Function
+
+    ''' <summary>Where the minor ticks go: MinorTickCount between each pair of labels (within each decade when logarithmic).</summary>
+    Friend Function MinorValues(labs As List(Of KeyValuePair(Of Double, String))) As List(Of Double)
+        Dim res As New List(Of Double)
+        Dim n = MinorTickCount
+        If n <= 0 Then Return res
+        Dim mn, mx As Double
+        GetRange(mn, mx)
+        Dim lo = Math.Min(mn, mx), hi = Math.Max(mn, mx)
+        If logar Then
+            Dim b = If(LogarithmicBase > 1, LogarithmicBase, 10)
+            For k = Math.Floor(Math.Log(lo, b)) To Math.Ceiling(Math.Log(hi, b))
+                For j = 1 To n
+                    res.Add(Math.Pow(b, k) * (1 + j * (b - 1) / (n + 1)))
+                Next
+            Next
+        Else
+            Dim keys = labs.Select(Function(l) l.Key).Distinct().OrderBy(Function(v) v).ToList()
+            If keys.Count < 2 Then Return res
+            Dim d = keys(1) - keys(0)
+            keys.Insert(0, keys(0) - d) : keys.Add(keys.Last + (keys.Last - keys(keys.Count - 2)))
+            For k = 1 To keys.Count - 1
+                For j = 1 To n
+                    res.Add(keys(k - 1) + j * (keys(k) - keys(k - 1)) / (n + 1))
+                Next
+            Next
+        End If
+        Return res.Where(Function(v) v >= lo AndAlso v <= hi).ToList()
     End Function
 
     Private Shared Function NiceStep(raw As Double) As Double

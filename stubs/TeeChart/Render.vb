@@ -68,14 +68,16 @@ Partial Public Class Chart
                    End Sub
         For Each s In SeriesOf(a)
             Dim bar = TypeOf s Is Bar
-            Dim hw = If(bar, BarHalfWidth(s), 0)
             For i = 0 To s.Count - 1
                 If a.Horizontal AndAlso Not polar Then
-                    take(s.XValues(i) - hw) : take(s.XValues(i) + hw)
+                    take(s.XValues(i))
                 Else
                     Dim b = StackBase(s, i), y = s.YValues(i)
                     take(b + y)
                     If bar Then take(b)
+                    ' A bar can't start at 0 on a logarithmic axis: the axis goes down to the power of the base below the bar instead.
+                    Dim lb = If(a.LogarithmicBase > 1, a.LogarithmicBase, 10)
+                    If bar AndAlso a.Logarithmic AndAlso b <= 0 AndAlso b + y > 0 Then take(Math.Pow(lb, Math.Floor(Math.Log(b + y, lb) - 0.000000001)))
                     If TypeOf s Is Bubble Then take(y - s.Radii(i)) : take(y + s.Radii(i))
                 End If
             Next
@@ -103,6 +105,16 @@ Partial Public Class Chart
         Next
         hw = If(d = Double.MaxValue OrElse d <= 0, 0.5, d / 2)
         If Caching Then halfCache(s) = hw
+        Return hw
+    End Function
+
+    ''' <summary>Half a bar (in X units) of the widest-spaced bar series on a horizontal axis; 0 without bars.</summary>
+    Friend Function BarMargin(a As Axis) As Double
+        If IsPolar() Then Return 0
+        Dim hw As Double = 0
+        For Each s In SeriesOf(a)
+            If TypeOf s Is Bar AndAlso s.Count > 0 Then hw = Math.Max(hw, BarHalfWidth(s))
+        Next
         Return hw
     End Function
 
@@ -395,7 +407,22 @@ Partial Public Class Chart
             Dim dir = If(a.OtherSide, -1, 1) * If(a.Horizontal, 1, -1)
             Dim tick = If(a.Ticks.Visible, Math.Max(0, a.Ticks.Length), 0)
             Dim thick = 0, lastP = Single.NaN, lastW = 0F
-            For Each lab In a.LabelList(If(a.Horizontal, r.Width, r.Height))
+            Dim labs = a.LabelList(If(a.Horizontal, r.Width, r.Height))
+            If a.MinorTicks.Visible OrElse a.MinorGrid.Visible Then
+                Dim mt = If(a.MinorTicks.Visible, Math.Max(0, a.MinorTicks.Length), 0)
+                Using pen = a.MinorTicks.MakePen(a.MinorTicks.Color), gpen = a.MinorGrid.MakePen(a.MinorGrid.Color)
+                    For Each v In a.MinorValues(labs)
+                        Dim p = CSng(a.PosOf(v))
+                        If a.MinorGrid.Visible Then
+                            If a.Horizontal Then g.DrawLine(gpen, p, r.Top, p, r.Bottom) Else g.DrawLine(gpen, r.Left, p, r.Right, p)
+                        End If
+                        If mt > 0 Then
+                            If a.Horizontal Then g.DrawLine(pen, p, edge, p, edge + dir * mt) Else g.DrawLine(pen, edge, p, edge + dir * mt, p)
+                        End If
+                    Next
+                End Using
+            End If
+            For Each lab In labs
                 Dim p = CSng(a.PosOf(lab.Key))
                 If p < If(a.Horizontal, r.Left, r.Top) - 1 OrElse p > If(a.Horizontal, r.Right, r.Bottom) + 1 Then Continue For
                 If a.Grid.Visible Then
@@ -505,7 +532,7 @@ Partial Public Class Chart
                 Using pen As New Pen(c, Math.Max(2, s.Pen.Width))
                     g.DrawLine(pen, c0, pts(i))
                 End Using
-                If s.Pointer.Visible Then DrawPointer(g, s.PointerStyleOf(i), pts(i), s.Pointer.HorizSize, s.Pointer.VertSize, c)
+                If s.Pointer.Visible Then DrawPointer(g, s.PointerStyleOf(i), pts(i), s.Pointer.HorizSize, s.Pointer.VertSize, c, s.Pointer.Brush.Visible)
             Next
             Return
         End If
@@ -530,24 +557,26 @@ Partial Public Class Chart
         For i = 0 To n - 1
             Dim c = s.PointColor(i)
             If Not Visible(c) Then Continue For
+            Dim st = s.PointerStyleOf(i)   ' first: GetPointerStyle handlers may set the pointer's size and fill
             Dim hs As Double = s.Pointer.HorizSize, vs As Double = s.Pointer.VertSize
-            If bubble Then
+            ' A point added without a radius is drawn at the pointer's size.
+            If bubble AndAlso s.Radii(i) <> 0 Then
                 hs = Math.Abs(s.GetVertAxis.PosOf(s.YValues(i) + s.Radii(i)) - pts(i).Y)
                 vs = hs
             End If
-            DrawPointer(g, s.PointerStyleOf(i), pts(i), hs, vs, c)
+            DrawPointer(g, st, pts(i), hs, vs, c, s.Pointer.Brush.Visible)
         Next
     End Sub
 
-    ''' <summary>Draws a point symbol of half-sizes hs / vs centred on p.</summary>
-    Friend Shared Sub DrawPointer(g As Graphics, style As PointerStyles, p As PointF, hs As Double, vs As Double, c As Color)
+    ''' <summary>Draws a point symbol of half-sizes hs / vs centred on p (hollow, outlined in c, when not filled).</summary>
+    Friend Shared Sub DrawPointer(g As Graphics, style As PointerStyles, p As PointF, hs As Double, vs As Double, c As Color, Optional filled As Boolean = True)
         Dim x = p.X, y = p.Y, w = CSng(Math.Max(1, Math.Min(hs, 5000))), h = CSng(Math.Max(1, Math.Min(vs, 5000)))
         Dim poly As PointF() = Nothing
         Select Case style
             Case PointerStyles.Nothing : Return
             Case PointerStyles.Circle
-                Using b As New SolidBrush(c), pen As New Pen(Color.FromArgb(c.A, Color.Black))
-                    g.FillEllipse(b, x - w, y - h, 2 * w, 2 * h)
+                Using b As New SolidBrush(c), pen = If(filled, New Pen(Color.FromArgb(c.A, Color.Black)), New Pen(c, 2))
+                    If filled Then g.FillEllipse(b, x - w, y - h, 2 * w, 2 * h)
                     g.DrawEllipse(pen, x - w, y - h, 2 * w, 2 * h)
                 End Using
                 Return
@@ -566,8 +595,8 @@ Partial Public Class Chart
                 poly = Enumerable.Range(0, 6).Select(Function(k) New PointF(CSng(x + w * Math.Cos(k * Math.PI / 3)), CSng(y + h * Math.Sin(k * Math.PI / 3)))).ToArray()
             Case Else : poly = {New PointF(x - w, y - h), New PointF(x + w, y - h), New PointF(x + w, y + h), New PointF(x - w, y + h)}
         End Select
-        Using b As New SolidBrush(c), pen As New Pen(Color.FromArgb(c.A, Color.Black))
-            g.FillPolygon(b, poly)
+        Using b As New SolidBrush(c), pen = If(filled, New Pen(Color.FromArgb(c.A, Color.Black)), New Pen(c, 2))
+            If filled Then g.FillPolygon(b, poly)
             g.DrawPolygon(pen, poly)
         End Using
     End Sub
@@ -710,7 +739,7 @@ Partial Public Class Chart
                 If bar Then
                     Dim zero = s.GetVertAxis.PosOf(StackBase(s, i))
                     hit = Math.Abs(p.X - q.X) <= w / 2 AndAlso p.Y >= Math.Min(q.Y, zero) - 2 AndAlso p.Y <= Math.Max(q.Y, zero) + 2
-                ElseIf TypeOf s Is Bubble Then
+                ElseIf TypeOf s Is Bubble AndAlso s.Radii(i) <> 0 Then
                     Dim rad = Math.Max(3, Math.Abs(s.GetVertAxis.PosOf(s.YValues(i) + s.Radii(i)) - q.Y))
                     hit = (p.X - q.X) ^ 2 + (p.Y - q.Y) ^ 2 <= rad * rad
                 Else

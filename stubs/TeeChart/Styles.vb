@@ -472,7 +472,22 @@ Public Class CustomBar
     Inherits Series
     Public Property BarWidthPercent As Integer = 70
     Public Property BarStyle As BarStyles
-    Public Property MultiBar As MultiBars = MultiBars.Side
+    Private multi As MultiBars = MultiBars.Side
+    ''' <summary>How the chart's bar series share a category; one setting for all of them, as set last on any.</summary>
+    Public Property MultiBar As MultiBars
+        Get
+            Return multi
+        End Get
+        Set(value As MultiBars)
+            multi = value
+            If ChartOwner IsNot Nothing Then
+                For Each o In ChartOwner.Series.List.OfType(Of CustomBar)()
+                    o.multi = value
+                Next
+            End If
+            Changed()
+        End Set
+    End Property
     Public ReadOnly Property Gradient As Gradient
         Get
             Return Brush.Gradient

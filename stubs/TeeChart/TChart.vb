@@ -480,29 +480,7 @@ Public Class Printer
     End Function
     ''' <summary>Shows the page to be printed, with a Print button.</summary>
     Public Sub Preview()
-        Using dlg As New Form With {.Text = "Print Preview", .Width = 900, .Height = 720, .StartPosition = FormStartPosition.CenterParent}
-            Dim pb As New PictureBox With {.Dock = DockStyle.Fill, .Image = PageImage(), .SizeMode = PictureBoxSizeMode.Zoom, .BackColor = Color.DarkGray}
-            Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 34}
-            Dim printBtn As New Button With {.Text = "Print..."}
-            Dim closeBtn As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
-            AddHandler printBtn.Click, Sub() Print()
-            bar.Controls.AddRange(New Control() {printBtn, closeBtn})
-            dlg.Controls.Add(pb) : dlg.Controls.Add(bar)
-            dlg.CancelButton = closeBtn
-            dlg.ShowDialog()
-            pb.Image.Dispose()
-        End Using
-    End Sub
-    Private Sub Print()
-        Try
-            Dim doc = PrintDocument()
-            Using pd As New PrintDialog With {.Document = doc, .UseEXDialog = True}
-                If pd.ShowDialog() <> DialogResult.OK Then Return
-            End Using
-            doc.Print()
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, "Print")
-        End Try
+        PagePreview.Show(Nothing, New Bitmap() {PageImage()}, AddressOf PrintDocument)
     End Sub
 End Class
 
