@@ -140,7 +140,7 @@ catcherror:
         If Main IsNot Nothing Then
             ' The focused control of the active child window is taken as the grid. When no control
             ' has focus, nothing is done.
-            Dim g As FlexCell.Grid = ActiveMdiChild.ActiveControl
+            Dim g As FlexCell.Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
             If g IsNot Nothing Then g.Selection.CutData()
         End If
@@ -149,7 +149,7 @@ catcherror:
     End Sub
     Private Sub Copy(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
         If Main IsNot Nothing Then
-            Dim g As FlexCell.Grid = ActiveMdiChild.ActiveControl
+            Dim g As FlexCell.Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
             If g IsNot Nothing Then g.Selection.CopyData()
         End If
@@ -159,7 +159,7 @@ catcherror:
         UndoToolStripMenuItem.Enabled = False
 
         If Main IsNot Nothing Then
-            Dim g As FlexCell.Grid = ActiveMdiChild.ActiveControl
+            Dim g As FlexCell.Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
             If g IsNot Nothing Then g.Selection.PasteData()
         End If

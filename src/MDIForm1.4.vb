@@ -183,7 +183,7 @@ fine:
         If Not Main Is Nothing Then
             ' CType throws when the active control is not a grid. That error, or a missing MDI
             ' child, jumps to fine, shows the message and leaves the Undo item enabled.
-            d = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            d = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not (d Is Nothing) Then
                 ' Only one cell's previous text is held, so Undo restores a single edit and then
                 ' disables itself until another edit is recorded.
@@ -236,7 +236,7 @@ fine:
     Private Sub SortByToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
         If Not Main Is Nothing Then
             Dim r As Grid
-            r = CType(ActiveMdiChild.ActiveControl, Grid)
+            r = TryCast(ActiveMdiChild.ActiveControl, Grid)
             If Not (r Is Nothing) Then
                 Dim c As Short
                 c = CShort(InputBox("Please input the column to sort, ranging from 1 to 100:", , 1)) + 1
@@ -271,7 +271,7 @@ fine:
         Try
             If Not Main Is Nothing Then
                 Dim g As Grid
-                g = CType(ActiveMdiChild.ActiveControl, Grid)
+                g = TryCast(ActiveMdiChild.ActiveControl, Grid)
                 If Not g Is Nothing Then
                     ' Printing happens only when the page-setup dialog is confirmed. Cancel prints
                     ' nothing.
@@ -290,7 +290,7 @@ fine:
         Try
             If Not Main Is Nothing Then
                 Dim g As Grid
-                g = CType(ActiveMdiChild.ActiveControl, Grid)
+                g = TryCast(ActiveMdiChild.ActiveControl, Grid)
                 If Not g Is Nothing Then
                     ' The child form's Tag holds its index into FState. A Tag that is not numeric
                     ' gives Val 0, which selects entry 0.

@@ -13,7 +13,7 @@ Partial Public Class MDIForm1
             ' CType throws if the active control is not a Grid. The Nothing check only covers a
             ' child with no active control, and a missing MDI child throws on ActiveControl. The
             ' Try here turns either case into a message box.
-            Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+            Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
             If Grid1 Is Nothing Then Exit Sub
             ' Settings made in the dialog stay on the grid for later prints and previews.
             Dim rtn As DialogResult = Grid1.ShowPageSetupDialog()
@@ -25,7 +25,7 @@ Partial Public Class MDIForm1
     Private Sub butPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPrint.Click
         Try
             If Main Is Nothing Then Exit Sub
-            Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+            Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
             If Grid1 Is Nothing Then Exit Sub
             Dim rtn As DialogResult = Grid1.ShowPageSetupDialog()
             ' Printing happens only when the page setup dialog closes with OK.
@@ -43,7 +43,7 @@ Partial Public Class MDIForm1
 
         Dim i As Short
 
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
 
         ' Row 1 holds the headings. Columns 1 to 100 are blanked first so headings left from
@@ -77,7 +77,7 @@ Partial Public Class MDIForm1
     Private Sub InsertXYHeadingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertXYHeadingsToolStripMenuItem.Click
         If Main Is Nothing Then Exit Sub
         Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
 
         For i = 1 To 100
@@ -104,7 +104,7 @@ Partial Public Class MDIForm1
     Private Sub InsertTernaryHeadingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertTernaryHeadingsToolStripMenuItem.Click
         If Main Is Nothing Then Exit Sub
         Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
 
         For i = 1 To 100
@@ -410,7 +410,7 @@ L0:
     Private Sub butPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPrintPreview.Click
         Try
             If Main Is Nothing Then Exit Sub
-            Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+            Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
             If Grid1 Is Nothing Then Exit Sub
             ' Only the report types get a fixed page setup. Every other graph type previews with
             ' whatever PageSetup the grid already has.
@@ -528,7 +528,7 @@ L0:
         LettersToolStripMenuItem.Checked = True
         NumbersToolStripMenuItem.Checked = False
         If Main Is Nothing Then Exit Sub
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
         Dim i As Short
         For i = 1 To 100
@@ -542,7 +542,7 @@ L0:
         LettersToolStripMenuItem.Checked = False
         NumbersToolStripMenuItem.Checked = True
         If Main Is Nothing Then Exit Sub
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
         Dim i As Short
         For i = 1 To 100
@@ -679,7 +679,7 @@ L0:
     Private Sub TrueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
         FixedRowHead = True
         If Main Is Nothing Then Exit Sub
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
 
         ' Keeps the heading row visible while scrolling. The global flag is stored even when no
@@ -690,7 +690,7 @@ L0:
     Private Sub FalseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem.Click
         FixedRowHead = False
         If Main Is Nothing Then Exit Sub
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
         Grid1.FrozenRows = 0
     End Sub
@@ -698,7 +698,7 @@ L0:
     Private Sub TrueToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem1.Click
         FixedColHead = True
         If Main Is Nothing Then Exit Sub
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
         ' Keeps the sample column visible while scrolling horizontally.
         Grid1.FrozenCols = 1
@@ -707,7 +707,7 @@ L0:
     Private Sub FalseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem1.Click
         FixedColHead = False
         If Main Is Nothing Then Exit Sub
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
         Grid1.FrozenCols = 0
     End Sub
@@ -742,7 +742,7 @@ L0:
         If Main Is Nothing Then Exit Sub
 
         Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
 
         For i = 1 To 100
@@ -793,7 +793,7 @@ L0:
     Private Sub InsertHeadings(ByVal GraphType1 As String, ByVal ParamArray Titles() As String)
         If Main Is Nothing Then Exit Sub
         Dim i As Short
-        Dim Grid1 As Grid = CType(ActiveMdiChild.ActiveControl, Grid)
+        Dim Grid1 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
         If Grid1 Is Nothing Then Exit Sub
 
         For i = 1 To 100

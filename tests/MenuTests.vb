@@ -159,5 +159,19 @@ Public Class MenuTests
             End If
         Next
     End Sub
+    ' With another kind of window active (a chart's), the sheet items find no grid there and do nothing.
+    <Fact>
+    Public Sub SheetItemsDoNothingWhenTheActiveWindowHoldsNoGrid()
+        Dim m = Mdi()
+        Using f As New Form With {.MdiParent = m}
+            Dim box As New TextBox()
+            f.Controls.Add(box)
+            f.Show()
+            f.ActiveControl = box
+            Pump()
+            m.CopyToolStripMenuItem.PerformClick()
+            m.ToolStripMenuItem26.PerformClick()
+            Assert.Same(box, m.ActiveMdiChild.ActiveControl)
+        End Using
+    End Sub
 End Class
-
