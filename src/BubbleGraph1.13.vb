@@ -112,8 +112,8 @@ Partial Public Class BubbleGraph1
 
         ' Converts the current pixel size back to centimetres for the dialog. Example: 960 pixels
         ' at 96 dpi is 10 inches, or 25.4 cm.
-        Xplotsize = XPapSize5 / Pixvalue1 * 2.54
-        Yplotsize = YPapSize5 / Pixvalue2 * 2.54
+        Xplotsize = TChart1.Width / Pixvalue1 * 2.54
+        Yplotsize = TChart1.Height / Pixvalue2 * 2.54
 
         ResizePlot1.ShowDialog()
 

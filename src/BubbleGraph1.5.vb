@@ -145,6 +145,7 @@ Partial Public Class BubbleGraph1
                     NData = j
             End Select
         Next i
+        NumPoints = NData
         GetPlotValues()
         Exit Sub
 L2:

@@ -145,8 +145,8 @@ ErrHandler:
         GetPapsize5()
         ' Turns the current pixel size back into centimetres for the dialog. At 96 DPI, 960 px
         ' gives 960 / 96 * 2.54 = 25.4 cm.
-        Xplotsize = pixwidth / XInchWid * 2.54
-        Yplotsize = pixheight / YInchWid * 2.54
+        Xplotsize = TChart1.Width / XInchWid * 2.54
+        Yplotsize = TChart1.Height / YInchWid * 2.54
 
         ResizePlot1.ShowDialog()
 

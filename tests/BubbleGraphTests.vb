@@ -39,6 +39,21 @@ Public Class BubbleGraphTests
         Assert.Equal(New Double() {10, 20, 15}, Enumerable.Range(0, 3).Select(Function(i) g.Bubble1.YValues(i)))
         Assert.Equal(New Double() {2, 3, 5}, g.Bubble1.RadiusValues)
         Assert.False(g.Bubble1.Chart.Axes.Bottom.Logarithmic)
+        Assert.Equal("3", g.PointsToolStripLabel3.Text)
+    End Sub
+
+    ' Options > Chart Size... opens on the chart's own size, so OK unchanged keeps it.
+    <Fact>
+    Public Sub ChartSizeOkUnchangedKeepsTheChartSize()
+        SheetOf({1, 10, 2}, {4, 20, 3})
+        Dim g = BubbleChart()
+        Dim w = g.TChart1.Width, h = g.TChart1.Height
+        Autosizemap1 = False
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub() If My.MyProject.Forms.ResizePlot1.Visible Then t.Stop() : My.MyProject.Forms.ResizePlot1.OK_Button.PerformClick()
+        t.Start()
+        g.ToolStripMenuItem19.PerformClick()
+        Assert.InRange(g.TChart1.Width, w - 1, w + 1) : Assert.InRange(g.TChart1.Height, h - 1, h + 1)
     End Sub
 
     <Fact>

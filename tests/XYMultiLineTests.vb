@@ -100,6 +100,21 @@ Public Class XYMultiLineTests
         g.Dispose()
     End Sub
 
+    ' Options > Chart Size... opens on the chart's own size, so OK unchanged keeps it.
+    <Fact>
+    Public Sub ChartSizeOkUnchangedKeepsTheChartSize()
+        SheetOf({"X", "Y"}, {1, 1}, {2, 2})
+        Dim g = XYPlot()
+        Dim w = g.TChart1.Width, h = g.TChart1.Height
+        Autosizemap1 = False
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub() If My.MyProject.Forms.ResizePlot1.Visible Then t.Stop() : My.MyProject.Forms.ResizePlot1.OK_Button.PerformClick()
+        t.Start()
+        g.ToolStripMenuItem24.PerformClick()
+        Assert.InRange(g.TChart1.Width, w - 1, w + 1) : Assert.InRange(g.TChart1.Height, h - 1, h + 1)
+        g.Dispose()
+    End Sub
+
     ' File > Add Multi-Line Data...: Open1 reads the file into a new sheet, then ReadGridMultiLIne and
     ' GetGraphCoords hand its columns to the window, which plots them again.
     <Fact>
