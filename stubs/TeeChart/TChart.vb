@@ -3,6 +3,7 @@
 ' It keeps what the code sets, draws it plainly (see Render.vb) and raises the events the
 ' graph windows handle. Pure looks (bevels, gradients, walls, 3D) are settable and ignored.
 Imports System.Drawing
+Imports System.Linq.Expressions
 Imports System.Windows.Forms
 Imports Steema.TeeChart.Drawing
 Imports Steema.TeeChart.Styles
@@ -67,6 +68,71 @@ Friend Module StandIn
     Friend Sub Report(ex As Exception)
         If seen.Add(ex.GetType().Name & ex.Message) Then Console.Error.WriteLine("TeeChart stand-in: " & ex.GetType().Name & ": " & ex.Message)
     End Sub
+End Module
+
+''' <summary>What a chart's parts hold now (series, pointers, pens, brushes, fonts, axes, labels, titles, legend, walls,
+''' tools...): a hash of their fields, read by a reader compiled once per class. Point data (changes to which
+''' repaint already) counts by its list's identity only.</summary>
+Friend Module Settings
+    Private ReadOnly readers As New Dictionary(Of Type, Func(Of Object, List(Of Object), Long))
+    Private ReadOnly parts As New Dictionary(Of Type, Boolean)
+    Private Function IsPart(t As Type) As Boolean
+        Dim p As Boolean
+        If parts.TryGetValue(t, p) Then Return p
+        p = t.IsClass AndAlso t.Assembly Is GetType(Chart).Assembly AndAlso If(t.Namespace, "").StartsWith("Steema.TeeChart", StringComparison.Ordinal) AndAlso
+            t IsNot GetType(Chart) AndAlso Not GetType(Control).IsAssignableFrom(t)
+        parts(t) = p
+        Return p
+    End Function
+    Friend Function HashOf(Of T)(v As T) As Long
+        Return EqualityComparer(Of T).Default.GetHashCode(v)
+    End Function
+    ''' <summary>A class's reader: hashes its value fields and hands on the others (not back to the chart).</summary>
+    Private Function Reader(t As Type) As Func(Of Object, List(Of Object), Long)
+        Dim r As Func(Of Object, List(Of Object), Long) = Nothing
+        If readers.TryGetValue(t, r) Then Return r
+        Dim o = Expression.Parameter(GetType(Object)), refs = Expression.Parameter(GetType(List(Of Object)))
+        Dim steps As New List(Of Expression), h As Expression = Expression.Constant(0L)
+        Dim b = t
+        While IsPart(b)
+            For Each f In b.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+                Dim v = Expression.Field(Expression.Convert(o, t), f)
+                If f.FieldType.IsValueType OrElse f.FieldType Is GetType(String) Then
+                    h = Expression.Add(Expression.Multiply(h, Expression.Constant(31L)), Expression.Call(GetType(Settings).GetMethod("HashOf", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).MakeGenericMethod(f.FieldType), v))
+                ElseIf f.FieldType IsNot GetType(Chart) Then
+                    steps.Add(Expression.Call(refs, "Add", Nothing, Expression.Convert(v, GetType(Object))))
+                End If
+            Next
+            b = b.BaseType
+        End While
+        steps.Add(h)
+        r = Expression.Lambda(Of Func(Of Object, List(Of Object), Long))(Expression.Block(steps), o, refs).Compile()
+        readers(t) = r
+        Return r
+    End Function
+    Friend Function Signature(c As Chart) As Long
+        Dim h As Long, seen As New HashSet(Of Object), todo As New List(Of Object)
+        For Each f In GetType(Chart).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If IsPart(f.FieldType) Then todo.Add(f.GetValue(c))
+        Next
+        While todo.Count > 0
+            Dim v = todo(todo.Count - 1), x As Long = 1
+            todo.RemoveAt(todo.Count - 1)
+            If v Is Nothing Then      ' counts as 1
+            ElseIf IsPart(v.GetType()) Then
+                If Not seen.Add(v) Then Continue While
+                x = Reader(v.GetType())(v, todo)
+            ElseIf TypeOf v Is String OrElse v.GetType().IsValueType Then
+                x = v.GetHashCode()
+            ElseIf TypeOf v Is Array OrElse (v.GetType().IsGenericType AndAlso IsPart(v.GetType().GetGenericArguments()(0))) Then
+                todo.AddRange(CType(v, Collections.IEnumerable).Cast(Of Object)())
+            Else
+                x = Runtime.CompilerServices.RuntimeHelpers.GetHashCode(v)
+            End If
+            h = ((h And &HFFFFFFFFFFFFFFL) * 31) Xor x
+        End While
+        Return h
+    End Function
 End Module
 
 ''' <summary>The chart control.</summary>
@@ -147,6 +213,24 @@ Public Class TChart
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         ch.Render(e.Graphics, ClientRectangle, True)
         MyBase.OnPaint(e)
+        painted = Settings.Signature(ch)
+    End Sub
+
+    ' A setting changed by code after the chart is shown (a pen's width, a pointer's visibility...) repaints it,
+    ' as the real control does: when the program is idle, what the parts hold is compared with the last paint.
+    Private painted As Long
+    Protected Overrides Sub OnHandleCreated(e As EventArgs)
+        MyBase.OnHandleCreated(e)
+        AddHandler Application.Idle, AddressOf RepaintIfChanged
+    End Sub
+    Protected Overrides Sub OnHandleDestroyed(e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf RepaintIfChanged
+        MyBase.OnHandleDestroyed(e)
+    End Sub
+    Private Sub RepaintIfChanged(sender As Object, e As EventArgs)
+        If Not Visible Then Return
+        Dim now = Settings.Signature(ch)
+        If now <> painted Then painted = now : ch.Invalidate()
     End Sub
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         If CanFocus Then Focus()
