@@ -12,10 +12,15 @@ runner="$out/xunit.console.exe"
 export MONO_IOMAP=all
 log=$(mktemp)
 if [ -z "$DISPLAY" ]; then
-  timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
-else
-  timeout 1800 mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
+  # An X server of our own (Xvfb) on the first free display number, ended with this script.
+  n=90; while [ -e /tmp/.X$n-lock ] || [ -e /tmp/.X11-unix/X$n ]; do n=$((n + 1)); done
+  Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 &
+  xvfb=$!
+  trap 'kill $xvfb 2>/dev/null' EXIT
+  for i in $(seq 1 100); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.1; done
+  export DISPLAY=:$n
 fi
+timeout 1800 mono "$runner" "$out"/XplotterTests.dll -parallel none -noshadow -noappdomain "$@" 2>&1 | tee "$log"
 summary=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$log" | tail -1)
 rm -f "$log"
 if [ -z "$summary" ]; then echo "0 passed, 1 failed"; exit 1; fi
