@@ -181,6 +181,23 @@ Public Class SheetTests
         Assert.Equal("a b", g.Cell(2, 2).Text)
     End Sub
 
+    ' A letter as the keyboard sends it (WM_CHAR) goes through the key pre-processing the message loop runs first,
+    ' then to the grid if not taken there: it goes into the cell, and the menu bar's access letters (&Help) don't take it.
+    <Fact>
+    Public Sub TypedLetterGoesIntoTheCellNotToTheMenu()
+        Mdi().NewToolStripMenuItem.PerformClick()
+        Pump()
+        Dim g = Grid()
+        g.Cell(3, 1).SetFocus()
+        Dim m = Message.Create(g.Handle, &H102, New IntPtr(AscW("h"c)), IntPtr.Zero)
+        If g.PreProcessControlMessage(m) <> PreProcessControlState.MessageProcessed Then
+            GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {m})
+        End If
+        Key(g, Keys.Enter)
+        Assert.Equal("h", g.Cell(3, 1).Text)
+        Assert.DoesNotContain(Mdi().MenuStrip.Items.OfType(Of ToolStripMenuItem)(), Function(i) i.DropDown.Visible)
+    End Sub
+
     <Fact>
     Public Sub StatusBarShowsTheActiveRowAndColumn()
         Dim g = NewSheet(Cells).Grid1

@@ -569,6 +569,11 @@ Namespace FlexCell
             Return MyBase.IsInputKey(keyData)
         End Function
 
+        ''' <summary>Every character typed into the grid is its own (an edit), not a menu's access letter.</summary>
+        Protected Overrides Function IsInputChar(ByVal charCode As Char) As Boolean
+            Return True
+        End Function
+
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             If e.Handled Then Exit Sub
