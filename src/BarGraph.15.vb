@@ -213,7 +213,7 @@ LabelError:
     End Sub
 
     Private Sub DrawLine1_Select(ByVal sender As Steema.TeeChart.Tools.DrawLine) Handles DrawLine1.Select
-        Selected1 = True
+        StartEdit = True
     End Sub
 
     Private Sub Bar1_GetSeriesMark(ByVal sender As Steema.TeeChart.Styles.Series, ByVal e As Steema.TeeChart.Styles.GetSeriesMarkEventArgs) Handles Bar1.GetSeriesMark

@@ -357,7 +357,7 @@ ERR7:
     End Sub
 
     Private Sub DrawLine1_Select(item As Steema.TeeChart.Tools.DrawLine) Handles DrawLine1.Select
-        Bquestion1 = True
+        SelObject1 = True
     End Sub
 
     Private Sub ChartLegendToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ChartLegendToolStripMenuItem.Click

@@ -1,6 +1,6 @@
 ' Plot > Pie Chart options: the title (Title11) and the slice labels on or off (DisplayLabels1). OK reads the
 ' active sheet with ReadGridPie (the percentages in XCol, the names in NameCol) while it is still the active
-' child and opens a PieGraph1 window on it as GenNew opens a sheet. Cancel sets CancelSelect = -1.
+' child and opens a PieGraph1 window on it as GenNew opens a sheet. Cancel only closes it.
 Public Class PieOpt
 
     Private Sub PieOpt_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
@@ -25,7 +25,6 @@ Public Class PieOpt
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        CancelSelect = -1
         Me.Close()
     End Sub
 

@@ -1,6 +1,6 @@
 ' Plot > Polar Chart options: the chart title. OK reads the active sheet with ReadGridPolar while it is
 ' still the active child, sets what PolarGraph1 reads (GraphType, Thisname, Arraycount11 / ArrayCount2,
-' Title11) and opens a PolarGraph1 window as GenNew opens a sheet. Cancel sets CancelSelect = -1.
+' Title11) and opens a PolarGraph1 window as GenNew opens a sheet. Cancel only closes it.
 Public Class PolarOpt
 
     Private Sub PolarOpt_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
@@ -25,7 +25,6 @@ Public Class PolarOpt
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        CancelSelect = -1
         Me.Close()
     End Sub
 

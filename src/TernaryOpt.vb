@@ -2,7 +2,7 @@
 ' the QAPF diamonds; named as in the graph windows' graph-type tables) and the title. OK reads the active sheet
 ' (ReadGrid: Top, Left, Right, Bottom in XCol, YCol, ZCol, Z2Col), turns each row into percentages (ConvertXYZ)
 ' and opens a BubbleGraph1 window that plots them in the outline, as GenNew opens a sheet: a triangle goes
-' into TernPlot1, a diamond into QAPFPlot. Cancel sets CancelSelect = -1.
+' into TernPlot1, a diamond into QAPFPlot. Cancel only closes it.
 Public Class TernaryOpt
 
     Private Sub TernaryOpt_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
@@ -39,7 +39,6 @@ Public Class TernaryOpt
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        CancelSelect = -1
         Me.Close()
     End Sub
 

@@ -181,8 +181,8 @@ Trap1:
 
     Private Sub DrawLine1_Select(tool As DrawLine) Handles DrawLine1.Select
 
-        ' Selecting this drawn line marks that X or Y data is being swapped.
-        SwapStatus = True
+        ' A selected line is deleted with the Delete key (TChart1_KeyDown).
+        ᣛ = True
 
     End Sub
 

@@ -113,9 +113,7 @@ MyError:
         Dim pname As String
 
         Dim pi As New ProcessStartInfo
-        ' The file name is appended directly to AppPath, so AppPath must end with a path
-        ' separator.
-        pname = AppPath & "xplotter.pdf"
+        pname = AppPath & "/xplotter.pdf"
         pi = New ProcessStartInfo
         ' Shell execute opens the PDF with whatever program is registered for it. A failure such
         ' as a missing file is caught and ignored.

@@ -142,6 +142,13 @@ Public Class BarGraphTests
     End Sub
 
     <Fact>
+    Public Sub DeleteKeyRemovesTheSelectedDrawnLine()
+        Using bg = OpenBarChart(False)
+            DeleteKeyRemovesTheSelectedLine(bg.TChart1, bg.DrawLine1, bg.ToolStripButton5, bg.ToolStripButton9)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SymbLeg1_TakesTheLegendTheGraphWrites()
         Using bg = OpenBarChart(False)
             bg.DisplaySymbols()

@@ -98,6 +98,13 @@ Public Class BubbleGraphTests
     End Sub
 
     <Fact>
+    Public Sub DeleteKeyRemovesTheSelectedDrawnLine()
+        SheetOf({1, 10, 2}, {4, 20, 3})
+        Dim g = BubbleChart()
+        DeleteKeyRemovesTheSelectedLine(g.TChart1, g.DrawLine1, g.ToolStripButton5, g.ToolStripButton9)
+    End Sub
+
+    <Fact>
     Public Sub CurveFitOfDegreeOneGivesTheLineThroughPointsOfALine()
         SheetOf({1, 3, 1}, {2, 5, 1}, {3, 7, 1}, {4, 9, 1})
         Dim g = BubbleChart()

@@ -35,6 +35,28 @@ Public Class PolarGraphTests
         Assert.Equal(30.0, pg.PolarBar1.GetVertAxis.Maximum)
     End Sub
 
+    ' A Cancel in PolarOpt leaves no cancel behind: the next Set Title in a graph window (OK, then its font
+    ' dialog) changes the title.
+    <Fact>
+    Public Sub SetTitleAfterPolarOptCancelChangesTheTitle()
+        Mdi().ToolStripMenuItem6.PerformClick()
+        My.MyProject.Forms.PolarOpt.Cancel_Button.PerformClick()
+        Dim pg = OpenPolar("Rose")
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Modal).ToList()
+                                   Dim st = TryCast(f, SetTitle)
+                                   If st Is Nothing Then f.DialogResult = DialogResult.OK : Continue For
+                                   st.TextBox1.Text = "Title after cancel"
+                                   st.OK_Button.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        pg.SetTitleToolStripMenuItem.PerformClick()
+        t.Dispose()
+        Assert.Equal("Title after cancel", pg.TChart1.Header.Text)
+    End Sub
+
     <Fact>
     Public Sub OpenTemplateJoinsTheTernaryPointsOfEachLine()
         Dim file = IO.Path.GetTempFileName()

@@ -89,6 +89,14 @@ Public Class XYMultiLineTests
     End Sub
 
     <Fact>
+    Public Sub DeleteKeyRemovesTheSelectedDrawnLine()
+        SheetOf({"SiO2", "MgO"}, {48.5, 9}, {52, 7}, {60, 3})
+        Dim g = XYPlot()
+        DeleteKeyRemovesTheSelectedLine(g.TChart1, g.DrawLine1, g.ToolStripButton5, g.ToolStripButton9)
+        g.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub XYPlotWithFixedLimitsLeavesOutThePointsOutsideThemAndScalesTheAxesToThem()
         SheetOf({"X", "Y"}, {1, 5}, {9, 5}, {3, 50}, {4, 8})
         Dim g = XYPlot({"0", "5", "0", "10"})
