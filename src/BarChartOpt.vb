@@ -16,17 +16,26 @@ Public Class BarChartOpt
         CheckBox2.Checked = AutoPlotScale
         CheckBox3.Checked = (GraphType = "BarLogLinear")
         CheckBox4.Checked = LinePlot
-        ' The range is preset from the values on the active sheet (the reader's X and Y ranges),
-        ' or from the last range when the sheet holds none.
+        ' The range is preset from the values of the three bar columns on the active sheet (the
+        ' reader's Min1 to Min3), or from the last range when the sheet holds none.
         ReadGridbar()
-        If Num > 0 Then
-            TextBox5.Text = CStr(Math.Min(GlobXMin, GlobYMin))
-            TextBox6.Text = CStr(Math.Max(GlobXMax, GlobYMax))
-        Else
+        Bars = Enumerable.Range(1, Math.Max(0, CInt(Num))).SelectMany(Function(i) {Min1(i), Min2(i), Min3(i)}).ToArray()
+        ShowRange()
+        ShowScale()
+    End Sub
+
+    Private Bars As Single() = {}
+
+    ' A bar's base is zero, so the range starts there (or at the lowest value below it); on the log
+    ' axis it starts at the lowest value above zero.
+    Private Sub ShowRange() Handles CheckBox3.CheckedChanged
+        If Bars.Length = 0 Then
             TextBox5.Text = CStr(MinYT1)
             TextBox6.Text = CStr(MaxYT1)
+        Else
+            TextBox5.Text = CStr(If(CheckBox3.Checked, Bars.Where(Function(v) v > 0).DefaultIfEmpty(MinYT1).Min(), Math.Min(0, Bars.Min())))
+            TextBox6.Text = CStr(Bars.Max())
         End If
-        ShowScale()
     End Sub
 
     ' The range is used only when the scale is not automatic.

@@ -11,6 +11,26 @@ Public Class XYMultiOpt
         MaxXTextBox.Text = MaxXT1
         MinYTextBox.Text = MinYT1
         MaxYTextBox.Text = MaxYT1
+        ' The limits start at the range of the series' data on the active sheet, as in BubbleOpt:
+        ' ReadGridMultiLIne gives series 1's (min > max when it reads no row), DataB the other columns.
+        ReadGridMultiLIne()
+        For i = 1 To Num
+            For Each xy In {({XSeries2Col, YSeries2Col}), ({XSeries3Col, YSeries3Col})}
+                If xy(0) > 0 And xy(1) > 0 Then
+                    GlobXMin = Math.Min(GlobXMin, Val(DataB(xy(0), i))) : GlobXMax = Math.Max(GlobXMax, Val(DataB(xy(0), i)))
+                    GlobYMin = Math.Min(GlobYMin, Val(DataB(xy(1), i))) : GlobYMax = Math.Max(GlobYMax, Val(DataB(xy(1), i)))
+                End If
+            Next
+        Next
+        If GlobXMin <= GlobXMax Then
+            ' A twentieth of the range on each side: the limits are kept as Single, and an edge point
+            ' (a Double) would fall just outside a limit rounded to Single.
+            Dim padX = (GlobXMax - GlobXMin) / 20, padY = (GlobYMax - GlobYMin) / 20
+            MinXTextBox.Text = GlobXMin - padX
+            MaxXTextBox.Text = GlobXMax + padX
+            MinYTextBox.Text = GlobYMin - padY
+            MaxYTextBox.Text = GlobYMax + padY
+        End If
         LinePlotCheckBox.Checked = LinePlot
         TitleTextBox.Text = Title11
         Series1TextBox.Text = Series1Title

@@ -61,6 +61,31 @@ Public Class BarGraphTests
         End Using
     End Sub
 
+    ' Help > Demo Data (Bar Chart), Plot > Bar Chart with Multiple bars and OK on the offered range (automatic
+    ' scaling off): every bar of the three series lies inside the value axis, from the base at zero.
+    <Fact>
+    Public Sub BarChartOpt_OkOnTheOfferedRangeShowsEveryDemoBar()
+        Dim mdi = TestSupport.Mdi()
+        mdi.ToolStripMenuItem30.PerformClick()
+        TestSupport.Pump()
+        AutoPlotScale = False : GraphType = "Bar Chart"
+        mdi.ToolStripMenuItem19.PerformClick()
+        Dim opt = My.MyProject.Forms.BarChartOpt
+        opt.CheckBox1.Checked = True
+        opt.OK_Button.PerformClick()
+        TestSupport.Pump()
+        Using bg = CType(mdi.ActiveMdiChild, BarGraph)
+            Dim ax = bg.TChart1.Axes.Left
+            Assert.Equal(0.0, ax.Minimum)
+            For Each s In {bg.Bar1, bg.Bar2, bg.Bar3}
+                Assert.Equal(6, s.Count)
+                For i = 0 To 5
+                    Assert.InRange(s.YValues(i), ax.Minimum, ax.Maximum)
+                Next
+            Next
+        End Using
+    End Sub
+
     <Fact>
     Public Sub BarChartOpt_CancelOpensNoWindowAndKeepsTheOptions()
         Dim mdi = TestSupport.Mdi()

@@ -108,6 +108,35 @@ Public Class XYMultiLineTests
         g.Dispose()
     End Sub
 
+    ' Help > Demo Data (XY) or (Multi-Line), then the Plot item and OK on the limits its dialog offers (automatic
+    ' scaling off, as at a fresh start): every point of the sheet is plotted, inside the axis range.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub OkOnTheOfferedLimitsPlotsEveryDemoPointInsideTheAxes(multi As Boolean)
+        AutoPlotScale = False
+        If multi Then
+            Mdi().ToolStripMenuItem29.PerformClick() : Pump()
+            Mdi().XYMultiLinePlotToolStripMenuItem.PerformClick() : Pump()
+            My.MyProject.Forms.XYMultiOpt.MultiLineCheckBox.Checked = True
+            My.MyProject.Forms.XYMultiOpt.OK_Button.PerformClick()
+        Else
+            Mdi().ToolStripMenuItem23.PerformClick() : Pump()
+            Mdi().XYPlotToolStripMenuItem.PerformClick() : Pump()
+            My.MyProject.Forms.XYOpt.OK_Button.PerformClick()
+        End If
+        Pump()
+        Dim g = XYMultiPlot(Arraycount7), ax = g.TChart1.Axes
+        For Each s In {g.Line1, g.Line2, g.Line3}.Take(If(multi, 3, 1))
+            Assert.Equal(If(multi, 6, 8), s.Count)
+            For i = 0 To s.Count - 1
+                Assert.InRange(s.XValues(i), ax.Bottom.Minimum, ax.Bottom.Maximum)
+                Assert.InRange(s.YValues(i), ax.Left.Minimum, ax.Left.Maximum)
+            Next
+        Next
+        g.Dispose()
+    End Sub
+
     ' Options > Chart Size... opens on the chart's own size, so OK unchanged keeps it.
     <Fact>
     Public Sub ChartSizeOkUnchangedKeepsTheChartSize()
