@@ -1244,6 +1244,16 @@ Errhand:
         license.Dispose()
     End Sub
 
+    ' The limits the XY options dialogs offer: the data range the reader left (GlobXMin to GlobYMax) and a
+    ' twentieth of it beyond each end, as the limits are kept as Single and an edge point (a Double) would
+    ' fall just outside one rounded to Single. The boxes keep their text when the reader found no row.
+    Public Sub OfferDataRange(ByVal minX As TextBox, ByVal maxX As TextBox, ByVal minY As TextBox, ByVal maxY As TextBox)
+        If GlobXMin > GlobXMax Then Exit Sub
+        Dim padX = (GlobXMax - GlobXMin) / 20, padY = (GlobYMax - GlobYMin) / 20
+        minX.Text = GlobXMin - padX : maxX.Text = GlobXMax + padX
+        minY.Text = GlobYMin - padY : maxY.Text = GlobYMax + padY
+    End Sub
+
     ''' <summary>
     ''' This is the general reader used by GenSort1. It fills DataB, ColTitle, Min1..Min4, Symbol
     ''' and Color, together with NumCols and Num, and records both the X and Y ranges.

@@ -22,15 +22,7 @@ Public Class XYMultiOpt
                 End If
             Next
         Next
-        If GlobXMin <= GlobXMax Then
-            ' A twentieth of the range on each side: the limits are kept as Single, and an edge point
-            ' (a Double) would fall just outside a limit rounded to Single.
-            Dim padX = (GlobXMax - GlobXMin) / 20, padY = (GlobYMax - GlobYMin) / 20
-            MinXTextBox.Text = GlobXMin - padX
-            MaxXTextBox.Text = GlobXMax + padX
-            MinYTextBox.Text = GlobYMin - padY
-            MaxYTextBox.Text = GlobYMax + padY
-        End If
+        OfferDataRange(MinXTextBox, MaxXTextBox, MinYTextBox, MaxYTextBox)
         LinePlotCheckBox.Checked = LinePlot
         TitleTextBox.Text = Title11
         Series1TextBox.Text = Series1Title
