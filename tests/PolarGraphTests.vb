@@ -106,7 +106,7 @@ Public Class PolarGraphTests
         Dim pg = OpenPolar("Callout")
         pg.ToolStripMenuItem10.PerformClick()
         Dim x = pg.PolarBar1.CalcXPos(1), y = pg.PolarBar1.CalcYPos(1)
-        Mouse(pg, "OnMouseDown", x, y)
+        Mouse(pg.TChart1, "OnMouseDown", x, y)
         Dim tools = pg.TChart1.Tools
         Dim callout = Enumerable.Range(0, tools.Count).Select(Function(i) tools(i)).OfType(Of Steema.TeeChart.Tools.Annotation)().
             Single(Function(a) a.Active AndAlso (a.Text & "").StartsWith("Point: 2"))
@@ -115,16 +115,11 @@ Public Class PolarGraphTests
         Assert.Equal(x, callout.Callout.XPosition)
     End Sub
 
-    ' A mouse event on the chart control, as the window receives it.
-    Private Shared Sub Mouse(pg As PolarGraph1, name As String, x As Integer, y As Integer)
-        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pg.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-    End Sub
-
     <Fact>
     Public Sub UndoDrawRemovesTheLineJustDrawn()
         Dim pg = OpenPolar("Undo")
         pg.ToolStripButton5.PerformClick()
-        Mouse(pg, "OnMouseDown", 50, 50) : Mouse(pg, "OnMouseMove", 150, 120) : Mouse(pg, "OnMouseUp", 150, 120)
+        Mouse(pg.TChart1, "OnMouseDown", 50, 50) : Mouse(pg.TChart1, "OnMouseMove", 150, 120) : Mouse(pg.TChart1, "OnMouseUp", 150, 120)
         Assert.Equal(1, pg.DrawLine1.Lines.Count)
         Assert.True(pg.UndoDrawToolStripMenuItem.Enabled)
         pg.UndoDrawToolStripMenuItem.PerformClick()

@@ -32,19 +32,22 @@ Public Module TestSupport
         Return sheet
     End Function
 
+    ' A mouse event on a chart control, as its window receives it.
+    Public Sub Mouse(chart As Control, name As String, x As Integer, y As Integer)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chart, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
     ' A graph window's Line Draw button and a drag on its chart, then Cursor and a click on the line (the chart's
     ' Select), then the Delete key as the chart's KeyDown receives it: the selected line goes.
     Public Sub DeleteKeyRemovesTheSelectedLine(chart As Control, lines As Steema.TeeChart.Tools.DrawLine,
                                                lineDraw As ToolStripButton, cursor As ToolStripButton)
-        Dim f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim mouse = Sub(name As String, x As Integer, y As Integer) GetType(Control).GetMethod(name, f).Invoke(chart, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
         lineDraw.PerformClick()
-        mouse("OnMouseDown", 50, 50) : mouse("OnMouseMove", 150, 120) : mouse("OnMouseUp", 150, 120)
+        Mouse(chart, "OnMouseDown", 50, 50) : Mouse(chart, "OnMouseMove", 150, 120) : Mouse(chart, "OnMouseUp", 150, 120)
         cursor.PerformClick()
-        mouse("OnMouseDown", 100, 85) : mouse("OnMouseUp", 100, 85)
+        Mouse(chart, "OnMouseDown", 100, 85) : Mouse(chart, "OnMouseUp", 100, 85)
         Assert.Equal(1, lines.Lines.Count)
         Assert.NotNull(lines.Selected)
-        GetType(Control).GetMethod("OnKeyDown", f).Invoke(chart, {New KeyEventArgs(Keys.Delete)})
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chart, {New KeyEventArgs(Keys.Delete)})
         Assert.Equal(0, lines.Lines.Count)
     End Sub
 End Module
