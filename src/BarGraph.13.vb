@@ -159,7 +159,7 @@ Partial Public Class BarGraph
                 Bar1.Chart.Axes.Bottom.Grid.Visible = True
                 Bar1.Chart.Axes.Left.Grid.Visible = True
                 Bar1.Chart.Axes.Top.Grid.Visible = True
-                Bar1.Chart.Axes.Top.Grid.Visible = True
+                Bar1.Chart.Axes.Right.Grid.Visible = True
         End Select
         Exit Sub
 
@@ -170,8 +170,8 @@ ErrHandler:
     ' -----------CONVERSION FROM DCHART TO PIXELS-------------
     Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
         Dim XAxisPix As Single
-        XAxisPix = TChart1.Height
-        ' With Left1 = 0, Width1 = 100 and a 400-pixel chart height, XUser1 = 25 gives XPix1 =
+        XAxisPix = TChart1.Width
+        ' With Left1 = 0, Width1 = 100 and a 400-pixel chart width, XUser1 = 25 gives XPix1 =
         ' 100.
         XPix1 = (XUser1 - Left1) * (XAxisPix / Width1)
     End Sub
