@@ -151,6 +151,8 @@ LabelError:
 LabelError:
         Cursor.Current = Cursors.Default
         ErrorMessage1 = Err.Description
+        If Not Reader Is Nothing Then Reader.Close()
+        If Not file Is Nothing Then file.Close()
         MsgBox(ErrorMessage1, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Open File Error")
 
     End Sub
@@ -163,7 +165,7 @@ LabelError:
     Private Sub SortData1()
 
         Dim i, j As Integer
-        Dim Temp1 As Single
+        Dim Temp1 As Double
         Dim Temp2 As String
         Dim Temp3 As Color
         Dim NeedsSorting As Boolean
@@ -554,18 +556,18 @@ LabelError:
         ' Chr(13) is Enter, so the zoom is applied only when Enter is pressed.
         If e.KeyChar = Chr(13) Then
 
-            Dim ZoomPercent1 As Integer
+            Dim ZoomPercent1 As Double
 
             ' Val reads only the leading number, so "150%" gives 150 and text with no number gives
-            ' 0, which is rejected. The value is rounded when stored in an Integer.
+            ' 0, which is rejected.
             ZoomPercent1 = Val(ToolStripTextBox1.Text)
 
             If ZoomPercent1 < 1 Or ZoomPercent1 > 1000 Then
                 MsgBox("Enter a value between 1 and 1000", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Incorrect Zoom Percent")
                 Exit Sub
             Else
-                ' The range check above uses the rounded Integer, while this call gets the
-                ' unrounded Val result.
+                ' The range check above uses the same unrounded Val result that this call
+                ' gets.
                 TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent((Val(ToolStripTextBox1.Text)))
             End If
 
