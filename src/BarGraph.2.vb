@@ -58,14 +58,18 @@ Partial Public Class BarGraph
             e.Cancel = False
         End If
 
-        ' Exiting here returns before the disposal below, so a cancelled close leaves TChart1
+        ' Cancelling here stops the close, so FormClosed never runs and TChart1 stays
         ' usable.
         If diares = Windows.Forms.DialogResult.No Then
             e.Cancel = True
             Exit Sub
         End If
-        ' Reached only when the answer was not No. The chart is released first, then the form
-        ' itself.
+    End Sub
+
+    ''' <summary>
+    ''' Runs once the close has gone ahead. The chart is released first, then the form itself.
+    ''' </summary>
+    Private Sub BarGraph_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Me.TChart1.Dispose()
         Me.Dispose()
     End Sub
