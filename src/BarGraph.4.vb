@@ -23,8 +23,8 @@ Partial Public Class BarGraph
 
         gr = True
 
-        ' Any run-time error below jumps to Out1, which skips TChart1.Draw, so the series may be
-        ' left holding only part of the data.
+        ' Any run-time error below jumps to Out1, which skips TChart1.Draw, empties the series and
+        ' passes the error on to the caller.
         On Error GoTo Out1
 
         ' Log mode makes the value axes base 10 and keeps the category axes linear. The 8 minor
@@ -368,7 +368,12 @@ Partial Public Class BarGraph
         TChart1.Draw()
         Exit Sub
 Out1:
-        ' On the error path only the default cursor is restored, and nothing is drawn.
+        ' On the error path the default cursor is restored, the series are emptied, nothing is
+        ' drawn, and the error is passed on to the caller.
         Cursor.Current = Cursors.Default
+        Bar1.Clear()
+        Bar2.Clear()
+        Bar3.Clear()
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 End Class
