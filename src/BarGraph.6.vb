@@ -80,6 +80,7 @@ Partial Public Class BarGraph
         TChart1.Chart.Header.Font.Bold = Module1.TitleFontBold1
         TChart1.Chart.Header.Font.Italic = Module1.TitleFontItalic1
         TChart1.Chart.Header.Font.Underline = Module1.TitleFontUnderline1
+        TChart1.Chart.Header.Font.Strikeout = Module1.TitleFontStrikeOut1
         TChart1.Chart.Header.Font.Color = TitleFontColor
         TChart1.Chart.Header.Text = TitleText
         Exit Sub
@@ -95,6 +96,7 @@ L0:
         On Error GoTo L0
         TChart1.Header.Font.Name = TitleFont
         TChart1.Header.Font.Size = CInt(TitleFontSize)
+        TChart1.Header.Font.Bold = TitleFontBold
         TChart1.Header.Font.Italic = TitleFontItalic
         TChart1.Header.Font.Underline = TitleFontUnderline
         TChart1.Header.Font.Strikeout = TitleFontStrikeOut
@@ -524,11 +526,12 @@ L0:
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
         ' Declared as Object, so the calls below are late-bound and resolved at run time.
         Dim ExportDlg As Object = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
-        ' The scroll bar is turned off so it is left out of the exported image. This handler does
-        ' not turn it back on.
+        ' The scroll bar is turned off so it is left out of the exported image, and turned back on
+        ' once the export dialog closes.
         LegendScrollBar1.Active = False
         ExportDlg.Text = "Export Diagram"
-        ExportDlg.Show()
+        ExportDlg.ShowDialog()
+        LegendScrollBar1.Active = True
         On Error GoTo L0
 L0:
     End Sub
