@@ -147,7 +147,7 @@ Partial Public Class BarGraph
                 Me.Bar3.Marks.Style = Steema.TeeChart.Styles.MarksStyles.Legend
             End If
         Else
-            Me.Bar1.Active = False
+            Me.Bar1.Active = True
             Me.Bar1.Marks.Visible = False
             Me.Bar2.Marks.Visible = False
             Me.Bar3.Marks.Visible = False
