@@ -30,6 +30,7 @@ Partial Class Borders1
 
         gr1.DrawLine(p1, 15, 85, 85, 85)
         gr1.DrawLine(p1, 15, 15, 15, 85)
+        p1.Dispose()
 
     End Sub
 
@@ -49,6 +50,7 @@ Partial Class Borders1
         gr2.DrawLine(p2, 15, 85, 85, 85)
         gr2.DrawLine(p2, 15, 15, 15, 85)
         gr2.DrawLine(p2, 85, 15, 85, 85)
+        p2.Dispose()
 
     End Sub
     ''' <summary>
@@ -68,6 +70,7 @@ Partial Class Borders1
         gr3.DrawLine(p1, 15, 15, 15, 85)
         gr3.DrawLine(p1, 85, 15, 85, 85)
         gr3.DrawLine(p1, 15, 15, 85, 15)
+        p1.Dispose()
 
     End Sub
 
