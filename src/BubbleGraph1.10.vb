@@ -127,7 +127,7 @@ Partial Public Class BubbleGraph1
                 Bubble1.Chart.Axes.Bottom.Grid.Visible = True
                 Bubble1.Chart.Axes.Left.Grid.Visible = True
                 Bubble1.Chart.Axes.Top.Grid.Visible = True
-                Bubble1.Chart.Axes.Top.Grid.Visible = True
+                Bubble1.Chart.Axes.Right.Grid.Visible = True
 
         End Select
         Exit Sub
