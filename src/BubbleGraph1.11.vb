@@ -133,9 +133,9 @@ Partial Public Class BubbleGraph1
             DrawText1(DrawText1Count).Text = SymbolType
             DrawText1(DrawText1Count).EndEdit()
 
-            ' The chart's Graphics3D font is set to the chosen font, with pixel units, so
-            ' TextWidth measures the symbol in the same font and the same units as the pixel
-            ' position.
+            ' The chart's Graphics3D font is set to the chosen font, with point units, so
+            ' TextWidth measures the symbol in the same font and at the same size as the tool
+            ' draws it.
             With Bubble1.Chart.Graphics3D
                 .Font.Name = TextPickObjFontName
                 .Font.Size = TextPickObjFontSize
@@ -143,7 +143,7 @@ Partial Public Class BubbleGraph1
                 .Font.Bold = TextPickObjFontBold
                 .Font.Underline = TextPickObjFontUnderline
                 .Font.Color = TextPickObjColor
-                .Font.Unit = GraphicsUnit.Pixel
+                .Font.Unit = GraphicsUnit.Point
             End With
 
             ' The box is sized to one line of the font and to the measured width of the symbol
