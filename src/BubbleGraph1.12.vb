@@ -141,6 +141,8 @@ ErrHandler:
 
 ERR3:
         Cursor.Current = Cursors.Default
+        If MyStreamReader IsNot Nothing Then MyStreamReader.Close()
+        If MyFileStream IsNot Nothing Then MyFileStream.Close()
         ErrDescription = Err.Description
         MsgBox(ErrDescription, MsgBoxStyle.Exclamation, "Open File Error")
 
@@ -297,7 +299,7 @@ ERR7:
     Private Sub SortData()
         Dim I3 As Integer
         Dim J As Integer
-        Dim Dtemp As Single
+        Dim Dtemp As Double
         Dim Ttemp As String
         Dim COLORTemp As Color
         Dim Flag As Boolean
@@ -459,7 +461,7 @@ ERR7:
                 For i = 1 To NumAnnots2
 
                     AnnotNames(i).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
-                    AnnotNames(i).Left = AnnoNamex(i) - AnnotNames(1).Bounds.Width / 4
+                    AnnotNames(i).Left = AnnoNamex(i) - AnnotNames(i).Bounds.Width / 4
                     AnnotNames(i).Top = AnnoNamey(i)
                 Next i
 
