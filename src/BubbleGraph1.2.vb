@@ -74,15 +74,17 @@ Partial Public Class BubbleGraph1
             ' Keeps the form open.
             e.Cancel = True
             ' Leaving here on No keeps the still-open window from losing its chart in the two
-            ' Dispose calls below.
+            ' Dispose calls in FormClosed.
             Return
         End If
 
-        ' Reached only on Yes, because a YesNo box has no Cancel button and so returns only Yes or
-        ' No.
+    End Sub
+
+    Private Sub BubbleGraph1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Reached only after a Yes, because a YesNo box has no Cancel button and so returns only Yes
+        ' or No.
         TChart1.Dispose()
         MyBase.Dispose()
-
     End Sub
 
     Private Sub BubbleGraph1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
