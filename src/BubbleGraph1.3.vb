@@ -49,8 +49,8 @@ Partial Public Class BubbleGraph1
     Dim ToolbarSelected As Boolean
 
     Private Sub BubbleGraph1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Any error here abandons the rest of the load without a message and only resets the
-        ' cursor, so later steps such as the title and the first draw may never run.
+        ' Any error here abandons the rest of the load, resets the cursor and reports the error
+        ' in a message box, so later steps such as the title and the first draw may never run.
         On Error GoTo cancelb1
         InitVariables()
         ToolbarSelected = True
@@ -192,6 +192,7 @@ Partial Public Class BubbleGraph1
 
 cancelb1:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        MsgBox(Err.Description, 48, "Load Error")
         Exit Sub
 
     End Sub
