@@ -140,6 +140,7 @@ Partial Class BubbleGraph1
                             Bubble1.Chart.Axes.Left.Minimum = minimumX
                             Bubble1.Chart.Axes.Right.Minimum = minimumX
                     End Select
+                    Bubble1.Chart.Axes.Right.Minimum = Bubble1.Chart.Axes.Left.Minimum
                     Select Case minimumY
                         Case Is = 0.00001
                             Bubble1.Chart.Axes.Bottom.Minimum = 0.00001
@@ -163,6 +164,7 @@ Partial Class BubbleGraph1
                             Bubble1.Chart.Axes.Bottom.Minimum = minimumY
                             Bubble1.Chart.Axes.Top.Minimum = minimumY
                     End Select
+                    Bubble1.Chart.Axes.Top.Minimum = Bubble1.Chart.Axes.Bottom.Minimum
 
                     ' Maximums are always taken straight from nv and nx, in both modes.
                     Bubble1.Chart.Axes.Bottom.Maximum = maximumY
