@@ -226,7 +226,7 @@ fine:
                 If r <> "" Then
                     ' Val reads only leading digits, so "12abc" gives 12. Text with no leading
                     ' digits gives 0, which the lower bound below rejects.
-                    re = CInt(Val(r))
+                    re = CInt(Max(0, Min(Val(r), 10000001)))
                     If re = rr.Rows Or re < 1 Or re > 10000000 Then Exit Sub
                     rr.Rows = re + 1
                 End If
