@@ -802,8 +802,8 @@ Errhand:
                     Select Case Filter1
                         Case 1, 2, 3, 4
                             Dim Numb1 As Short
-                            Dim fsin As New IO.FileStream(Filename1, IO.FileMode.Open)
-                            Dim strmread As New IO.StreamReader(fsin)
+                            Using fsin As New IO.FileStream(Filename1, IO.FileMode.Open)
+                            Using strmread As New IO.StreamReader(fsin)
                             Dim datafile As Object
                             Count1 = 0
                             gc.AutoRedraw = False
@@ -827,6 +827,8 @@ Errhand:
                             Loop
                             strmread.Close()
                             fsin.Close()
+                            End Using
+                            End Using
 
 
                     End Select
@@ -1568,7 +1570,7 @@ Errhand:
         For Count2 = 1 To NumCols
             gc.Cell(1, Count2).Text = ColTitle$(Count2)
         Next Count2
-        For Count1 = 2 To Int(Num + 2)
+        For Count1 = 2 To Int(Num + 1)
             For Count2 = 1 To NumCols
                 gc.Cell(Count1, Count2).Text = DataB$(Count2, Count1 - 1)
             Next Count2
@@ -1879,6 +1881,7 @@ Errhand:
                             ' Late-bound COM needs Excel installed; if CreateObject fails, control
                             ' passes to the Catch below.
                             Excelmain = CreateObject("Excel.Application")
+                            Try
                             Excelbook = Excelmain.workbooks.open(Filename1)
                             Excelmain.Visible = False
                             Dim Excelsheet As Object
@@ -1902,8 +1905,10 @@ Errhand:
                             Loop Until Count1 > 35000
                             ' The workbook closes without saving and Excel quits, so no hidden
                             ' instance is left running.
-                            Excelbook.Close(SaveChanges:=False)
+                            Finally
+                            If Excelbook IsNot Nothing Then Excelbook.Close(SaveChanges:=False)
                             Excelmain.Quit()
+                            End Try
                             Excelmain = Nothing
                             Excelbook = Nothing
                         Case 6
@@ -2257,7 +2262,7 @@ Errhand:
             ' release unmanaged resources automatically
             Using pd
                 ' set printer name
-                pd.PrinterSettings.PrinterName = "PrinterName"
+                pd.PrinterSettings.PrinterName = New PrinterSettings().PrinterName
                 ' wire event handler (optional step)
                 AddHandler pd.PrintPage, AddressOf pd_PrintPage
                 ' print your document
