@@ -33,7 +33,8 @@ Partial Public Class PolarGraph1
     Private DrawLineBrushSetup As Boolean
     Private DrawLineStyle() As System.Drawing.Drawing2D.DashStyle
     Private DrawLineStr() As String
-    Private DrawLineBrush(), DrawLineWidths() As Boolean
+    Private DrawLineBrush() As Boolean
+    Private DrawLineWidths() As Integer
     Private DrawLineColour() As Color
     Private XDrawLineS(), YDrawLineS() As Integer
     Private XDrawLine(), YDrawLine() As Double
@@ -183,6 +184,7 @@ Partial Public Class PolarGraph1
             ReDim Preserve UndoTextYY(VarTextCount)
             ReDim Preserve UndoTextStore(VarTextCount)
             UndoTextStore(VarTextCount) = True
+            UndoTextStr(VarTextCount) = SymbolType
             UnDoTextColor(VarTextCount) = TextColor
             UnDodrawTextString(VarTextCount) = DrawTextFont
             UnDoDrawTextSize(VarTextCount) = DrawTextFonstSize
@@ -224,7 +226,7 @@ Partial Public Class PolarGraph1
             ReDim Preserve DrawLineColour(DrawLineCount)
             DrawLineColour(DrawLineCount) = DrawLineColor
             ReDim Preserve DrawLineWidths(DrawLineCount)
-            DrawLineWidths(DrawLineCount) = (DrawLineWidth <> 0)
+            DrawLineWidths(DrawLineCount) = DrawLineWidth
             ReDim Preserve DrawLineStyle(DrawLineCount)
             DrawLineStyle(DrawLineCount) = DrawLineType
             ' Only the press point is recorded here, as both screen pixels (XDrawLineS/YDrawLineS)
@@ -258,7 +260,7 @@ Partial Public Class PolarGraph1
             ReDim Preserve DrawLineColour(DrawLineCount)
             DrawLineColour(DrawLineCount) = DrawLineColor
             ReDim Preserve DrawLineWidths(DrawLineCount)
-            DrawLineWidths(DrawLineCount) = (DrawLineWidth <> 0)
+            DrawLineWidths(DrawLineCount) = DrawLineWidth
             ReDim Preserve DrawLineStyle(DrawLineCount)
             DrawLineStyle(DrawLineCount) = DrawLineType
             ReDim Preserve XDrawLineS(DrawLineCount)
@@ -287,7 +289,7 @@ Partial Public Class PolarGraph1
             ReDim Preserve DrawLineColour(DrawLineCount)
             DrawLineColour(DrawLineCount) = DrawLineColor
             ReDim Preserve DrawLineWidths(DrawLineCount)
-            DrawLineWidths(DrawLineCount) = (DrawLineWidth <> 0)
+            DrawLineWidths(DrawLineCount) = DrawLineWidth
             ReDim Preserve DrawLineStyle(DrawLineCount)
             DrawLineStyle(DrawLineCount) = DrawLineType
             ReDim Preserve XDrawLineS(DrawLineCount)
@@ -316,7 +318,7 @@ Partial Public Class PolarGraph1
             ReDim Preserve DrawLineColour(DrawLineCount)
             DrawLineColour(DrawLineCount) = DrawLineColor
             ReDim Preserve DrawLineWidths(DrawLineCount)
-            DrawLineWidths(DrawLineCount) = (DrawLineWidth <> 0)
+            DrawLineWidths(DrawLineCount) = DrawLineWidth
             ReDim Preserve DrawLineStyle(DrawLineCount)
             DrawLineStyle(DrawLineCount) = DrawLineType
             ReDim Preserve XDrawLineS(DrawLineCount)
@@ -346,7 +348,7 @@ Partial Public Class PolarGraph1
             ReDim Preserve DrawLineColour(DrawLineCount)
             DrawLineColour(DrawLineCount) = DrawLineColor
             ReDim Preserve DrawLineWidths(DrawLineCount)
-            DrawLineWidths(DrawLineCount) = (DrawLineWidth <> 0)
+            DrawLineWidths(DrawLineCount) = DrawLineWidth
             ReDim Preserve DrawLineStyle(DrawLineCount)
             DrawLineStyle(DrawLineCount) = DrawLineType
             ReDim Preserve XDrawLineS(DrawLineCount)
