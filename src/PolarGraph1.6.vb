@@ -47,6 +47,7 @@ Partial Public Class PolarGraph1
         On Error GoTo 1
         Dim I, J, count99 As Integer
         Dim ic As Integer
+        Dim xp1, yp1 As Integer
         ic = Numcal
         count99 = 0
 
@@ -82,8 +83,10 @@ Partial Public Class PolarGraph1
                     NumActiveTools1(J).Shape.CustomPosition = True
                     NumActiveTools1(J).Text = NewText1(J)
                     NumActiveTools1(J).EndEdit()
-                    NumActiveTools1(J).Left = (PolarBar1.CalcXPosValue(AnnotAng2(J)))
-                    NumActiveTools1(J).Top = (PolarBar1.CalcYPosValue(AnnotRad2(J)))
+                    ConvXtoPix2(AnnotAng2(J), AnnotRad2(J), xp1)
+                    NumActiveTools1(J).Left = xp1
+                    ConvYtoPix2(AnnotAng2(J), AnnotRad2(J), yp1)
+                    NumActiveTools1(J).Top = yp1 - NumActiveTools1(J).Bounds.Height / 2
                 Next
             End If
 
@@ -307,11 +310,11 @@ Partial Public Class PolarGraph1
 
 
         End Select
-        Dim Stream As FileStream
-        Dim Reader As StreamReader
+        Dim Stream As FileStream = Nothing
+        Dim Reader As StreamReader = Nothing
         Dim i1 As Integer
         i1 = 0
-        Stream = New FileStream(ReadFile1, FileMode.Open)
+        Stream = New FileStream(ReadFile1, FileMode.Open, FileAccess.Read)
         Reader = New StreamReader(Stream)
         Dim Delimit1
         Do Until Reader.EndOfStream
@@ -337,6 +340,8 @@ Partial Public Class PolarGraph1
         Loadtemplate2 = -1
         Exit Sub
 1:
+        If Reader IsNot Nothing Then Reader.Close()
+        If Stream IsNot Nothing Then Stream.Close()
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
         Cursor.Current = Cursors.Default
     End Sub
