@@ -71,7 +71,8 @@ Partial Public Class PolarGraph1
     End Sub
 
     Private Sub PolarGraph1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-
+        TChart1.Dispose()
+        MyBase.Dispose()
     End Sub
 
     Private Sub PolarGraph1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -88,9 +89,7 @@ Partial Public Class PolarGraph1
             e.Cancel = True
             Exit Sub
         End If
-        ' Reached only on Yes. The chart control is disposed along with the form.
-        TChart1.Dispose()
-        MyBase.Dispose()
+        ' Reached only on Yes. The chart control is disposed along with the form once it has closed.
     End Sub
 
     ''' <summary>
@@ -672,8 +671,8 @@ Procedure_Err:
         On Error GoTo stoperror1
         'change fonts for text
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        ' Cancellation is read from CancelSelect, not from the dialog's return value. When it is
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        ' Cancellation is also read from CancelSelect. When it is
         ' -1 it is reset to 0 and the current text settings are kept.
         If CancelSelect = -1 Then CancelSelect = 0 : Exit Sub
         TextFont = FontDialog1.Font.Name
