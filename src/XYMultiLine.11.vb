@@ -165,6 +165,8 @@ Trap1:
 Trap1:
         Cursor.Current = System.Windows.Forms.Cursors.Default
         ErrMsg = Err.Description
+        If Not Sr Is Nothing Then Sr.Close()
+        If Not Md Is Nothing Then Md.Close()
         MsgBox(ErrMsg, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
@@ -332,7 +334,7 @@ Trap1:
                     LimitLines(Ind).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
 
 
-                    LimitLines(Ind).Left = XLimitPixel(Ind) - LimitLines(1).Bounds.Width / 4
+                    LimitLines(Ind).Left = XLimitPixel(Ind) - LimitLines(Ind).Bounds.Width / 4
                     LimitLines(Ind).Top = CType(YLimitPixel(Ind), Integer)
                 Next
             End If
