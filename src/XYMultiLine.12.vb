@@ -11,7 +11,7 @@ Partial Public Class XYMultiLine
     Dim pixheight As Single
 
     Private Sub ToolStripMenuItem17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem17.Click
-        ' Any error while opening or reading the file ends the handler silently, with no message.
+        ' Any error while opening or reading the file ends the handler and shows a message.
         On Error GoTo ErrHandler
 
 
@@ -60,6 +60,7 @@ Partial Public Class XYMultiLine
         Exit Sub
 
 ErrHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
 
     End Sub
     Private Sub Line3_GetPointerStyle(ByVal Sender As Steema.TeeChart.Styles.CustomPoint, ByVal e As Steema.TeeChart.Styles.GetPointerStyleEventArgs) Handles Line3.GetPointerStyle
