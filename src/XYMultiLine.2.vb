@@ -474,7 +474,9 @@ err_renam:
     Public Sub ChangeFonts()
         On Error GoTo err_renam
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
 
         ' When CancelSelect is -1, it is reset to 0 and the stored font settings are left as they
         ' were.
