@@ -82,8 +82,9 @@ Partial Public Class XYMultiLine
         Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
 
-' An error only restores the cursor, and the remaining rows are not written.
+' An error restores the cursor and shows the box again, and the remaining rows are not written.
 MyError:
+        SymbLeg1.RichTextBoxPrintCtrl1.Visible = True
         Cursor.Current = System.Windows.Forms.Cursors.Default
 
     End Sub
@@ -191,6 +192,7 @@ MyError:
         Exit Sub
 
 MyError:
+        LegendScrollBar1.Active = True
         Cursor.Current = System.Windows.Forms.Cursors.Default
 
     End Sub
@@ -238,12 +240,12 @@ MyError:
                 "Line1 Point: {0} {4}" &
                     "Value: {1} {2} {4}" &
                     "Sample #: {3}" &
-                    "Line2 Point: {0} {4}" &
-                    "Value: {1} {2} {4}" &
-                    "Sample #: {3}" &
-                    "Line3 Point: {0} {4}" &
-                    "Value: {1} {2} {4}" &
-                    "Sample #: {3}",
+                    "Line2 Point: {5} {9}" &
+                    "Value: {6} {7} {9}" &
+                    "Sample #: {8}" &
+                    "Line3 Point: {10} {14}" &
+                    "Value: {11} {12} {14}" &
+                    "Sample #: {13}",
                         X.ToString + 1, XV, YV, Lab1, vbCrLf,
                             X.ToString + 1, XV2, YV2, Lab1, vbCrLf,
                                 X.ToString + 1, XV3, YV3, Lab1, vbCrLf)
@@ -277,7 +279,7 @@ MyError:
         Dim row2 As Integer
         Dim row1 As Integer
 
-        Dim Yvalst As Single
+        Dim Yvalst As Double
         Dim LabelTemp As String
         Dim ColorTemp As Color
         Dim xup As Boolean
@@ -340,7 +342,7 @@ MyError:
         Dim row2 As Integer
         Dim row1 As Integer
 
-        Dim Yvalst As Single
+        Dim Yvalst As Double
         Dim LabelTemp As String
         Dim ColorTemp As Color
         Dim xup As Boolean
@@ -399,7 +401,7 @@ MyError:
         Dim row2 As Integer
         Dim row1 As Integer
 
-        Dim Yvalst As Single
+        Dim Yvalst As Double
         Dim LabelTemp As String
         Dim ColorTemp As Color
         Dim xup As Boolean
