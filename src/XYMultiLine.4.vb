@@ -162,7 +162,7 @@ Partial Public Class XYMultiLine
                 For i = 1 To Me.bnv
 
                     ឍᙂ(i).PositionUnits = PositionUnits.Pixels
-                    ឍᙂ(i).Left = CInt(Me.bnt(i) - (ឍᙂ(1).Bounds.Width / 4))
+                    ឍᙂ(i).Left = CInt(Me.bnt(i) - (ឍᙂ(i).Bounds.Width / 4))
                     ឍᙂ(i).Top = CInt(Me.bnu(i))
 
                 Next
