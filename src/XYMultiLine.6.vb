@@ -60,8 +60,8 @@ Partial Public Class XYMultiLine
     Dim RectangleTool2() As Steema.TeeChart.Tools.RectangleTool
 
     Public Sub InitVariables()
-        ' Any runtime error jumps to pp, which only restores the cursor. Every step after the
-        ' failing line is skipped without any message, including the border-width menu at the end.
+        ' Any runtime error jumps to pp, which restores the cursor and reports the error. Every
+        ' step after the failing line is skipped, including the border-width menu at the end.
         On Error GoTo pp
         RectangleTool1.Active = False
         Annotation1.Active = False
@@ -347,11 +347,12 @@ Partial Public Class XYMultiLine
         Exit Sub
 pp:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
     ''' <summary>
     ''' Configures the three series, resets the toolbar readouts, then draws either the multi-line
-    ''' or the XY plot depending on MultiBar1. As in InitVariables, any error ends the routine with
-    ''' only the cursor restored.
+    ''' or the XY plot depending on MultiBar1. Any error ends the routine with only the cursor
+    ''' restored.
     ''' </summary>
     Public Sub GetPlotType()
         On Error GoTo pp
