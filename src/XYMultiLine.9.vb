@@ -332,7 +332,7 @@ Partial Public Class XYMultiLine
                 Line1.Chart.Axes.Bottom.Grid.Visible = True
                 Line1.Chart.Axes.Left.Grid.Visible = True
                 Line1.Chart.Axes.Top.Grid.Visible = True
-                Line1.Chart.Axes.Top.Grid.Visible = True
+                Line1.Chart.Axes.Right.Grid.Visible = True
         End Select
 
 
