@@ -213,15 +213,14 @@ Partial Public Class BubbleGraph1
     Private Sub ToolStripTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox1.KeyPress
         ' Chr(13) is the Enter key, so zoom is applied only on Enter.
         If e.KeyChar = Chr(13) Then
-            Dim nPercent As Integer
+            Dim nPercent As Double
             ' Val reads only the leading number, so text that is not a number gives 0 and fails
-            ' the range check. Storing it in an Integer rounds it.
+            ' the range check.
             nPercent = Val(ToolStripTextBox1.Text)
             If nPercent < 1 Or nPercent > 1000 Then
                 MsgBox("Enter a value between 1 and 1000", vbExclamation, "Incorrect Zoom Percent")
             Else
-                ' The range check uses the rounded value, while ZoomPercent gets the value parsed
-                ' from the text again.
+                ' ZoomPercent gets the same value, parsed from the text again.
                 TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent(Val(ToolStripTextBox1.Text))
             End If
         End If

@@ -258,7 +258,7 @@ ErrHandler:
         ' The zoom is applied only when Enter is pressed, not on each key.
         If e.KeyChar = ChrW(Keys.Enter) Then
 
-            Dim ZoomValue As Integer
+            Dim ZoomValue As Double
 
             ' Val reads only a leading number, so text such as "abc" gives 0 and fails the range
             ' check.
