@@ -47,7 +47,7 @@ Partial Public Class XYMultiLine
 
     ''' <summary>
     ''' Answering No cancels the close and returns before any disposal. Answering Yes lets the close
-    ''' go ahead and disposes the chart and the form here.
+    ''' go ahead, and FormClosed disposes the chart and the form.
     ''' </summary>
     Private Sub XYMultiLine_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Msg As String = "Exiting will delete all. Do you want to close the chart and delete all?"
@@ -60,6 +60,9 @@ Partial Public Class XYMultiLine
             e.Cancel = True
             Exit Sub
         End If
+    End Sub
+
+    Private Sub XYMultiLine_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         TChart1.Dispose()
         MyBase.Dispose()
     End Sub
