@@ -324,13 +324,14 @@ ErrHand:
         Dim eee As Object
 
         eee = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
-        ' Switched off so the legend scrollbar is left out of exported images; the editor opens
-        ' without blocking.
+        ' Switched off so the legend scrollbar is left out of exported images, and on again once
+        ' the editor closes.
         LegendScrollBar1.Active = False
 
 
         eee.Text = "Export Diagram"
-        eee.Show()
+        eee.ShowDialog()
+        LegendScrollBar1.Active = True
 
         On Error GoTo ErrHand
 

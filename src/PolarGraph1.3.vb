@@ -111,11 +111,12 @@ Partial Public Class PolarGraph1
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
         Dim dlg
         dlg = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
-        ' The legend scroll bar is turned off before the export dialog opens, and it is not turned
-        ' back on here.
+        ' The legend scroll bar is turned off before the export dialog opens, and turned back on
+        ' once it closes.
         LegendScrollBar1.Active = False
         dlg.Text = "Export Diagram"
-        dlg.Show()
+        dlg.ShowDialog()
+        LegendScrollBar1.Active = True
         On Error GoTo out1
 out1:
     End Sub

@@ -511,10 +511,11 @@ MyError:
         Dim efe As Object = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
 
         ' The scroll bar is switched off before the export editor opens so it stays out of the
-        ' exported image.
+        ' exported image, and switched on again once the editor closes.
         LegendScrollBar1.Active = False
         efe.Text = "Export Diagram"
-        efe.Show()
+        efe.ShowDialog()
+        LegendScrollBar1.Active = True
 
         On Error GoTo MyError:
 
