@@ -119,7 +119,7 @@ LabelError:
             i = 0
             ' FileMode.Open raises an error if the file does not exist, and that error ends up in
             ' LabelError.
-            file = New System.IO.FileStream(FilePath, System.IO.FileMode.Open)
+            file = New System.IO.FileStream(FilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             Reader = New System.IO.StreamReader(file)
 
             ' Rows are stored from index 1, and index 0 is left unused. Each line grows all four

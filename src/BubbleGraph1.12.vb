@@ -110,7 +110,7 @@ ErrHandler:
         End Select
 
         Znode = 0
-        MyFileStream = New IO.FileStream(MyName, IO.FileMode.Open)
+        MyFileStream = New IO.FileStream(MyName, IO.FileMode.Open, IO.FileAccess.Read)
         MyStreamReader = New IO.StreamReader(MyFileStream)
         Do While MyStreamReader.EndOfStream = False
             Znode = Znode + 1

@@ -802,7 +802,7 @@ Errhand:
                     Select Case Filter1
                         Case 1, 2, 3, 4
                             Dim Numb1 As Short
-                            Using fsin As New IO.FileStream(Filename1, IO.FileMode.Open)
+                            Using fsin As New IO.FileStream(Filename1, IO.FileMode.Open, IO.FileAccess.Read)
                             Using strmread As New IO.StreamReader(fsin)
                             Dim datafile As Object
                             Count1 = 0
@@ -1855,8 +1855,8 @@ Errhand:
                         Case 1
                             gc.OpenFile(Filename1)
                         Case 2, 3, 4
-                            Dim fsin As New IO.FileStream(Filename1, IO.FileMode.Open)
-                            Dim strmread As New IO.StreamReader(fsin)
+                            Using fsin As New IO.FileStream(Filename1, IO.FileMode.Open, IO.FileAccess.Read)
+                            Using strmread As New IO.StreamReader(fsin)
                             Dim datafile As Object
                             Count1 = 0
                             gc.AutoRedraw = False
@@ -1875,6 +1875,8 @@ Errhand:
                             Loop
                             strmread.Close()
                             fsin.Close()
+                            End Using
+                            End Using
                         Case 5
                             Dim Excelmain, Excelbook As Object
                             Dim Tempstring1 As String
@@ -1981,8 +1983,8 @@ Errhand:
             Case 1
                 gc.OpenFile(Filename1)
             Case 2, 3, 4
-                Dim fsin As New IO.FileStream(Filename1, IO.FileMode.Open)
-                Dim strmread As New IO.StreamReader(fsin)
+                Using fsin As New IO.FileStream(Filename1, IO.FileMode.Open, IO.FileAccess.Read)
+                Using strmread As New IO.StreamReader(fsin)
                 Dim datafile As Object
                 Count1 = 0
                 gc.AutoRedraw = False
@@ -2002,6 +2004,8 @@ Errhand:
                 Loop
                 strmread.Close()
                 fsin.Close()
+                End Using
+                End Using
 
             Case 5
                 Dim Excelmain, Excelbook As Object

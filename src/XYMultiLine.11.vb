@@ -126,7 +126,7 @@ Trap1:
 
         Ind = 0
 
-        Md = New FileStream(FileNameLoad, FileMode.Open)
+        Md = New FileStream(FileNameLoad, FileMode.Open, FileAccess.Read)
         Sr = New StreamReader(Md)
 
         ' Each row grows all four arrays by one, so they stay the same length and index 0 is never
