@@ -112,15 +112,15 @@ Partial Public Class XYMultiLine
             មᙂ(ᢦ).Shape.TextFormat = TextFormat.Normal
             មᙂ(ᢦ).Text = SymbolType
             មᙂ(ᢦ).EndEdit()
-            ' The chart's Graphics3D font is set to the label font in pixel units so that
-            ' TextWidth below measures the symbol as it will be drawn.
+            ' The chart's Graphics3D font is set to the label font in point units, as the tool
+            ' draws it, so that TextWidth below measures the symbol as it will be drawn.
             Line1.Chart.Graphics3D.Font.Name = ᤋ
             Line1.Chart.Graphics3D.Font.Size = CInt(ᤘ)
             Line1.Chart.Graphics3D.Font.Italic = ᤎ
             Line1.Chart.Graphics3D.Font.Bold = ᤍ
             Line1.Chart.Graphics3D.Font.Underline = ᤏ
             Line1.Chart.Graphics3D.Font.Color = blw
-            Line1.Chart.Graphics3D.Font.Unit = GraphicsUnit.Pixel
+            Line1.Chart.Graphics3D.Font.Unit = GraphicsUnit.Point
             មᙂ(ᢦ).Height = មᙂ(ᢦ).Shape.Font.DrawingFont.Height
             មᙂ(ᢦ).Width = CInt(Line1.Chart.Graphics3D.TextWidth(SymbolType))
             ' Centres the symbol on the click horizontally: a width of 30 at X = 100 gives Left =
