@@ -213,9 +213,9 @@ Errs:
                 For k = 1 To nAnnot
                     ObjectHandlesR(k).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
                     ' In the normal state the stored pixel positions are reused rather than
-                    ' recomputed from data. Every rectangle is shifted by a quarter of the first
-                    ' rectangle's width.
-                    ObjectHandlesR(k).Left = CInt(RectLeft(k) - ObjectHandlesR(1).Bounds.Width / 4)
+                    ' recomputed from data. Every rectangle is shifted by a quarter of its own
+                    ' width.
+                    ObjectHandlesR(k).Left = CInt(RectLeft(k) - ObjectHandlesR(k).Bounds.Width / 4)
                     ObjectHandlesR(k).Top = CInt(RectTop(k))
                 Next k
             End If
@@ -318,7 +318,7 @@ wrong:
                 Next k
                 For k = 1 To nAnnot
                     ObjectHandlesR(k).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
-                    ObjectHandlesR(k).Left = CInt(RectLeft(k) - ObjectHandlesR(1).Bounds.Width / 4)
+                    ObjectHandlesR(k).Left = CInt(RectLeft(k) - ObjectHandlesR(k).Bounds.Width / 4)
                     ObjectHandlesR(k).Top = CInt(RectTop(k))
                 Next k
             End If
