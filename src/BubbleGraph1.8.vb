@@ -196,10 +196,13 @@ Partial Class BubbleGraph1
                             Bubble1.Chart.Axes.Left.Minimum = minimumX
                             Bubble1.Chart.Axes.Right.Minimum = minimumX
                     End Select
+                    Bubble1.Chart.Axes.Right.Minimum = Bubble1.Chart.Axes.Left.Minimum
                     ' In semi-log mode the Bottom minimum and maximum are always set from the Y
                     ' range, because no decade matching applies here.
                     Bubble1.Chart.Axes.Bottom.Maximum = maximumY
                     Bubble1.Chart.Axes.Bottom.Minimum = minimumY
+                    Bubble1.Chart.Axes.Top.Maximum = maximumY
+                    Bubble1.Chart.Axes.Top.Minimum = minimumY
                     Bubble1.Chart.Axes.Left.Maximum = maximumX
                     Bubble1.Chart.Axes.Right.Maximum = maximumX
             End Select
