@@ -228,6 +228,7 @@ Partial Class BarGraph
 		TChart1.Chart.Header.Font.Bold = TitleFontBold1
 		TChart1.Chart.Header.Font.Italic = TitleFontItalic1
 		TChart1.Chart.Header.Font.UnderLine = TitleFontUnderline1
+		TChart1.Chart.Header.Font.Strikeout = TitleFontStrikeOut1
 		TChart1.Chart.Header.Font.Color = ᣙ
 		TChart1.Chart.Header.Text = ᣂ
 

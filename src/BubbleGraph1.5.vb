@@ -357,13 +357,13 @@ L0:
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
     ''' <summary>
-    ''' Applies the stored title font settings and text to the chart header. Bold is not applied
-    ''' here.
+    ''' Applies the stored title font settings and text to the chart header.
     ''' </summary>
     Public Sub PlotTitle()
         On Error GoTo L0
         TChart1.Header.Font.Name = TitleFont
         TChart1.Header.Font.Size = TitleFontSize
+        TChart1.Header.Font.Bold = TitleFontBold
         TChart1.Header.Font.Italic = TitleFontItalic
         TChart1.Header.Font.Underline = TitleFontUnderline
         TChart1.Header.Font.Strikeout = TitleFontStrikeOut

@@ -214,13 +214,14 @@ Partial Public Class XYMultiLine
                 ShowGrid1()
         End Select
         TChart1.Chart.Header.Visible = True
-        ' The header always uses Arial at size 8. Only bold, italic, underline and colour follow
-        ' the user's settings.
+        ' The header always uses Arial at size 8. Only bold, italic, underline, strikeout and
+        ' colour follow the user's settings.
         TChart1.Chart.Header.Font.Name = "Arial"
         TChart1.Chart.Header.Font.Size = 8
         TChart1.Chart.Header.Font.Bold = TitleFontBold1
         TChart1.Chart.Header.Font.Italic = TitleFontItalic1
         TChart1.Chart.Header.Font.Underline = TitleFontUnderline1
+        TChart1.Chart.Header.Font.Strikeout = TitleFontStrikeOut1
         TChart1.Chart.Header.Font.Color = TitleColor
         TChart1.Chart.Header.Text = GraphTitle
         ' AxisTitles is read from index 1, and only the bottom and left titles are set.

@@ -428,8 +428,8 @@ errhandler:
 
 
         GraphTitle = Title11
-        ' Graph type names must match these strings exactly. This path sets Bold but not Strikeout
-        ' or alignment; PlotTitle sets Strikeout and centres the header but leaves Bold as it is.
+        ' Graph type names must match these strings exactly. This path does not set alignment;
+        ' PlotTitle centres the header.
         If GraphType = "LogLog" Or GraphType = "Y+Nb vs Rb, Pearce et al, 1984" Or GraphType = "Y vs Nb, Pearce et al, 1984" Or GraphType = "Ta+Yb vs Rb, Pearce et al, 1984" Or GraphType = "Yb vs Ta, Pearce et al, 1984" Or GraphType = "Nb/Y-Zr/TiO2-Winchester and Floyd 1977" Then
             TChart1.Chart.Header.Visible = True
             TChart1.Chart.Header.Font.Name = TitleFont1
@@ -437,6 +437,7 @@ errhandler:
             TChart1.Chart.Header.Font.Bold = TitleFontBold1
             TChart1.Chart.Header.Font.Italic = TitleFontItalic1
             TChart1.Chart.Header.Font.Underline = TitleFontUnderline1
+            TChart1.Chart.Header.Font.Strikeout = TitleFontStrikeOut1
             TChart1.Chart.Header.Font.Color = TitleColor
             TChart1.Chart.Header.Text = GraphTitle
         Else
@@ -454,6 +455,7 @@ errhandler:
 
         TChart1.Chart.Header.Font.Name = Titlefont
         TChart1.Chart.Header.Font.Size = TitleSize
+        TChart1.Chart.Header.Font.Bold = TitleBold
         TChart1.Chart.Header.Font.Italic = TitleItalic
         TChart1.Chart.Header.Font.Underline = TitleUnderline
         TChart1.Chart.Header.Font.Strikeout = TitleStrikeOut
