@@ -336,7 +336,7 @@ localError:
     End Sub
     Public Sub ChangeFonts()
         On Error GoTo LocalError
-        FontDialog1.ShowColor = True : FontDialog1.ShowDialog()
+        FontDialog1.ShowColor = True : If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         ' On a single-line If, both the reset and Exit Sub run only when CancelSelect is -1, so
         ' the flag starts at 0 on the next call.
         If CancelSelect = -1 Then CancelSelect = 0 : Exit Sub

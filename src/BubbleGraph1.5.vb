@@ -209,7 +209,7 @@ L0:
     Public Sub InsertText1()
         On Error GoTo L0
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub
@@ -233,7 +233,7 @@ L0:
     Private Sub AxesFontToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AxesFontToolStripMenuItem.Click
         On Error GoTo L0
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub
@@ -259,7 +259,7 @@ L0:
     Private Sub AxesLabelFontToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         On Error GoTo L0
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub

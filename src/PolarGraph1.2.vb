@@ -150,7 +150,7 @@ ErrHandler:
         On Error GoTo ErrHandler
 
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = 0
             Exit Sub
@@ -206,7 +206,7 @@ ErrHandler:
         ' With the colour choice hidden, the dialog's own colour is not chosen by the user. The
         ' stored axis colour comes from ᣃ.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = 0
             Exit Sub
@@ -235,7 +235,7 @@ ErrHandler:
         ' Only the top axis labels are changed directly here. Their colour follows the diagram
         ' colour ᣃ.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = 0
             Exit Sub

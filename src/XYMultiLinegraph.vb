@@ -238,7 +238,7 @@ errhandler:
     Public Sub InsertText1()
         On Error GoTo errhandler
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         ' Same cancel rule as in Color1; the undo state is taken before the text flags are set.
         If CancelSelect = -1 Then
             CancelSelect = 0
@@ -270,7 +270,7 @@ errhandler:
         On Error GoTo errhandler
 
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
 
         If CancelSelect = -1 Then
             CancelSelect = 0
@@ -304,7 +304,7 @@ errhandler:
         On Error GoTo errhandler
 
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
 
         If CancelSelect = -1 Then
             CancelSelect = 0
