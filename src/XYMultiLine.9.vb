@@ -345,15 +345,15 @@ L3:
 
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
 
-        Dim HeightScale As Single
+        Dim WidthScale As Single
 
         With TChart1
 
-            HeightScale = CInt(TChart1.Height)
+            WidthScale = CInt(TChart1.Width)
 
-            ' With ᙗᙂ = 40, ᙀᙂ = 40 and a chart 400 pixels high, X = 50 gives (50 - 40) * 10 =
+            ' With ᙗᙂ = 40, ᙀᙂ = 40 and a chart 400 pixels wide, X = 50 gives (50 - 40) * 10 =
             ' 100. If ᙀᙂ is 0, the Single division gives infinity or NaN rather than an exception.
-            XPix1 = (XUser1 - ᙗᙂ) * (HeightScale / ᙀᙂ)
+            XPix1 = (XUser1 - ᙗᙂ) * (WidthScale / ᙀᙂ)
 
         End With
 
