@@ -86,6 +86,15 @@ Public Class BarGraphTests
         End Using
     End Sub
 
+    ' Save Diagram As keeps the legend scroll bar off only while the export editor is open.
+    <Fact>
+    Public Sub SaveDiagramAs_TurnsTheLegendScrollBarBackOnWhenTheEditorCloses()
+        Dim bg = OpenBarChart(False)
+        bg.LegendScrollBar1.Active = True
+        Answer(Sub() bg.SaveDiagramAsToolStripMenuItem.PerformClick(), Sub(f) f.Close())
+        Assert.True(bg.LegendScrollBar1.Active)
+    End Sub
+
     <Fact>
     Public Sub BarChartOpt_CancelOpensNoWindowAndKeepsTheOptions()
         Dim mdi = TestSupport.Mdi()

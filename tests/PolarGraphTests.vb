@@ -57,6 +57,17 @@ Public Class PolarGraphTests
         Assert.Equal("Title after cancel", pg.TChart1.Header.Text)
     End Sub
 
+    ' Cancelling the font dialog of Change Fonts keeps the text font the window had.
+    <Fact>
+    Public Sub ChangeFontsCancelKeepsTheTextFont()
+        Dim pg = OpenPolar("Rose")
+        Dim textFont = GetType(PolarGraph1).GetField("TextFont", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        textFont.SetValue(pg, "Arial")
+        pg.FontDialog1.Font = New Font("Courier New", 20)
+        Answer(Sub() pg.FontsToolStripMenuItem.PerformClick(), Sub(f) f.DialogResult = DialogResult.Cancel)
+        Assert.Equal("Arial", textFont.GetValue(pg))
+    End Sub
+
     <Fact>
     Public Sub OpenTemplateJoinsTheTernaryPointsOfEachLine()
         Dim file = IO.Path.GetTempFileName()

@@ -167,6 +167,19 @@ Public Class SheetTests
         Assert.Equal(rows + 2, g.Rows)
     End Sub
 
+    ' Set Number of Rows refuses a count beyond its range, even one too large for an Integer.
+    <Fact>
+    Public Sub SetNumberOfRowsRefusesACountBeyondItsRange()
+        Dim g = NewSheet(Cells).Grid1
+        Dim rows = g.Rows
+        Answer(Sub() Mdi().SetNumberOfRowsToolStripMenuItem.PerformClick(),
+               Sub(f)
+                   f.Controls.OfType(Of TextBox)().Single().Text = "99999999999"
+                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+               End Sub)
+        Assert.Equal(rows, g.Rows)
+    End Sub
+
     ' Typing into a cell marks the sheet edited and arms Undo, which puts the old text back.
     <Fact>
     Public Sub UndoRestoresTheEditedCell()

@@ -32,6 +32,19 @@ Public Module TestSupport
         Return sheet
     End Function
 
+    ' Runs action while a timer hands every modal dialog it opens to reply.
+    Public Sub Answer(action As Action, reply As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Modal).ToList()
+                                   reply(f)
+                               Next
+                           End Sub
+        t.Start()
+        action()
+        t.Dispose()
+    End Sub
+
     ' A mouse event on a chart control, as its window receives it.
     Public Sub Mouse(chart As Control, name As String, x As Integer, y As Integer)
         GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chart, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
