@@ -19,8 +19,8 @@ Partial Public Class PolarGraph1
     Private YMinGrid1 As Single
     Private DChartOk As Boolean
     Private XScreenSampleSize1 As Single
-    Private YBot1 As Single
-    Private YTop1 As Single
+    Private YAxisMax1 As Single
+    Private YAxisMin1 As Single
     Private OutlineData2 As Boolean
     Private PointUndo1() As String
     Private NumberofUndo As Integer
@@ -182,8 +182,8 @@ nef:
 
 
         If DChartOk = False Then
-            YTop1 = YMinGrid1
-            YBot1 = YMaxGrid1
+            YAxisMin1 = YMinGrid1
+            YAxisMax1 = YMaxGrid1
 
         End If
 
@@ -195,7 +195,7 @@ nef:
         If DChartOk = False Then
             ' When DChartOk is False, the vertical axis is fixed to the grid limits (lowest, then
             ' highest). When it is True, all axes scale themselves.
-            PolarBar1.GetVertAxis.SetMinMax(YTop1, YBot1)
+            PolarBar1.GetVertAxis.SetMinMax(YAxisMin1, YAxisMax1)
             PolarBar1.Chart.Axes.Top.Labels.RoundFirstLabel = True
         ElseIf DChartOk = True Then
             PolarBar1.Chart.Axes.Bottom.AutomaticMaximum = True
