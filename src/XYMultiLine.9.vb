@@ -368,12 +368,12 @@ L3:
 
 
     Public Sub ConvYtoPix(ByRef YUser1 As Single, ByRef YPix1 As Single)
-        Dim WidthScale As Single
+        Dim HeightScale As Single
 
 
-        WidthScale = TChart1.Height
-        ' This is the same formula as ConvXtoPix, with ᙳᙂ as origin and ᙚᙂ as span.
-        YPix1 = (YUser1 - ᙳᙂ) * (WidthScale / ᙚᙂ)
+        HeightScale = TChart1.Height
+        ' This is the same formula as ConvXtoPix, with ᙳᙂ as origin, ᙚᙂ as span and the height.
+        YPix1 = (YUser1 - ᙳᙂ) * (HeightScale / ᙚᙂ)
 
     End Sub
 
