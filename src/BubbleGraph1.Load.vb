@@ -192,7 +192,7 @@ Partial Public Class BubbleGraph1
 
 cancelb1:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-        MsgBox(Err.Description, 48, "Load Error")
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Load Error")
         Exit Sub
 
     End Sub
