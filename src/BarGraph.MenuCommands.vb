@@ -54,23 +54,24 @@ Partial Public Class BarGraph
             Exit Sub
         End If
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        Module1.TitleFont1 = FontDialog1.Font.Name
-        Module1.TitleFontSize1 = FontDialog1.Font.Size
-        Module1.TitleFontBold1 = FontDialog1.Font.Bold
-        Module1.TitleFontItalic1 = FontDialog1.Font.Italic
-        Module1.TitleFontUnderline1 = FontDialog1.Font.Underline
-        Module1.TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        ' Module1 keeps the colour as an OLE colour value, while this form keeps the Color itself
-        ' in TitleFontColor. That Color is what gets applied to the header.
-        Module1.TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-        TitleFont = FontDialog1.Font.Name
-        TitleFontSize = FontDialog1.Font.Size
-        TitleFontBold = FontDialog1.Font.Bold
-        TitleFontItalic = FontDialog1.Font.Italic
-        TitleFontUnderline = FontDialog1.Font.Underline
-        TitleFontStrikeOut = FontDialog1.Font.Strikeout
-        TitleFontColor = FontDialog1.Color
+        If FontDialog1.ShowDialog() = DialogResult.OK Then
+            Module1.TitleFont1 = FontDialog1.Font.Name
+            Module1.TitleFontSize1 = FontDialog1.Font.Size
+            Module1.TitleFontBold1 = FontDialog1.Font.Bold
+            Module1.TitleFontItalic1 = FontDialog1.Font.Italic
+            Module1.TitleFontUnderline1 = FontDialog1.Font.Underline
+            Module1.TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            ' Module1 keeps the colour as an OLE colour value, while this form keeps the Color itself
+            ' in TitleFontColor. That Color is what gets applied to the header.
+            Module1.TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+            TitleFont = FontDialog1.Font.Name
+            TitleFontSize = FontDialog1.Font.Size
+            TitleFontBold = FontDialog1.Font.Bold
+            TitleFontItalic = FontDialog1.Font.Italic
+            TitleFontUnderline = FontDialog1.Font.Underline
+            TitleFontStrikeOut = FontDialog1.Font.Strikeout
+            TitleFontColor = FontDialog1.Color
+        End If
         TitleText = Module1.Title11
         ᣂ = TitleText
         TChart1.Chart.Header.Visible = True

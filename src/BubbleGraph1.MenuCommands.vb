@@ -332,24 +332,24 @@ L0:
             CancelSelect = False
             Exit Sub
         End If
-        ' The second dialog's result is not checked, so its font is applied even if it is
-        ' dismissed.
+        ' A cancelled font dialog keeps the title font; the new title text is still applied.
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        TitleFont1 = FontDialog1.Font.Name()
-        TitleFontSize1 = FontDialog1.Font.Size()
-        TitleFontBold1 = FontDialog1.Font.Bold()
-        TitleFontItalic1 = FontDialog1.Font.Italic()
-        TitleFontUnderline1 = FontDialog1.Font.Underline()
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout()
-        TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-        TitleFont = FontDialog1.Font.Name()
-        TitleFontSize = FontDialog1.Font.Size()
-        TitleFontBold = FontDialog1.Font.Bold()
-        TitleFontItalic = FontDialog1.Font.Italic()
-        TitleFontUnderline = FontDialog1.Font.Underline()
-        TitleFontStrikeOut = FontDialog1.Font.Strikeout()
-        TitleFontColor = FontDialog1.Color
+        If FontDialog1.ShowDialog() = DialogResult.OK Then
+            TitleFont1 = FontDialog1.Font.Name()
+            TitleFontSize1 = FontDialog1.Font.Size()
+            TitleFontBold1 = FontDialog1.Font.Bold()
+            TitleFontItalic1 = FontDialog1.Font.Italic()
+            TitleFontUnderline1 = FontDialog1.Font.Underline()
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout()
+            TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+            TitleFont = FontDialog1.Font.Name()
+            TitleFontSize = FontDialog1.Font.Size()
+            TitleFontBold = FontDialog1.Font.Bold()
+            TitleFontItalic = FontDialog1.Font.Italic()
+            TitleFontUnderline = FontDialog1.Font.Underline()
+            TitleFontStrikeOut = FontDialog1.Font.Strikeout()
+            TitleFontColor = FontDialog1.Color
+        End If
         Title1 = Title11
         PlotTitle()
         Exit Sub

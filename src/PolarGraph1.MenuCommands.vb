@@ -295,23 +295,23 @@ ErrHandler:
             Exit Sub
         End If
         FontDialog1.ShowColor = True
-        ' The font dialog's result is not checked here, so its current font is applied whether or
-        ' not it was cancelled.
-        FontDialog1.ShowDialog()
-        TitleFont1 = FontDialog1.Font.Name
-        TitleFontSize1 = FontDialog1.Font.Size
-        TitleFontBold1 = FontDialog1.Font.Bold
-        TitleFontItalic1 = FontDialog1.Font.Italic
-        TitleFontUnderline1 = FontDialog1.Font.Underline
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-        agd = FontDialog1.Font.Name
-        agf = FontDialog1.Font.Size
-        age = FontDialog1.Font.Bold
-        agg = FontDialog1.Font.Italic
-        ᢰ = FontDialog1.Font.Underline
-        ᢱ = FontDialog1.Font.Strikeout
-        agh = FontDialog1.Color
+        ' A cancelled font dialog keeps the title font; the new title text is still applied.
+        If FontDialog1.ShowDialog() = DialogResult.OK Then
+            TitleFont1 = FontDialog1.Font.Name
+            TitleFontSize1 = FontDialog1.Font.Size
+            TitleFontBold1 = FontDialog1.Font.Bold
+            TitleFontItalic1 = FontDialog1.Font.Italic
+            TitleFontUnderline1 = FontDialog1.Font.Underline
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+            agd = FontDialog1.Font.Name
+            agf = FontDialog1.Font.Size
+            age = FontDialog1.Font.Bold
+            agg = FontDialog1.Font.Italic
+            ᢰ = FontDialog1.Font.Underline
+            ᢱ = FontDialog1.Font.Strikeout
+            agh = FontDialog1.Color
+        End If
         ᢕ = Title11
         PlotTitle()
         Exit Sub

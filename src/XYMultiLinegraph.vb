@@ -405,26 +405,27 @@ errhandler:
 
 
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog() 'select title colour and font
+        If FontDialog1.ShowDialog() = DialogResult.OK Then 'select title colour and font
 
-        ' Two sets of title settings are filled from the same dialog: the ones ending in 1 feed
-        ' the header below, and the others feed PlotTitle.
-        TitleFont1 = FontDialog1.Font.Name
-        TitleFontSize1 = FontDialog1.Font.Size
-        TitleFontBold1 = FontDialog1.Font.Bold
-        TitleFontItalic1 = FontDialog1.Font.Italic
-        TitleFontUnderline1 = FontDialog1.Font.Underline
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+            ' Two sets of title settings are filled from the same dialog: the ones ending in 1 feed
+            ' the header below, and the others feed PlotTitle.
+            TitleFont1 = FontDialog1.Font.Name
+            TitleFontSize1 = FontDialog1.Font.Size
+            TitleFontBold1 = FontDialog1.Font.Bold
+            TitleFontItalic1 = FontDialog1.Font.Italic
+            TitleFontUnderline1 = FontDialog1.Font.Underline
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
 
 
-        Titlefont = FontDialog1.Font.Name
-        TitleSize = FontDialog1.Font.Size
-        TitleBold = FontDialog1.Font.Bold
-        TitleItalic = FontDialog1.Font.Italic
-        TitleUnderline = FontDialog1.Font.Underline
-        TitleStrikeOut = FontDialog1.Font.Strikeout
-        TitleColor = FontDialog1.Color
+            Titlefont = FontDialog1.Font.Name
+            TitleSize = FontDialog1.Font.Size
+            TitleBold = FontDialog1.Font.Bold
+            TitleItalic = FontDialog1.Font.Italic
+            TitleUnderline = FontDialog1.Font.Underline
+            TitleStrikeOut = FontDialog1.Font.Strikeout
+            TitleColor = FontDialog1.Color
+        End If
 
 
         GraphTitle = Title11
