@@ -671,9 +671,9 @@ Procedure_Err:
         On Error GoTo stoperror1
         'change fonts for text
         FontDialog1.ShowColor = True
-        If FontDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        ' Cancellation is also read from CancelSelect. When it is -1 it is reset to 0 and the
-        ' current text settings are kept.
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
+        ' A cancelled dialog sets CancelSelect to -1. It is reset to 0 and the current text
+        ' settings are kept.
         If CancelSelect = -1 Then CancelSelect = 0 : Exit Sub
         TextFont = FontDialog1.Font.Name
         TextSize = FontDialog1.Font.Size

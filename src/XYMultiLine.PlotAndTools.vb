@@ -474,9 +474,7 @@ err_renam:
     Public Sub ChangeFonts()
         On Error GoTo err_renam
         FontDialog1.ShowColor = True
-        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
-            Exit Sub
-        End If
+        If FontDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
 
         ' When CancelSelect is -1, it is reset to 0 and the stored font settings are left as they
         ' were.
