@@ -566,9 +566,7 @@ LabelError:
                 MsgBox("Enter a value between 1 and 1000", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Incorrect Zoom Percent")
                 Exit Sub
             Else
-                ' The range check above uses the same unrounded Val result that this call
-                ' gets.
-                TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent((Val(ToolStripTextBox1.Text)))
+                TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent(ZoomPercent1)
             End If
 
         End If

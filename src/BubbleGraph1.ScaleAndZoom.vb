@@ -220,8 +220,7 @@ Partial Public Class BubbleGraph1
             If nPercent < 1 Or nPercent > 1000 Then
                 MsgBox("Enter a value between 1 and 1000", vbExclamation, "Incorrect Zoom Percent")
             Else
-                ' ZoomPercent gets the same value, parsed from the text again.
-                TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent(Val(ToolStripTextBox1.Text))
+                TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent(nPercent)
             End If
         End If
     End Sub

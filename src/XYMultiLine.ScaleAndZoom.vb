@@ -267,7 +267,7 @@ ErrHandler:
                 MsgBox("Enter a value between 1 and 1000", MsgBoxStyle.Exclamation, "Incorrect Zoom Percent")
                 Exit Sub
             End If
-            TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent(Val(ToolStripTextBox1.Text))
+            TChart1.Chart.Graphics3D.Chart.Zoom.ZoomPercent(ZoomValue)
 
         End If
 
