@@ -825,8 +825,6 @@ Errhand:
                                 Next Count2
 
                             Loop
-                            strmread.Close()
-                            fsin.Close()
                             End Using
                             End Using
 
@@ -1873,8 +1871,6 @@ Errhand:
                                 Next Count2
 
                             Loop
-                            strmread.Close()
-                            fsin.Close()
                             End Using
                             End Using
                         Case 5
@@ -2002,8 +1998,6 @@ Errhand:
                     Next Count2
 
                 Loop
-                strmread.Close()
-                fsin.Close()
                 End Using
                 End Using
 
