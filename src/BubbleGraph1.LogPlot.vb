@@ -138,7 +138,6 @@ Partial Class BubbleGraph1
                             Bubble1.Chart.Axes.Left.Minimum = 1000
                         Case Else
                             Bubble1.Chart.Axes.Left.Minimum = minimumX
-                            Bubble1.Chart.Axes.Right.Minimum = minimumX
                     End Select
                     Bubble1.Chart.Axes.Right.Minimum = Bubble1.Chart.Axes.Left.Minimum
                     Select Case minimumY
@@ -162,7 +161,6 @@ Partial Class BubbleGraph1
                             Bubble1.Chart.Axes.Bottom.Minimum = 1000
                         Case Else
                             Bubble1.Chart.Axes.Bottom.Minimum = minimumY
-                            Bubble1.Chart.Axes.Top.Minimum = minimumY
                     End Select
                     Bubble1.Chart.Axes.Top.Minimum = Bubble1.Chart.Axes.Bottom.Minimum
 
@@ -194,7 +192,6 @@ Partial Class BubbleGraph1
                             Bubble1.Chart.Axes.Left.Minimum = 1000
                         Case Else
                             Bubble1.Chart.Axes.Left.Minimum = minimumX
-                            Bubble1.Chart.Axes.Right.Minimum = minimumX
                     End Select
                     Bubble1.Chart.Axes.Right.Minimum = Bubble1.Chart.Axes.Left.Minimum
                     ' In semi-log mode the Bottom minimum and maximum are always set from the Y
