@@ -42,18 +42,13 @@ Public Class PolarGraphTests
         Mdi().ToolStripMenuItem6.PerformClick()
         My.MyProject.Forms.PolarOpt.Cancel_Button.PerformClick()
         Dim pg = OpenPolar("Rose")
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Modal).ToList()
-                                   Dim st = TryCast(f, SetTitle)
-                                   If st Is Nothing Then f.DialogResult = DialogResult.OK : Continue For
-                                   st.TextBox1.Text = "Title after cancel"
-                                   st.OK_Button.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        pg.SetTitleToolStripMenuItem.PerformClick()
-        t.Dispose()
+        Answer(Sub() pg.SetTitleToolStripMenuItem.PerformClick(),
+               Sub(f)
+                   Dim st = TryCast(f, SetTitle)
+                   If st Is Nothing Then f.DialogResult = DialogResult.OK : Return
+                   st.TextBox1.Text = "Title after cancel"
+                   st.OK_Button.PerformClick()
+               End Sub)
         Assert.Equal("Title after cancel", pg.TChart1.Header.Text)
     End Sub
 
