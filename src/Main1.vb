@@ -66,7 +66,8 @@ Main1_Activated_Err:
                     ' .csv entry and 9 for All Files, the same order as SaveAs1's formats.
                     Filter1 = InputDialog.FilterIndex()
                     Call SaveAs1(Filename1, Filter1)
-                    e.Cancel = False
+                    ' A save that failed leaves Edit1 set, so the sheet stays open with its edits.
+                    e.Cancel = FState(Val(Me.Tag)).Edit1
                 Else
                     e.Cancel = True
                 End If

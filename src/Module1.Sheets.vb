@@ -1815,13 +1815,14 @@ Errhand:
 
             Catch ex As Exception
                 MessageBox.Show(Err.Description, "Open Error", System.Windows.Forms.MessageBoxButtons.OK)
+                Cursor.Current = System.Windows.Forms.Cursors.Default
+                Exit Sub
             End Try
         End If
         ' Only Filter1 = 2 adds the file to the recent list.
         If Filter1 = 2 Then UpDateMenu(Filename1)
         MDIForm1.ActiveMdiChild.Text = "Sheet" & NewFile & "-" & Filename1
-        ' The title and flags are set after the Try, so they change whether or not the write
-        ' succeeded.
+        ' The title and flags are set after the Try, so a write that failed leaves them as they were.
         FState(MDIForm1.ActiveMdiChild.Tag).Edit1 = 0
         FState(MDIForm1.ActiveMdiChild.Tag).Save1 = 0
         Enable1()

@@ -98,7 +98,7 @@ Public Class PolarGraphTests
         IO.File.Delete(file)
     End Sub
 
-    Private Shared Function AllControls(c As Control) As List(Of Control)
+    Friend Shared Function AllControls(c As Control) As List(Of Control)
         Dim all As New List(Of Control)
         For Each k As Control In c.Controls
             all.Add(k)

@@ -85,6 +85,37 @@ Public Class SheetTests
         Assert.Equal("Sheet" & NewFile & "-" & fn, Mdi().ActiveMdiChild.Text)
     End Sub
 
+    ' A save that fails leaves the sheet unsaved: File > Save into a folder that does not exist keeps its title, edit
+    ' mark and the recent list, and closing it with Yes to saving, into a file held open elsewhere, keeps it open.
+    <Fact>
+    Public Sub SaveThatFailsLeavesTheSheetUnsaved()
+        Dim sheet = NewSheet(Cells)
+        FState(Val(sheet.Tag)).Edit1 = True
+        Dim title = "Sheet1-" & Path.Combine(TempFile(""), "x.plt"), recent = Mdi().ToolStripMenuItem7.Text
+        sheet.Text = title
+        Answer(Sub() Mdi().mnuSave.PerformClick(), Sub(f) f.DialogResult = DialogResult.OK)
+        Assert.Equal({title, recent}, {sheet.Text, Mdi().ToolStripMenuItem7.Text})
+        Assert.True(FState(Val(sheet.Tag)).Edit1)
+        Dim fn = TempFile(".txt"), typed = False
+        Using held As New FileStream(fn, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            Answer(Sub() sheet.Close(), Sub(f)
+                                            If f.GetType().Name <> "DialogForm" Then
+                                                f.DialogResult = If(f.Text = "Save File", DialogResult.Yes, DialogResult.OK)
+                                            ElseIf Not typed Then
+                                                typed = True
+                                                Dim all = PolarGraphTests.AllControls(f)
+                                                all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fn
+                                                ' Clicked later, so this timer goes on to answer the boxes the click opens.
+                                                Dim save = all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save")
+                                                f.BeginInvoke(Sub() save.PerformClick())
+                                            End If
+                                        End Sub)
+        End Using
+        Assert.True(typed)
+        Assert.Contains(sheet, Mdi().MdiChildren)
+        sheet.Dispose()
+    End Sub
+
     ' File > Save with no window open does nothing.
     <Fact>
     Public Sub SaveWithNoWindowOpenDoesNothing()
