@@ -152,12 +152,11 @@ L2:
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
     ''' <summary>
-    ''' The dialog result is not checked. Cancellation is read from CancelSelect, which is cleared
-    ''' so the next dialog starts unset.
+    ''' A cancelled dialog sets CancelSelect, which is cleared so the next dialog starts unset.
     ''' </summary>
     Public Sub Color1()
         On Error GoTo L0
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub
@@ -303,7 +302,7 @@ L0:
 
     Private Sub DiagramColorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo L0
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub

@@ -106,13 +106,12 @@ Partial Public Class PolarGraph1
         colors3 = ᠮ
     End Sub
     ''' <summary>
-    ''' Sets the drawing colour ᣑ. Cancellation is read from the shared CancelSelect flag rather
-    ''' than from the dialog result. The flag is cleared after it is read so that the next dialog
-    ''' does not treat itself as cancelled.
+    ''' Sets the drawing colour ᣑ. A cancelled dialog sets the shared CancelSelect flag, which is
+    ''' cleared after it is read so that the next dialog does not treat itself as cancelled.
     ''' </summary>
     Sub Color1()
         On Error GoTo ErrHandler
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = 0
             Exit Sub
@@ -266,7 +265,7 @@ ErrHandler:
     End Sub
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = 0
             Exit Sub

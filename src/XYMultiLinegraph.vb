@@ -204,10 +204,10 @@ errhandler:
     Public Sub Color1()
         On Error GoTo errhandler
 
-        ColorDialog1.ShowDialog() 'select line colour
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1 'select line colour
 
-        ' Cancellation is read from CancelSelect, not from the result of ShowDialog. A value of -1
-        ' means cancelled and is reset to 0 so the next dialog starts clear.
+        ' A cancelled dialog sets CancelSelect to -1, which is reset to 0 so the next dialog starts
+        ' clear.
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -363,7 +363,7 @@ errhandler:
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
 
         On Error GoTo errhandler
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then CancelSelect = -1
 
         If CancelSelect = -1 Then
             CancelSelect = 0

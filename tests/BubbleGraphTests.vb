@@ -42,6 +42,13 @@ Public Class BubbleGraphTests
         Assert.Equal("3", g.PointsToolStripLabel3.Text)
     End Sub
 
+    <Fact>
+    Public Sub DiagramColourCancelKeepsTheColour()
+        SheetOf({1, 10, 2}, {4, 20, 3})
+        Dim g = BubbleChart()
+        TestSupport.DiagramColourCancelKeepsTheColour(g.DiagramColorToolStripMenuItem, g.ColorDialog1)
+    End Sub
+
     ' Options > Chart Size... opens on the chart's own size, so OK unchanged keeps it.
     <Fact>
     Public Sub ChartSizeOkUnchangedKeepsTheChartSize()

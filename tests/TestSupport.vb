@@ -63,4 +63,12 @@ Public Module TestSupport
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chart, {New KeyEventArgs(Keys.Delete)})
         Assert.Equal(0, lines.Lines.Count)
     End Sub
+
+    ' A graph window's Diagram Colour, cancelled: the diagram colour stays as it was.
+    Public Sub DiagramColourCancelKeepsTheColour(item As ToolStripMenuItem, dialog As ColorDialog)
+        DefaultColor = ColorTranslator.ToOle(Color.Navy)
+        dialog.Color = Color.Red
+        Answer(Sub() item.PerformClick(), Sub(f) f.DialogResult = DialogResult.Cancel)
+        Assert.Equal(ColorTranslator.ToOle(Color.Navy), DefaultColor)
+    End Sub
 End Module

@@ -97,6 +97,14 @@ Public Class XYMultiLineTests
     End Sub
 
     <Fact>
+    Public Sub DiagramColourCancelKeepsTheColour()
+        SheetOf({"SiO2", "MgO"}, {48.5, 9}, {52, 7})
+        Dim g = XYPlot()
+        TestSupport.DiagramColourCancelKeepsTheColour(g.DiagramColorToolStripMenuItem, g.ColorDialog1)
+        g.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub XYPlotWithFixedLimitsLeavesOutThePointsOutsideThemAndScalesTheAxesToThem()
         SheetOf({"X", "Y"}, {1, 5}, {9, 5}, {3, 50}, {4, 8})
         Dim g = XYPlot({"0", "5", "0", "10"})
