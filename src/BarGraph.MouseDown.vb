@@ -188,6 +188,7 @@ On Error GoTo err_
             ReDim Preserve TextYValues(TextCount)
             ReDim Preserve TextVisible(TextCount)
             TextVisible(TextCount) = True
+            TextStrings(TextCount) = Module1.SymbolType
             TextColors(TextCount) = GlobFontColor
             TextFontNames(TextCount) = GlobFont
             TextFontSizes(TextCount) = GlobFontSize
