@@ -90,7 +90,7 @@ Partial Public Class BubbleGraph1
 
             ' Each tool's pending edit is ended before the shift below reads its text.
             rectangleTools1(I).EndEdit()
-            If DeletedPoint(I) = False Then
+            If DeletedPoint(I) = True Then
                 Shift = Shift + 1
                 For J = I To BubbleCount - 1
                     BubbleColor(J) = BubbleColor(J + 1)
@@ -124,7 +124,7 @@ Partial Public Class BubbleGraph1
                     rectangleTools1(J).Left = CType(Bubble1, Steema.TeeChart.Styles.Series).CalcXPosValue(BubbleXArray(J))
                     rectangleTools1(J).Top = CType(Bubble1, Steema.TeeChart.Styles.Series).CalcYPosValue(BubbleYArray(J))
                 Next J ' J
-            End If 'DeletedPoint(I) = False
+            End If 'DeletedPoint(I) = True
         Next I ' I
 
         ' Shift counts the slots given up, e.g. 5 bubbles with Shift 2 leave BubbleCount at 3.
