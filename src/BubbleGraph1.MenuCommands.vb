@@ -24,12 +24,11 @@ Partial Public Class BubbleGraph1
         For i = 1 To NData
             ' MinSum totals Min3 over every input point before any range filtering.
             MinSum = MinSum + Min3(i)
-            ' On the first pass this reads Min2(0), so Min2 needs an element 0. Each value is
-            ' compared only with the one before it, not with a running extreme.
-            If Min2(i) < Min2(i - 1) Then
+            ' The first value starts both extremes; each later one is compared with them.
+            If i = 1 Or Min2(i) < YMin1 Then
                 YMin1 = Min2(i)
             End If
-            If Min2(i) > Min2(i - 1) Then
+            If i = 1 Or Min2(i) > YMax1 Then
                 YMax1 = Min2(i)
             End If
         Next i
