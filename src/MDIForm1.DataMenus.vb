@@ -352,8 +352,7 @@ Partial Public Class MDIForm1
         ' The caption is expected in the form "something-filename". Everything up to and including
         ' the first "-" found in the first 20 characters is dropped. For example, "Data-rock.plt"
         ' has 13 characters with the dash at 5, so the last 8 are kept, giving "rock.plt". With no
-        ' dash in that range, the whole caption is used. With no window open there is nothing to save.
-        If ActiveMdiChild Is Nothing Then Exit Sub
+        ' dash in that range, the whole caption is used.
         Filename1 = ActiveMdiChild.Text
         Dim i As Short
         Dim j As Short

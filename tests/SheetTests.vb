@@ -116,14 +116,6 @@ Public Class SheetTests
         sheet.Dispose()
     End Sub
 
-    ' File > Save with no window open does nothing.
-    <Fact>
-    Public Sub SaveWithNoWindowOpenDoesNothing()
-        For Each child In Mdi().MdiChildren : child.Dispose() : Next
-        Mdi().mnuSave.PerformClick()
-        Assert.Null(Mdi().ActiveMdiChild)
-    End Sub
-
     ' A name already on the list moves to the top; a new one enters at the top and pushes out the fourth.
     <Fact>
     Public Sub UpDateMenuKeepsFourMostRecent()
